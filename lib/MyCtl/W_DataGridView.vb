@@ -1,0 +1,66 @@
+Imports System.ComponentModel
+
+''' <summary>
+''' DataGridView that raises ProcessCmdKeyEx on Enter and can number its rows in the row header.
+''' </summary>
+Public Class W_DataGridView
+    Inherits DataGridView
+
+    Public Event ProcessCmdKeyEx(ByRef msg As Message, ByVal keyData As Keys)
+
+    <DefaultValue("")> Public Property Operate As String = ""
+
+    Private _showId As Boolean
+    Private _sortIdWidth As Integer
+
+    ''' <summary>Draws 1-based row numbers in the row header.</summary>
+    <DefaultValue(False)>
+    Public Property Show_id As Boolean
+        Get
+            Return _showId
+        End Get
+        Set(ByVal value As Boolean)
+            _showId = value
+            Me.Invalidate()
+        End Set
+    End Property
+
+    ''' <summary>Row header width for the numbers; 0 keeps the grid's own width.</summary>
+    <DefaultValue(0)>
+    Public Property SortId_Width As Integer
+        Get
+            Return _sortIdWidth
+        End Get
+        Set(ByVal value As Integer)
+            _sortIdWidth = value
+            If value > 0 Then Me.RowHeadersWidth = value
+        End Set
+    End Property
+
+    ''' <summary>Vertical offset of the header text (kept for the designer).</summary>
+    <DefaultValue(0)> Public Property SortId_htop As Integer
+
+    ''' <summary>Vertical offset of the row numbers.</summary>
+    <DefaultValue(0)> Public Property SortId_rtop As Integer
+
+    ' Enter raises ProcessCmdKeyEx. Outside cell editing the key is consumed, so the form's own
+    ' Enter handling does not run a second time and the grid does not move down a row. While a
+    ' cell is being edited the grid still handles Enter itself (commit, move down).
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
+        If keyData = Keys.Enter Then
+            Dim editing As Boolean = Me.IsCurrentCellInEditMode
+            RaiseEvent ProcessCmdKeyEx(msg, keyData)
+            If Not editing Then Return True
+        End If
+        Return MyBase.ProcessCmdKey(msg, keyData)
+    End Function
+
+    Protected Overrides Sub OnRowPostPaint(ByVal e As DataGridViewRowPostPaintEventArgs)
+        MyBase.OnRowPostPaint(e)
+        If Not _showId OrElse Not Me.RowHeadersVisible Then Return
+        Dim r As New Rectangle(e.RowBounds.Left, e.RowBounds.Top + SortId_rtop, Me.RowHeadersWidth - 4, e.RowBounds.Height)
+        TextRenderer.DrawText(e.Graphics, (e.RowIndex + 1).ToString(), Me.RowHeadersDefaultCellStyle.Font,
+                              r, Me.RowHeadersDefaultCellStyle.ForeColor,
+                              TextFormatFlags.Right Or TextFormatFlags.VerticalCenter)
+    End Sub
+End Class

@@ -1,0 +1,5 @@
+''' <summary>
+''' Print helpers; the program only imports this module.
+''' </summary>
+Public Module PrintHelper
+End Module

@@ -1,0 +1,72 @@
+''' <summary>用户管理: the users (r_usr). A new user's password is stored as FuncEx md5.</summary>
+Public Class FUser
+    Inherits FGridBase
+
+    Private Const SuperUser As String = "59873f12-57ab-4947-ba93-bb45c81b9bb4"
+    Private TxtPsw As TextBox
+
+    Public Sub New(pv As PubVariable)
+        MyBase.New(pv, "select * from r_usr order by d_no")
+        Me.Name = "FUser"
+        Me.Text = "用户管理"
+        AddCol(Dgv, "d_no", "用户名", 120)
+        AddCol(Dgv, "d_name", "姓名", 160)
+        AddCol(Dgv, "d_enable", "有效", 50, 1)
+        Dim pnl As New Panel()
+        pnl.Dock = DockStyle.Bottom
+        pnl.Height = 34
+        Dim lbl As New Label()
+        lbl.Text = "新用户密码："
+        lbl.AutoSize = True
+        lbl.Location = New Point(8, 10)
+        TxtPsw = New TextBox()
+        TxtPsw.PasswordChar = "*"c
+        TxtPsw.Location = New Point(100, 6)
+        TxtPsw.Width = 160
+        pnl.Controls.Add(lbl)
+        pnl.Controls.Add(TxtPsw)
+        Me.Controls.Add(pnl)
+        Dgv.BringToFront()
+        Start()
+    End Sub
+
+    Protected Overrides Sub ActionChanged()
+        MyBase.ActionChanged()
+        ' The password box applies only to the user being added.
+        TxtPsw.Enabled = (Action = 0)
+        If Action <> 0 Then TxtPsw.Text = ""
+    End Sub
+
+    Protected Overrides Sub InitRow(r As DataRow)
+        r("d_enable") = True
+    End Sub
+
+    Protected Overrides Function CheckRow(r As DataRow) As String
+        If IsBlank(r("d_no")) Then Return "请输入用户名！"
+        If IsBlank(r("d_name")) Then Return "请输入姓名！"
+        If IsDup(r, "d_no") Then Return "用户名已存在：" & r("d_no").ToString()
+        Return ""
+    End Function
+
+    Protected Overrides Function CanDelete(r As DataRow) As Boolean
+        If IdStr(r("d_id")) = SuperUser Then
+            MessageBox.Show("系统管理员不能删除！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return False
+        End If
+        Return True
+    End Function
+
+    Protected Overrides Sub BeforeUpdate()
+        Dim psw As String = New FuncEx.Main().md5(TxtPsw.Text)
+        For Each r As DataRow In dt.Rows
+            If r.RowState = DataRowState.Added Then r("d_psw") = psw
+        Next
+    End Sub
+
+    Protected Overrides Sub AfterUpdate()
+        ' Group memberships and rights of deleted users.
+        Exec("delete from r_grpusr where lower(d_usrid) not in (select lower(d_id) from r_usr)")
+        Exec("delete from r_usrright where lower(d_usrid) not in (select lower(d_id) from r_usr)")
+    End Sub
+
+End Class

@@ -1,0 +1,100 @@
+''' <summary>
+''' 窗体设置: the windows (r_win) of the module picked at the top; d_no is the window name IsTrans
+''' checks.
+''' </summary>
+Public Class FWindow
+    Inherits FGridBase
+
+    Private WithEvents CbbMdl As ComboBox
+    Private mdls As DataTable
+
+    Public Sub New(pv As PubVariable)
+        MyBase.New(pv, "select * from r_win order by d_sort, d_no")
+        Me.Name = "FWindow"
+        Me.Text = "窗体设置"
+        Dim pnl As New Panel()
+        pnl.Dock = DockStyle.Top
+        pnl.Height = 32
+        Dim lbl As New Label()
+        lbl.Text = "模块："
+        lbl.AutoSize = True
+        lbl.Location = New Point(8, 9)
+        CbbMdl = New ComboBox()
+        CbbMdl.DropDownStyle = ComboBoxStyle.DropDownList
+        CbbMdl.Location = New Point(60, 5)
+        CbbMdl.Width = 200
+        pnl.Controls.Add(lbl)
+        pnl.Controls.Add(CbbMdl)
+        Me.Controls.Add(pnl)
+        ' Docking order: tool bar on top, then the module picker, then the grid.
+        Tool.SendToBack()
+        Dgv.BringToFront()
+        AddCol(Dgv, "d_no", "窗体名", 160)
+        AddCol(Dgv, "d_name", "名称", 200)
+        AddCol(Dgv, "d_sort", "排序", 60)
+        Start()
+    End Sub
+
+    Private Function MdlId() As String
+        If mdls Is Nothing OrElse CbbMdl.SelectedIndex < 0 Then Return ""
+        Return IdStr(mdls.Rows(CbbMdl.SelectedIndex)("d_id"))
+    End Function
+
+    Protected Overrides Sub LoadLookups()
+        Dim keep As String = MdlId()
+        mdls = GetTable("select d_id, d_name from r_mdl order by d_sort, d_no")
+        CbbMdl.Items.Clear()
+        Dim sel As Integer = If(mdls.Rows.Count > 0, 0, -1)
+        For i As Integer = 0 To mdls.Rows.Count - 1
+            CbbMdl.Items.Add(mdls.Rows(i)("d_name").ToString())
+            If IdStr(mdls.Rows(i)("d_id")) = keep Then sel = i
+        Next
+        CbbMdl.SelectedIndex = sel
+    End Sub
+
+    Protected Overrides Sub LoadData()
+        MyBase.LoadData()
+        ApplyFilter()
+    End Sub
+
+    ''' <summary>Shows only the windows of the picked module.</summary>
+    Private Sub ApplyFilter()
+        If dt Is Nothing Then Exit Sub
+        dt.DefaultView.RowFilter = "Convert(d_mdlid, 'System.String') = '" & MdlId().Replace("'", "''") & "'"
+    End Sub
+
+    Private Sub CbbMdl_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CbbMdl.SelectedIndexChanged
+        ApplyFilter()
+    End Sub
+
+    Protected Overrides Sub ActionChanged()
+        MyBase.ActionChanged()
+        CbbMdl.Enabled = (Action = 2)
+    End Sub
+
+    Protected Overrides Sub T_Add()
+        If MdlId() = "" Then
+            MessageBox.Show("请选择模块！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        MyBase.T_Add()
+    End Sub
+
+    Protected Overrides Sub InitRow(r As DataRow)
+        SetId(r, "d_mdlid", MdlId())
+        r("d_sort") = NextSort()
+    End Sub
+
+    Protected Overrides Function CheckRow(r As DataRow) As String
+        If IsBlank(r("d_no")) Then Return "请输入窗体名！"
+        If IsBlank(r("d_name")) Then Return "请输入名称！"
+        If IsDup(r, "d_mdlid", "d_no") Then Return "窗体名重复：" & r("d_no").ToString()
+        Return ""
+    End Function
+
+    Protected Overrides Sub AfterUpdate()
+        ' Window-operation links of deleted windows.
+        Exec("delete from r_winop where lower(d_winid) not in (select lower(d_id) from r_win)")
+    End Sub
+
+End Class

@@ -1,0 +1,3 @@
+''' <summary>Rights helpers; the program only imports this module.</summary>
+Public Module MyFun
+End Module
