@@ -280,7 +280,7 @@ Public Class buy_in_main
 
     Protected Overrides Sub T_Search()
         MyBase.T_Search()
-        Dim search As New Main_search(Me._searchdv, CPubSys.MyDB)
+        Dim search As New Db.Sqlite3.Main_search(Me._searchdv, CPubSys.MyDB)
 
         ' The search dialog edits _searchdv; its result comes back through ReturnSearch, which
         ' reloads the list.

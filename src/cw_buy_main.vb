@@ -261,7 +261,7 @@ Public Class cw_buy_main
 
     Protected Overrides Sub T_Search()
         MyBase.T_Search()
-        Dim frm As New Main_search(_searchdv, CPubSys.MyDB)
+        Dim frm As New Db.Sqlite3.Main_search(_searchdv, CPubSys.MyDB)
         AddHandler frm.EvgSearch, AddressOf ReturnSearch
         frm.Owner = Me
         frm.Show()

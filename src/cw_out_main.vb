@@ -249,8 +249,8 @@ Public Class cw_out_main
         MyBase.T_Search()
         ' The search form gets the current conditions, and ReturnSearch rebuilds the filter and
         ' reloads the list.
-        Dim search As New Main_search(_searchdv, CPubSys.MyDB)
-        AddHandler search.EvgSearch, New Main_search.DeleSearch(AddressOf ReturnSearch)
+        Dim search As New Db.Sqlite3.Main_search(_searchdv, CPubSys.MyDB)
+        AddHandler search.EvgSearch, New Db.Sqlite3.Main_search.DeleSearch(AddressOf ReturnSearch)
         search.Owner = Me
         search.Show()
     End Sub

@@ -21,6 +21,7 @@ Public Class Lcb_DataGridView
     Friend WithEvents Txt As TextBox
     Private _popup As LcbPopup
     Private _ownerForm As Form
+    Private _hostForm As Form
     Private _dataSource As Object
     Private _dv As DataView
     Private _headerStr As String = ""
@@ -66,8 +67,7 @@ Public Class Lcb_DataGridView
     End Property
 
     ''' <summary>The key of the picked row, stored as given (Guid, String, DBNull or Nothing).</summary>
-    <Bindable(True), Browsable(True), DefaultValue(CType(Nothing, Object)),
-     TypeConverter(GetType(StringConverter))>
+    <Bindable(True), Browsable(True), DefaultValue(CType(Nothing, Object))>
     Public Property Value As Object
         Get
             Return _value
@@ -126,8 +126,7 @@ Public Class Lcb_DataGridView
         End Set
     End Property
 
-    <Browsable(False)>
-    Public ReadOnly Property IsPopupVisible As Boolean
+    Friend ReadOnly Property IsPopupVisible As Boolean
         Get
             Return _popup IsNot Nothing AndAlso _popup.Visible
         End Get
@@ -148,7 +147,7 @@ Public Class Lcb_DataGridView
     End Sub
 
     ''' <summary>Closes the pop-up; the filter stays as typed.</summary>
-    Public Sub ClosePopup()
+    Friend Sub ClosePopup()
         If _popup Is Nothing OrElse Not _popup.Visible Then Return
         Dim wasActive As Boolean = Form.ActiveForm Is _popup
         _popup.Hide()
@@ -202,6 +201,15 @@ Public Class Lcb_DataGridView
         ApplyFilter(Txt.Text)
         ShowPopup()
         SelectRow(0)
+    End Sub
+
+    ' Mono still sends keys to a focused text box after it is disabled.
+    Private Sub Txt_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Txt.KeyDown
+        If Not Me.Enabled Then e.SuppressKeyPress = True
+    End Sub
+
+    Private Sub Txt_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles Txt.KeyPress
+        If Not Me.Enabled Then e.Handled = True
     End Sub
 
     Private Sub Txt_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles Txt.DoubleClick
@@ -280,6 +288,8 @@ Public Class Lcb_DataGridView
 
     Protected Overrides Sub OnEnabledChanged(ByVal e As EventArgs)
         If Not Me.Enabled Then ClosePopup()
+        ' Mono lets a focused child of a disabled control keep taking keys.
+        Txt.Enabled = Me.Enabled
         MyBase.OnEnabledChanged(e)
     End Sub
 
@@ -363,18 +373,30 @@ Public Class Lcb_DataGridView
             _popup = New LcbPopup(Me)
             BindPopup()
         End If
-        If f IsNot _ownerForm Then
-            If _ownerForm IsNot Nothing Then
-                RemoveHandler _ownerForm.Deactivate, AddressOf Owner_Deactivate
-                RemoveHandler _ownerForm.Move, AddressOf Owner_Move
-            End If
+        Dim h As Form = Me.FindForm()
+        If h Is f Then h = Nothing
+        If f IsNot _ownerForm OrElse h IsNot _hostForm Then
+            UnhookForms()
             _ownerForm = f
+            _hostForm = h
             If f IsNot Nothing Then
                 AddHandler f.Deactivate, AddressOf Owner_Deactivate
                 AddHandler f.Move, AddressOf Owner_Move
             End If
+            ' An MDI child (or other inner form) hides the pop-up when another child is activated.
+            If h IsNot Nothing Then AddHandler h.Deactivate, AddressOf Owner_Deactivate
             _popup.Owner = f
         End If
+    End Sub
+
+    Private Sub UnhookForms()
+        If _ownerForm IsNot Nothing Then
+            RemoveHandler _ownerForm.Deactivate, AddressOf Owner_Deactivate
+            RemoveHandler _ownerForm.Move, AddressOf Owner_Move
+        End If
+        If _hostForm IsNot Nothing Then RemoveHandler _hostForm.Deactivate, AddressOf Owner_Deactivate
+        _ownerForm = Nothing
+        _hostForm = Nothing
     End Sub
 
     Private Sub Owner_Deactivate(ByVal sender As Object, ByVal e As EventArgs)
@@ -383,10 +405,14 @@ Public Class Lcb_DataGridView
         Me.BeginInvoke(New MethodInvoker(AddressOf CloseIfInactive))
     End Sub
 
+    ''' <summary>Hides the pop-up once neither it nor the box's form is active.</summary>
     Friend Sub CloseIfInactive()
         If Not IsPopupVisible Then Return
         Dim a As Form = Form.ActiveForm
-        If a IsNot _popup AndAlso a IsNot _ownerForm Then _popup.Hide()
+        If a Is _popup Then Return
+        If a IsNot _ownerForm OrElse (_hostForm IsNot Nothing AndAlso _hostForm.IsMdiChild AndAlso _ownerForm.ActiveMdiChild IsNot _hostForm) Then
+            _popup.Hide()
+        End If
     End Sub
 
     Private Sub Owner_Move(ByVal sender As Object, ByVal e As EventArgs)
@@ -497,11 +523,7 @@ Public Class Lcb_DataGridView
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
-            If _ownerForm IsNot Nothing Then
-                RemoveHandler _ownerForm.Deactivate, AddressOf Owner_Deactivate
-                RemoveHandler _ownerForm.Move, AddressOf Owner_Move
-                _ownerForm = Nothing
-            End If
+            UnhookForms()
             If _popup IsNot Nothing Then
                 _popup.Dispose()
                 _popup = Nothing
@@ -583,6 +605,9 @@ Friend Class LcbPopup
         Get
             Dim cp As CreateParams = MyBase.CreateParams
             cp.ExStyle = cp.ExStyle Or &H80 ' WS_EX_TOOLWINDOW: no taskbar button
+            ' WS_POPUP without a caption: under Mono/X11 the window is override-redirect, so the
+            ' window manager neither decorates nor activates it and the keyboard stays in the box.
+            cp.Style = cp.Style Or &H80000000
             Return cp
         End Get
     End Property

@@ -47,6 +47,9 @@ Public Class W_DataGridView
     ' Enter handling does not run a second time and the grid does not move down a row. While a
     ' cell is being edited the grid still handles Enter itself (commit, move down).
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
+        ' An open lookup pop-up in the cell being edited gets its keys first.
+        Dim cbb As w_CbbEditingControl = TryCast(Me.EditingControl, w_CbbEditingControl)
+        If cbb IsNot Nothing AndAlso cbb.IsPopupVisible AndAlso cbb.HandleKey(keyData) Then Return True
         If keyData = Keys.Enter Then
             Dim editing As Boolean = Me.IsCurrentCellInEditMode
             RaiseEvent ProcessCmdKeyEx(msg, keyData)

@@ -42,14 +42,6 @@ Public Class W_DateTime
         End Set
     End Property
 
-    ''' <summary>True while no date is shown.</summary>
-    <Browsable(False)>
-    Public ReadOnly Property IsEmpty As Boolean
-        Get
-            Return _empty
-        End Get
-    End Property
-
     <Browsable(True)>
     Public Overrides Property Text As String
         Get

@@ -114,15 +114,16 @@ Public Class w_CbbEditingControl
     Public Function EditingControlWantsInputKey(ByVal keyData As Keys, ByVal dataGridViewWantsInputKey As Boolean) As Boolean Implements IDataGridViewEditingControl.EditingControlWantsInputKey
         Select Case keyData And Keys.KeyCode
             Case Keys.Up, Keys.Down, Keys.PageUp, Keys.PageDown, Keys.Enter, Keys.Escape
-                If IsPopupVisible Then Return True
+                ' The pop-up uses them; otherwise the grid moves between cells.
+                Return IsPopupVisible
             Case Keys.Left
-                If Txt.SelectionStart > 0 OrElse Txt.SelectionLength > 0 Then Return True
+                Return Txt.SelectionStart > 0 OrElse Txt.SelectionLength > 0
             Case Keys.Right
-                If Txt.SelectionStart + Txt.SelectionLength < Txt.TextLength OrElse Txt.SelectionLength > 0 Then Return True
+                Return Txt.SelectionStart + Txt.SelectionLength < Txt.TextLength OrElse Txt.SelectionLength > 0
             Case Keys.Home, Keys.End
-                If Txt.SelectionLength <> Txt.TextLength Then Return True
+                Return Txt.SelectionLength <> Txt.TextLength
             Case Keys.Delete
-                If Txt.SelectionLength > 0 OrElse Txt.SelectionStart < Txt.TextLength Then Return True
+                Return Txt.SelectionLength > 0 OrElse Txt.SelectionStart < Txt.TextLength
         End Select
         Return Not dataGridViewWantsInputKey
     End Function
@@ -137,6 +138,14 @@ Public Class w_CbbEditingControl
         Else
             Txt.SelectionStart = Txt.TextLength
         End If
+        ' Mono's grid keeps the focus itself while editing; the text box takes it once the grid
+        ' is done, so typing and the pop-up keys reach this control.
+        If Me.IsHandleCreated Then Me.BeginInvoke(New MethodInvoker(AddressOf TakeFocus))
+    End Sub
+
+    Private Sub TakeFocus()
+        If Me.IsDisposed OrElse _grid Is Nothing OrElse _grid.EditingControl IsNot Me Then Return
+        If _grid.Focused AndAlso Not Txt.Focused Then Txt.Focus()
     End Sub
 
 #End Region

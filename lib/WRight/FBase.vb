@@ -56,6 +56,9 @@ Public Class FBase
     Protected Function NewAdapter(sql As String) As SQLiteDataAdapter
         Dim ada As New SQLiteDataAdapter(New SQLiteCommand(sql, _pv.Conn))
         Dim sb As New SQLiteCommandBuilder(ada)
+        ' Rows are found by their key only, so a value stored in another case (e.g. an uppercase
+        ' id in d_mdlid) does not make updates and deletes miss the row.
+        sb.ConflictOption = ConflictOption.OverwriteChanges
         Return ada
     End Function
 

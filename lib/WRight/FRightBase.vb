@@ -33,6 +33,8 @@ Public Class FRightBase
         Dim left As GroupBox = Boxed(DgvOwner, ownerCaption, DockStyle.Left, 330)
         Me.Controls.Add(right)
         Me.Controls.Add(left)
+        ' Docking order: tool bar across the top, then the owner list, then the rest.
+        Tool.SendToBack()
         right.BringToFront()
     End Sub
 
