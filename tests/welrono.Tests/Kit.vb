@@ -17,7 +17,7 @@ Public Module Kit
         MyDB.P_conn.Close()
         Dim db As String = MyDB.P_dbfilepath.Replace("\", "/")
         File.Delete(db)
-        Dim p As New ProcessStartInfo("sh", "-c ""sqlite3 -bail '" & db & "' < '" & AppDomain.CurrentDomain.BaseDirectory & "schema.sql'""")
+        Dim p As New ProcessStartInfo("sh", "-c ""sqlite3 -bail '" & db & "' < '" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql") & "'""")
         p.UseShellExecute = False
         Using pr As Process = Process.Start(p)
             pr.WaitForExit()
