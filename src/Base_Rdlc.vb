@@ -68,8 +68,8 @@ Public Class Base_Rdlc
     End Sub
 
     ' Writes a text id into a column that may be typed Guid or String.
-    Private Shared Sub SetId(ByVal dr As DataRowView, ByVal field As String, ByVal id As String)
-        If dr.Row.Table.Columns(field).DataType Is GetType(Guid) Then
+    Private Shared Sub SetId(ByVal dr As DataRow, ByVal field As String, ByVal id As String)
+        If dr.Table.Columns(field).DataType Is GetType(Guid) Then
             dr(field) = New Guid(id)
         Else
             dr(field) = id
@@ -89,13 +89,14 @@ Public Class Base_Rdlc
         MyBase.T_Add()
         If _dt Is Nothing Then Return
         Dim mx As Object = _dt.Compute("max(d_sort)", "")
-        Dim drv As DataRowView = _dt.DefaultView.AddNew()
-        SetId(drv, "d_id", Guid.NewGuid().ToString)
-        SetId(drv, "d_no", P_ReportNo)
-        drv("d_sort") = If(IsDBNull(mx), 1, CInt(mx) + 1)
-        drv("d_default") = 0
-        drv("c_default") = False
-        drv.EndEdit()
+        ' Added to the table directly, so the grid gets one committed row.
+        Dim dr As DataRow = _dt.NewRow()
+        SetId(dr, "d_id", Guid.NewGuid().ToString)
+        SetId(dr, "d_no", P_ReportNo)
+        dr("d_sort") = If(IsDBNull(mx), 1, CInt(mx) + 1)
+        dr("d_default") = 0
+        dr("c_default") = False
+        _dt.Rows.Add(dr)
         P_IsDataChange = True
         Dgv_main.CurrentCell = Dgv_main("d_name", Dgv_main.Rows.Count - 1)
         Dgv_main.BeginEdit(True)

@@ -315,17 +315,17 @@ Public Class cw_buy_docu
                 Return
             End If
 
+            ' The line goes straight into the table (not DataView.AddNew), so the grid sees one
+            ' committed row.
             Me.Dgv_main.CurrentCell = Nothing
-            _dv.AllowNew = True
-            Dim drv As DataRowView = _dv.AddNew()
-            _dv.AllowNew = False
-            NewLineId(drv)
-            drv("d_order") = orderno
-            drv("d_sum") = total - paid
-            If _dv.Table.Columns.Contains("d_orderdate") Then drv("d_orderdate") = dr("p_date")
-            If _dv.Table.Columns.Contains("d_ordersum") Then drv("d_ordersum") = total
-            If _dv.Table.Columns.Contains("d_ordertypename") Then drv("d_ordertypename") = dr("p_typename")
-            drv.EndEdit()
+            Dim nr As DataRow = _dv.Table.NewRow()
+            NewLineId(nr)
+            nr("d_order") = orderno
+            nr("d_sum") = total - paid
+            If _dv.Table.Columns.Contains("d_orderdate") Then nr("d_orderdate") = dr("p_date")
+            If _dv.Table.Columns.Contains("d_ordersum") Then nr("d_ordersum") = total
+            If _dv.Table.Columns.Contains("d_ordertypename") Then nr("d_ordertypename") = dr("p_typename")
+            _dv.Table.Rows.Add(nr)
             P_issave = True
             ReloadSBar()
         Catch ex As Exception
@@ -378,18 +378,18 @@ Public Class cw_buy_docu
                 _dv(i)("d_item") = item
                 item += 1
             End If
-            If IsDBNull(_dv(i)("d_id")) Then NewLineId(_dv(i))
+            If IsDBNull(_dv(i)("d_id")) Then NewLineId(_dv(i).Row)
             _dv(i).EndEdit()
         Next
         Return True
     End Function
 
     ' New lines get their id at once (the column may be typed Guid or String).
-    Private Sub NewLineId(ByVal drv As DataRowView)
-        If _dv.Table.Columns("d_id").DataType Is GetType(Guid) Then
-            drv("d_id") = Guid.NewGuid()
+    Private Sub NewLineId(ByVal dr As DataRow)
+        If dr.Table.Columns("d_id").DataType Is GetType(Guid) Then
+            dr("d_id") = Guid.NewGuid()
         Else
-            drv("d_id") = Guid.NewGuid().ToString
+            dr("d_id") = Guid.NewGuid().ToString
         End If
     End Sub
 
@@ -417,10 +417,11 @@ Public Class cw_buy_docu
             Txt_rem.Text = hdr(8)
             ' Each line gets a new id and is renumbered; d_no is restamped in T_Save.
             For i As Integer = 0 To dv2.Count - 1
-                _dv.Table.Rows.Add(dv2(i).Row.ItemArray)
-                NewLineId(_dv(i))
-                _dv(i)("d_item") = DBNull.Value
-                _dv(i).EndEdit()
+                Dim nr As DataRow = _dv.Table.NewRow()
+                nr.ItemArray = dv2(i).Row.ItemArray
+                NewLineId(nr)
+                nr("d_item") = DBNull.Value
+                _dv.Table.Rows.Add(nr)
             Next
             ReloadSBar()
         Catch ex As Exception

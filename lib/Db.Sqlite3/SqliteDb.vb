@@ -117,27 +117,30 @@ Partial Public Class SqliteDb
     ''' </summary>
     Public Shared Function GetDataset(ByVal sql As String, Optional ByVal tablename As String = "", Optional ByVal ds As DataSet = Nothing, Optional ByVal params As SQLiteParameter() = Nothing) As DataSet
         If ds Is Nothing Then ds = New DataSet
-        Dim conn As SQLiteConnection = OpenConn()
-        Dim baseName As String = If(String.IsNullOrEmpty(tablename), "Table", tablename)
-        Dim k As Integer = 0
-        For Each cmd As SQLiteCommand In Commands(sql, params, conn)
-            Using cmd
-                Using da As New SQLiteDataAdapter(cmd)
-                    Dim dt As New DataTable
-                    da.Fill(dt)
-                    If dt.Columns.Count = 0 Then Continue For
-                    Dim name As String = If(k = 0, baseName, baseName & k)
-                    Dim n As Integer = 0
-                    While ds.Tables.Contains(name)
-                        n += 1
-                        name = baseName & n
-                    End While
-                    dt.TableName = name
-                    ds.Tables.Add(dt)
-                    k += 1
+        ' Main's background thread queries too; one statement batch at a time on the connection.
+        SyncLock _lock
+            Dim conn As SQLiteConnection = OpenConn()
+            Dim baseName As String = If(String.IsNullOrEmpty(tablename), "Table", tablename)
+            Dim k As Integer = 0
+            For Each cmd As SQLiteCommand In Commands(sql, params, conn)
+                Using cmd
+                    Using da As New SQLiteDataAdapter(cmd)
+                        Dim dt As New DataTable
+                        da.Fill(dt)
+                        If dt.Columns.Count = 0 Then Continue For
+                        Dim name As String = If(k = 0, baseName, baseName & k)
+                        Dim n As Integer = 0
+                        While ds.Tables.Contains(name)
+                            n += 1
+                            name = baseName & n
+                        End While
+                        dt.TableName = name
+                        ds.Tables.Add(dt)
+                        k += 1
+                    End Using
                 End Using
-            End Using
-        Next
+            Next
+        End SyncLock
         Return ds
     End Function
 
@@ -151,42 +154,46 @@ Partial Public Class SqliteDb
     ''' already has one open on the connection. Returns the rows changed.
     ''' </summary>
     Public Shared Function ExecData(ByVal sql As String, Optional ByVal params As SQLiteParameter() = Nothing) As Integer
-        Dim conn As SQLiteConnection = OpenConn()
-        Dim cmds As List(Of SQLiteCommand) = Commands(sql, params, conn).ToList()
-        Dim tr As SQLiteTransaction = Nothing
-        If cmds.Count > 1 AndAlso conn.AutoCommit Then tr = conn.BeginTransaction()
-        Dim total As Integer = 0
-        Try
-            For Each cmd As SQLiteCommand In cmds
-                If tr IsNot Nothing Then cmd.Transaction = tr
-                Dim n As Integer = cmd.ExecuteNonQuery()
-                If n > 0 Then total += n
-            Next
-            If tr IsNot Nothing Then tr.Commit()
-        Catch
-            If tr IsNot Nothing Then
-                Try
-                    tr.Rollback()
-                Catch
-                End Try
-            End If
-            Throw
-        Finally
-            If tr IsNot Nothing Then tr.Dispose()
-            For Each cmd As SQLiteCommand In cmds
-                cmd.Dispose()
-            Next
-        End Try
-        Return total
+        SyncLock _lock
+            Dim conn As SQLiteConnection = OpenConn()
+            Dim cmds As List(Of SQLiteCommand) = Commands(sql, params, conn).ToList()
+            Dim tr As SQLiteTransaction = Nothing
+            If cmds.Count > 1 AndAlso conn.AutoCommit Then tr = conn.BeginTransaction()
+            Dim total As Integer = 0
+            Try
+                For Each cmd As SQLiteCommand In cmds
+                    If tr IsNot Nothing Then cmd.Transaction = tr
+                    Dim n As Integer = cmd.ExecuteNonQuery()
+                    If n > 0 Then total += n
+                Next
+                If tr IsNot Nothing Then tr.Commit()
+            Catch
+                If tr IsNot Nothing Then
+                    Try
+                        tr.Rollback()
+                    Catch
+                    End Try
+                End If
+                Throw
+            Finally
+                If tr IsNot Nothing Then tr.Dispose()
+                For Each cmd As SQLiteCommand In cmds
+                    cmd.Dispose()
+                Next
+            End Try
+            Return total
+        End SyncLock
     End Function
 
     ''' <summary>First column of the first row; Nothing when there is no row or the value is NULL.</summary>
     Public Shared Function ExecScalar(ByVal sql As String, Optional ByVal params As SQLiteParameter() = Nothing) As Object
-        Using cmd As SQLiteCommand = Command(sql, params)
-            Dim v As Object = cmd.ExecuteScalar()
-            If v Is Nothing OrElse IsDBNull(v) Then Return Nothing
-            Return v
-        End Using
+        SyncLock _lock
+            Using cmd As SQLiteCommand = Command(sql, params)
+                Dim v As Object = cmd.ExecuteScalar()
+                If v Is Nothing OrElse IsDBNull(v) Then Return Nothing
+                Return v
+            End Using
+        End SyncLock
     End Function
 
     ''' <summary>The database clock (local time).</summary>
