@@ -99,7 +99,6 @@ Public Class Base_Rdlc
         _dt.Rows.Add(dr)
         P_IsDataChange = True
         Dgv_main.CurrentCell = Dgv_main("d_name", Dgv_main.Rows.Count - 1)
-        Dgv_main.BeginEdit(True)
     End Sub
 
     Protected Overrides Sub T_Del()
