@@ -128,6 +128,7 @@ Public Class Fmain
                         myitem = CInt(dr(0))
                     End If
                 End If
+                dr.Close()
             End If
 
             myitem = myitem + 1
@@ -328,7 +329,7 @@ Public Class Fmain
 
         End If
         ' Styles load only if a subclass made TCbb_Report visible before Load.
-        If TCbb_Report.Visible = True Then
+        If TCbb_Report.Available = True Then
             BindData_Rdlc()
         End If
 

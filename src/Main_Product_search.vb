@@ -140,7 +140,7 @@ Public Class Main_Product_search
             Return Cbb_brand.SelectedValue.ToString
         End Get
         Set(ByVal value As String)
-            Cbb_brand.SelectedValue = IIf(value Is Nothing, "", value)
+            Main_vip_docu.SetCbbValue(Cbb_brand, value)
         End Set
     End Property
     ''' <summary>
@@ -199,7 +199,7 @@ Public Class Main_Product_search
             Return CInt(Cbb_enable.SelectedValue)
         End Get
         Set(ByVal value As Integer)
-            Cbb_enable.SelectedValue = value
+            Main_vip_docu.SetCbbValue(Cbb_enable, value)
         End Set
     End Property
 

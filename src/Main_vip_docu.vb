@@ -90,7 +90,7 @@ Public Class Main_vip_docu
             Return CInt(Cbb_sex.SelectedValue)
         End Get
         Set(ByVal value As Integer)
-            Cbb_sex.SelectedValue = value
+            SetCbbValue(Cbb_sex, value)
         End Set
     End Property
     ''' <summary>
@@ -102,7 +102,7 @@ Public Class Main_vip_docu
             Return Cbb_class.SelectedValue.ToString
         End Get
         Set(ByVal value As String)
-            Cbb_class.SelectedValue = value
+            SetCbbValue(Cbb_class, value)
         End Set
     End Property
     Public Property P_tel() As String
@@ -154,7 +154,7 @@ Public Class Main_vip_docu
             Return CInt(Cbb_brithtype.SelectedValue)
         End Get
         Set(ByVal value As Integer)
-            Cbb_brithtype.SelectedValue = value
+            SetCbbValue(Cbb_brithtype, value)
         End Set
     End Property
     Public Property P_brithmonth() As Integer
@@ -174,6 +174,20 @@ Public Class Main_vip_docu
         End Set
     End Property
 #End Region
+    ''' <summary>
+    ''' Selects the row whose value column reads as value; SelectedValue would miss an Integer
+    ''' against the Int64 the views give.
+    ''' </summary>
+    Friend Shared Sub SetCbbValue(ByVal cbb As ComboBox, ByVal value As Object)
+        Dim s As String = If(value Is Nothing, "", value.ToString)
+        For i As Integer = 0 To cbb.Items.Count - 1
+            Dim drv As DataRowView = TryCast(cbb.Items(i), DataRowView)
+            If Not drv Is Nothing AndAlso drv(cbb.ValueMember).ToString = s Then
+                cbb.SelectedIndex = i
+                Exit Sub
+            End If
+        Next
+    End Sub
 
     ''' <summary>
     ''' Sex, class and birthday-type lists; the class list starts with a "无" row of empty value.

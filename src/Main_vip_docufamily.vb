@@ -86,7 +86,7 @@ Public Class Main_vip_docufamily
             Return CInt(Cbb_sex.SelectedValue)
         End Get
         Set(ByVal value As Integer)
-            Cbb_sex.SelectedValue = value
+            Main_vip_docu.SetCbbValue(Cbb_sex, value)
         End Set
     End Property
     Public Property P_tel() As String
@@ -111,7 +111,7 @@ Public Class Main_vip_docufamily
             Return CInt(Cbb_brithtype.SelectedValue)
         End Get
         Set(ByVal value As Integer)
-            Cbb_brithtype.SelectedValue = value
+            Main_vip_docu.SetCbbValue(Cbb_brithtype, value)
         End Set
     End Property
     Public Property P_brithmonth() As Integer

@@ -88,6 +88,8 @@ Public Class Main
     End Sub
 
     Private Shared Function FindItem(ByVal items As IList, ByVal value As String) As Integer
+        ' No value selects nothing, not the style list's blank "设计打印样式" entry.
+        If String.IsNullOrEmpty(value) Then Return -1
         For i As Integer = 0 To items.Count - 1
             Dim it As Object = items(i)
             Dim v As String
