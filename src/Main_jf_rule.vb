@@ -22,6 +22,8 @@ Public Class Main_jf_rule
         ' BindData selects.
         Dim sql As String = "d_name*名称*0*100*1*0*0#d_je*消费金额*0*100*1*0*0#d_jf*应得积分*0*100*1*0*0#d_alway*特价是否积分*1*100*1*0*0#d_enable*有效*1*40*1*0*0"
         DgvHeader(sql, Dgv_main)
+        ' Mono's grid adds its own new row to the view while T_Add allows new rows; rows are added by T_Add only.
+        Dgv_main.AllowUserToAddRows = False
 
         ada = New SQLiteDataAdapter
         ' Fill is never called on this adapter. Its select only names the table and columns that
@@ -244,6 +246,10 @@ Public Class Main_jf_rule
         ' Validation runs only in add or edit mode. A delete arrives here in browse mode and saves
         ' without these checks.
         If _action = 0 Or _action = 1 Then
+            ' Mono's EndEdit does not pull the controls' values, so they are written here; a value the column cannot take is skipped, as there.
+            For Each c As Control In W_GroupBox2.Controls : For Each b As Binding In c.DataBindings
+                Try : b.WriteValue() : Catch : End Try
+            Next : Next
             '对数据的合法性进行检查
             If P_no = Guid.Empty Then
                 ErrPro.SetError(Cbb_no, "请输入商品编号！")

@@ -138,7 +138,7 @@ Public Class Main_vip_Search
             Return Cbb_enable.SelectedValue
         End Get
         Set(ByVal value As Integer)
-            Cbb_enable.SelectedValue = value
+            Main_vip_docu.SetCbbValue(Cbb_enable, value)
         End Set
     End Property
     Public Property P_sex As Integer
@@ -146,7 +146,7 @@ Public Class Main_vip_Search
             Return Cbb_sex.SelectedValue
         End Get
         Set(ByVal value As Integer)
-            Cbb_sex.SelectedValue = value
+            Main_vip_docu.SetCbbValue(Cbb_sex, value)
         End Set
     End Property
     Public Property P_address As String
