@@ -150,7 +150,7 @@ Public Class Func
     Public Sub InitPortGx()
         Try
             If P_SaleParam.P_pScreen Then
-                If P_SaleParam.P_pPrintPort = "" Then
+                If P_SaleParam.P_pScreenPort = "" Then
                     Throw New Exception("请先在系统设置里设置顾客显示屏的端口！")
                 End If
                 P_PortGx = New PortWork(P_SaleParam.P_pScreenPort, P_SaleParam.P_pScreenPortRate)

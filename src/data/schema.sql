@@ -856,7 +856,9 @@ union all select 'p_jf','本次积分',1,10
 union all select 'p_qty','数量',1,11
 union all select 'p_sum','金额',1,12
 union all select 'p_payitem','付款方式',1,13
-union all select 'p_printtime','打印时间',1,14;
+union all select 'p_printtime','打印时间',1,14
+union all select 'p_ss','实收',1,15
+union all select 'p_zl','找零',1,16;
 CREATE VIEW v_sale_print_field2 AS
 select 'd_prono' as d_no,'货号' as d_name,1 as d_enable,1 as d_sort
 union all select 'd_proname','品名',1,2
