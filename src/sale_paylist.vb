@@ -13,7 +13,6 @@ Public Class sale_paylist
         P_formattable = "V_Sale_Paylist"
         BindHeader()
         _bs = New BindingSource
-        Dgv_main.DataSource = _bs
         IniCtl()
         BindData()
     End Sub
@@ -88,6 +87,8 @@ Public Class sale_paylist
             _dv.AllowEdit = False
             _dv.AllowNew = False
             _bs.DataSource = _dv
+            ' Bound once the source has fields (Mono's grid matches its columns only then).
+            Dgv_main.DataSource = _bs
         Catch ex As Exception
             MessageBox.Show("加载数据出错：" & ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

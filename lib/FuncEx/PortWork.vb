@@ -100,6 +100,8 @@ Public Class PortWork
 
     Private Shared Sub WriteFile(ByVal port As String, ByVal data As Byte())
         Using fs As New FileStream(port, FileMode.Open, FileAccess.Write, FileShare.ReadWrite)
+            ' A plain file takes each write after the last, as a device would.
+            If fs.CanSeek Then fs.Seek(0, SeekOrigin.End)
             fs.Write(data, 0, data.Length)
             fs.Flush()
         End Using
