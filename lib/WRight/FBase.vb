@@ -19,10 +19,6 @@ Public Class FBase
     ' 0 add, 1 edit, 2 browse (same codes as the program's list forms).
     Private _action As Integer = -1
 
-    Public Sub New()
-        Me.New(Nothing)
-    End Sub
-
     Public Sub New(pv As PubVariable)
         _pv = pv
         Me.ClientSize = New Size(800, 500)

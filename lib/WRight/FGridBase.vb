@@ -11,10 +11,6 @@ Public Class FGridBase
     Protected ada As SQLiteDataAdapter
     Protected dt As DataTable
 
-    Public Sub New()
-        Me.New(Nothing, "")
-    End Sub
-
     Public Sub New(pv As PubVariable, sql As String)
         MyBase.New(pv)
         Dgv = NewGrid(False)

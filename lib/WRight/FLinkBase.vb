@@ -12,10 +12,6 @@ Public Class FLinkBase
     Private items As DataTable
     Private _loading As Boolean
 
-    Public Sub New()
-        Me.New(Nothing, "", "", "", "", "", "", "")
-    End Sub
-
     Public Sub New(pv As PubVariable, ownerSql As String, ownerCaption As String, itemSql As String, itemCaption As String,
                    linkTable As String, ownerCol As String, itemCol As String)
         MyBase.New(pv)

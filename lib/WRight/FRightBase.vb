@@ -14,10 +14,6 @@ Public Class FRightBase
     Private _loading As Boolean
     Private _busy As Boolean
 
-    Public Sub New()
-        Me.New(Nothing, "", "", "", "")
-    End Sub
-
     Public Sub New(pv As PubVariable, ownerSql As String, ownerCaption As String, rightTable As String, ownerCol As String)
         MyBase.New(pv)
         _ownerSql = ownerSql
