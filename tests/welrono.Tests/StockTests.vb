@@ -119,8 +119,9 @@ Public Class StockTests
             Pick(f, f.Lcb_store, "LcbStore_GetDataEvent", 0)
             save("5", "2", "请选择要盘点的货品！")
             Pick(f, f.Lcb_pro, "LcbPro_GetDataEvent", 0)
-            ' A product never stocked here has no cost yet.
+            ' A product never stocked here: none on hand and no cost yet.
             Assert.Equal("0", f.Lb_qm.Text)
+            Assert.Equal("0.00", f.Txt_cost.Text)
             save("", "2", "请输入实盘数量！")
             save("五", "2", "请输入正确的实盘数量！")
             save("5", "", "当前成本错误，请输入正确的成本！")
