@@ -35,7 +35,8 @@ Public Class sys_config_printstr
             Return CInt(Me.Cbb_key.SelectedValue)
         End Get
         Set(ByVal value As Integer)
-            Cbb_key.SelectedValue = value
+            ' d_no is Int16; Mono's combo matches the value with Equals, which an Integer never passes.
+            Cbb_key.SelectedValue = CShort(value)
         End Set
     End Property
     Public Property P_str1() As String

@@ -28,7 +28,7 @@ Public Class sys_dbmanage
             Dgv_main.Rows.Clear()
             For Each sfile As String In Directory.GetFiles(DirBakup)
                 ' Only the file name is shown; delete and restore rebuild the full path from it.
-                Dgv_main.Rows.Add(sfile.Substring(sfile.LastIndexOf("\") + 1), "还原")
+                Dgv_main.Rows.Add(Path.GetFileName(sfile), "还原")
             Next
             ' The stamp is fixed-width with the year first, so a descending name sort puts the
             ' newest backup on top.
