@@ -190,7 +190,7 @@ Public Class Sale_out
         Lb_qx.Visible = False
         _jbrid = Guid.Empty
         _memberid = Guid.Empty
-        _memberdiscount = 1
+        P_memDiscount = 1
         _memberisjf = False
         _memberprice = ""
 
@@ -924,7 +924,7 @@ Public Class Sale_out
             P_memJf = 0
             _memberid = Guid.Empty
             _memberprice = ""
-            _memberdiscount = 1
+            P_memDiscount = 1
             _memberisjf = False
             ReloadMemPriceJf()
         Else
@@ -1253,9 +1253,9 @@ Public Class Sale_out
                 End If
 
                 If IsDBNull(.Item("d_discount")) Then
-                    _memberdiscount = 1
+                    P_memDiscount = 1
                 Else
-                    _memberdiscount = .Item("d_discount")
+                    P_memDiscount = .Item("d_discount")
                 End If
                 If IsDBNull(.Item("d_isjf")) Then
                     _memberisjf = False

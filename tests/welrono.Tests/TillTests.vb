@@ -206,6 +206,7 @@ Public Class TillTests
             Enter(till, "1001")
             Enter(till, "1002")
             Invoke(till, "AlterMem", "13800001111")
+            Assert.Equal("0.9", till.Lb_memdiscount.Text)
             Invoke(till, "AlterQty", 5)
             Invoke(till, "AlterCx", New Guid("dddd0000-0000-4000-8000-000000000001"), "张三")
             ' Member price × member discount; 2 points per full 10 of the line amount.
@@ -219,6 +220,7 @@ Public Class TillTests
             Enter(till, "1002")
             Invoke(till, "AlterMem", "8")
             Invoke(till, "AlterMem", "")
+            Assert.Equal("1", till.Lb_memdiscount.Text)
             Assert.Equal({8.0, 1.0, 8.0, 0.0}, Nums("select d_price,d_discount,d_je,d_jf from sale_docu_temp"))
         Finally
             CloseAll()
