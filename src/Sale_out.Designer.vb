@@ -230,6 +230,8 @@ Partial Class Sale_out
         '
         Me.Lb_ysye.AutoSize = True
         Me.Lb_ysye.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        ' Under Mono only the compatible (GDI+) rendering draws text inside a 3D border.
+        Me.Lb_ysye.UseCompatibleTextRendering = True
         Me.Lb_ysye.Font = New System.Drawing.Font("SimSun", 12.0!, System.Drawing.FontStyle.Bold)
         Me.Lb_ysye.ForeColor = System.Drawing.SystemColors.ButtonHighlight
         Me.Lb_ysye.Location = New System.Drawing.Point(383, 33)
@@ -255,6 +257,7 @@ Partial Class Sale_out
         '
         Me.Lb_discountje.AutoSize = True
         Me.Lb_discountje.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.Lb_discountje.UseCompatibleTextRendering = True
         Me.Lb_discountje.Font = New System.Drawing.Font("SimSun", 12.0!, System.Drawing.FontStyle.Bold)
         Me.Lb_discountje.ForeColor = System.Drawing.SystemColors.ButtonHighlight
         Me.Lb_discountje.Location = New System.Drawing.Point(383, 5)
@@ -280,6 +283,7 @@ Partial Class Sale_out
         '
         Me.Lb_sum.AutoSize = True
         Me.Lb_sum.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.Lb_sum.UseCompatibleTextRendering = True
         Me.Lb_sum.Font = New System.Drawing.Font("SimSun", 20.0!, System.Drawing.FontStyle.Bold)
         Me.Lb_sum.ForeColor = System.Drawing.SystemColors.ButtonHighlight
         Me.Lb_sum.Location = New System.Drawing.Point(140, 18)
