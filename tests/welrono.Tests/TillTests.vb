@@ -8,6 +8,7 @@ Imports welrono
 ''' </summary>
 <Collection("ui")>
 Public Class TillTests
+    Implements IDisposable
     Private Const Store As String = "c0a80001-0000-4000-8000-000000000003"
     Private Const Seed As String =
         "insert into main_pro_class(d_id,d_no,d_name) values('aaaa0000-0000-4000-8000-000000000001','01','食品');" &
@@ -25,6 +26,10 @@ Public Class TillTests
     Public Sub New()
         ResetDb()
         MyDB.ExecData(Seed)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        File.Delete(_printer)
     End Sub
 
     ''' <summary>Logs in, sets the sale store, two decimals and a receipt template, and opens a till.</summary>
