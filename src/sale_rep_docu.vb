@@ -12,7 +12,10 @@ Public Class sale_rep_docu
         ' it.
         P_formattable = "V_Rep_Sale_docu"
         BindHeader()
+        ' The grid stays bound to this one BindingSource, and each search only swaps its
+        ' DataSource.
         _bs = New BindingSource
+        Dgv_main.DataSource = _bs
         IniCtl()
     End Sub
     ''' <summary>
@@ -246,10 +249,6 @@ Public Class sale_rep_docu
             _dv.AllowEdit = False
             _dv.AllowNew = False
             _bs.DataSource = _dv
-            ' The grid stays bound to this one BindingSource, and each search only swaps its
-            ' DataSource. It is bound once the source has fields: Mono's grid matches its columns
-            ' to the fields only when the grid's DataSource is set.
-            Dgv_main.DataSource = _bs
         Catch ex As Exception
             MessageBox.Show("加载数据出错：" & ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

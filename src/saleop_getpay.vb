@@ -17,6 +17,7 @@ Public Class saleop_getpay
         P_wname = "Sale_out"
         BindHeader()
         _bs = New BindingSource
+        Dgv_main.DataSource = _bs
         Dgv_main.ReadOnly = True
         Dgv_docu.ReadOnly = True
     End Sub
@@ -45,8 +46,6 @@ Public Class saleop_getpay
             & "drop table temp;"
             Dim dv As DataView = MyDB.GetDataset(sqlstr).Tables(0).DefaultView
             _bs.DataSource = dv
-            ' Bound once the source has fields (Mono's grid matches its columns only then).
-            Dgv_main.DataSource = _bs
         Catch ex As Exception
             MessageBox.Show("加载单据列表出错：" + ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -13,6 +13,9 @@ Public Class store_kc_main
         P_formattable = "V_store_main"
         BindHeader()
         _bs = New BindingSource
+        ' The grid stays bound to this one BindingSource. BindData only swaps the source's
+        ' DataSource.
+        Dgv_main.DataSource = _bs
         IniCtl()
         ' The setter looks the period up in _dvjxcdate, so this must run after IniCtl.
         P_jxcdate = P_sysconfig.P_jxcdate
@@ -170,10 +173,6 @@ Public Class store_kc_main
             _dv.AllowEdit = False
             _dv.AllowNew = False
             _bs.DataSource = _dv
-            ' The grid stays bound to this one BindingSource; BindData only swaps the source's
-            ' DataSource. It is bound once the source has fields: Mono's grid matches its columns to
-            ' the fields only when the grid's DataSource is set.
-            Dgv_main.DataSource = _bs
         Catch ex As Exception
             MessageBox.Show("加载数据出错：" & ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -58,6 +58,22 @@ Public Class W_DataGridView
         Return MyBase.ProcessCmdKey(msg, keyData)
     End Function
 
+    ' Mono's grid links its columns to the data fields only when DataSource is set, so a
+    ' BindingSource bound while still empty and given its list later showed blank cells. The grid
+    ' is bound again whenever the BindingSource gets a new list.
+    Private WithEvents _bs As BindingSource
+
+    Protected Overrides Sub OnDataSourceChanged(ByVal e As EventArgs)
+        _bs = TryCast(Me.DataSource, BindingSource)
+        MyBase.OnDataSourceChanged(e)
+    End Sub
+
+    Private Sub Bs_DataSourceChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _bs.DataSourceChanged
+        Dim bs As BindingSource = _bs
+        Me.DataSource = Nothing
+        Me.DataSource = bs
+    End Sub
+
     Protected Overrides Sub OnRowPostPaint(ByVal e As DataGridViewRowPostPaintEventArgs)
         MyBase.OnRowPostPaint(e)
         If Not _showId OrElse Not Me.RowHeadersVisible Then Return
