@@ -182,7 +182,9 @@ Public Class Main_jf_rule
     End Sub
 
     Protected Overrides Sub T_Cancel()
-        ' Reloading discards any unsaved added or edited rows.
+        ' Reloading discards any unsaved added or edited rows. Mono's grid reloads at the old
+        ' position, which is past the end once the added row is gone.
+        BindingSource1.Position = 0
         BindData()
         Action = 2
     End Sub

@@ -136,6 +136,8 @@ Public Class Main_vip_class
     End Sub
 
     Protected Overrides Sub T_Cancel()
+        ' Mono's grid reloads at the old position, which is past the end once the added row is gone.
+        Me.BindingSource1.Position = 0
         Me.BindData()
         Action = dp.browse
     End Sub

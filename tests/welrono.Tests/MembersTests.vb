@@ -40,6 +40,8 @@ Public Class MembersTests
             Invoke(f, "T_Add")
             Invoke(f, "T_Save")
             Assert.Equal("请输入姓名！", f.ErrPro.GetError(f.Txt_name))
+            Invoke(f, "T_Cancel")
+            Assert.Equal(2, f.Dgv_main.Rows.Count)
             Assert.Equal(2L, Scalar("select count(*) from main_vip_class"))
         Finally
             CloseAll()
