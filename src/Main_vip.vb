@@ -589,7 +589,8 @@ Public Class Main_vip
         Try
             Dim sort As String = ""
 
-            If Not Dgv_main.CurrentRow Is Nothing And _mybind.Position >= 0 Then
+            ' Mono raises SelectionChanged on the unbound grid's new row, before BindData sets _mybind.
+            If Not Dgv_main.CurrentRow Is Nothing AndAlso Not _mybind Is Nothing AndAlso _mybind.Position >= 0 Then
                 If Not _dv2 Is Nothing Then
                     sort = _dv2.Sort
                 End If

@@ -113,7 +113,9 @@ Public Class MembersTests
         Dim m = LogIn("admin", "admin")
         Try
             Dim gold = AddClass(m, "Gold", True)
+            Answer()
             Dim v = Open(New welrono.Main_vip, m)
+            Assert.Empty(Messages)
             ' A card with an empty name is refused.
             Invoke(v, "T_Add")
             Dim d = Docu(Of welrono.Main_vip_docu)()
