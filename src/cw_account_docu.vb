@@ -18,6 +18,7 @@ Public Class cw_account_docu
         BindHeader()
 
         _bs = New BindingSource
+        Dgv_main.DataSource = _bs
         '从数据库中 获取账户及进销存期间，然后在查找列表中填充
         IniCtl()
     End Sub
@@ -160,9 +161,6 @@ Public Class cw_account_docu
             _dv.AllowEdit = False
             _dv.AllowNew = False
             _bs.DataSource = _dv
-            ' Bound once the source has fields: Mono's grid matches its columns to the fields only
-            ' when the grid's DataSource is set.
-            Dgv_main.DataSource = _bs
         Catch ex As Exception
             MessageBox.Show("加载数据出错：" & ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -18,6 +18,7 @@ Public Class cw_account_main
         P_formattable = "V_cw_account_main"
         BindHeader()
         _bs = New BindingSource()
+        Dgv_main.DataSource = _bs
         IniCtl()
         P_jxcdate = P_sysconfig.P_jxcdate
     End Sub
@@ -97,9 +98,6 @@ order by d_lastsave desc"
             _dv.AllowEdit = False
             _dv.AllowNew = False
             _bs.DataSource = _dv
-            ' Bound once the source has fields: Mono's grid matches its columns to the fields only
-            ' when the grid's DataSource is set.
-            Dgv_main.DataSource = _bs
         Catch ex As Exception
             MessageBox.Show("加载数据出错：" & ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -19,6 +19,7 @@ Public Class cw_yf_docu
 
         _bs = New BindingSource
 
+        Dgv_main.DataSource = _bs
         IniCtl()
     End Sub
     Property P_company() As String
@@ -150,9 +151,6 @@ Public Class cw_yf_docu
             _dv.AllowEdit = False
             _dv.AllowNew = False
             _bs.DataSource = _dv
-            ' Bound once the source has fields: Mono's grid matches its columns to the fields only
-            ' when the grid's DataSource is set.
-            Dgv_main.DataSource = _bs
         Catch ex As Exception
             MessageBox.Show("加载数据出错：" & ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

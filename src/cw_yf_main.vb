@@ -15,6 +15,7 @@ Public Class cw_yf_main
         P_formattable = "V_cw_yf_main"
         BindHeader()
         _bs = New BindingSource
+        Dgv_main.DataSource = _bs
         Call IniCtl()
         ' Must follow IniCtl, because the setter reads _dvjxcdate, which IniCtl fills.
         P_jxcdate = P_sysconfig.P_jxcdate
@@ -131,9 +132,6 @@ order by d_lastsave desc"
             _dv.AllowEdit = False
             _dv.AllowNew = False
             _bs.DataSource = _dv
-            ' Bound once the source has fields: Mono's grid matches its columns to the fields only
-            ' when the grid's DataSource is set.
-            Dgv_main.DataSource = _bs
         Catch ex As Exception
             MessageBox.Show("加载数据出错：" & ex.Message, "提示", _
                 MessageBoxButtons.OK, MessageBoxIcon.Error)
