@@ -121,7 +121,7 @@ Public Class Main_Company
 #End Region
     Private _dv As DataView
     Dim _mybind As BindingManagerBase
-    Sub BindHeader()
+    Protected Overrides Sub BindHeader()
         Dim dgvstr As String
         dgvstr = GetHeaderStr(P_formattable)
         If dgvstr <> "" Then

@@ -36,7 +36,8 @@ Public Class Main_Company_docu
 
         ' This must come after GetCbbData, because the combo box has no items before its data
         ' source is set.
-        Cbb_type.SelectedValue = 0
+        ' The view's d_no is Int64, and Mono matches SelectedValue by type as well as value.
+        Cbb_type.SelectedValue = 0L
 
         ada = New SQLite.SQLiteDataAdapter
         ada.SelectCommand = New SQLite.SQLiteCommand("select d_id,d_no,d_name,d_area,d_address,d_jbr,d_type,d_class,d_tel,d_fax,d_linkman,d_email,d_foot,d_rem,d_enable,d_input,d_inputtime,d_edit,d_edittime from main_company", CPubSys.MyDB.P_conn(False))
@@ -90,7 +91,7 @@ Public Class Main_Company_docu
             End If
         End Get
         Set(value As String)
-            Cbb_type.SelectedValue = value
+            Cbb_type.SelectedValue = CLng(value)
         End Set
     End Property
     Public Property P_class() As String

@@ -111,7 +111,7 @@ Public Class Main_Product
     ''' If no header string comes back, the columns are not built and, because DgvHeader is the step
     ''' that calls BindData, no rows are loaded either.
     ''' </summary>
-    Public Shadows Sub BindHeader()
+    Protected Overrides Sub BindHeader()
         Dim str As String = Me.GetHeaderStr(Me.P_formattable)
         If str <> "" Then
             Me.DgvHeader(str, Me.Dgv_main)

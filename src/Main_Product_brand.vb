@@ -189,6 +189,9 @@ Public Class Main_Product_brand
                 Txt_name.Focus()
                 Exit Sub
             End If
+            ' Mono's EndEdit does not write the bound controls back, so they are written here; as
+            ' with .NET's EndEdit, a value that does not parse leaves the field as it was.
+            For Each b As Binding In BindingSource1.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
         End If
 
         '结束displayManager的编辑，设定是否要取消

@@ -167,6 +167,9 @@ Public Class Main_fin_xj
                 Txt_name.Focus()
                 Exit Sub
             End If
+            ' Mono's EndEdit does not write the bound controls back, so they are written here; as
+            ' with .NET's EndEdit, a value that does not parse leaves the field as it was.
+            For Each b As Binding In BindingSource1.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
         End If
         ' The bindings write back only on validation, so pending text and check box edits must be
         ' pushed into the row before Update sees them.

@@ -160,6 +160,9 @@ Public Class Main_jbr
                 Txt_name.Focus()
                 Exit Sub
             End If
+            ' Mono's EndEdit does not write the bound controls back, so they are written here; as
+            ' with .NET's EndEdit, a value that does not parse leaves the field as it was.
+            For Each b As Binding In BindingSource1.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
         End If
         ' Both EndEdit calls must run before ada.Update, or the text typed in the bound controls
         ' (written back only on validation) and a row added by AddNew stay out of the table and

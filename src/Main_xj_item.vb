@@ -158,6 +158,9 @@ Public Class Main_xj_item
                 Txt_name.Focus()
                 Exit Sub
             End If
+            ' Mono's EndEdit does not write the bound controls back, so they are written here; as
+            ' with .NET's EndEdit, a value that does not parse leaves the field as it was.
+            For Each b As Binding In BindingSource1.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
         End If
         Me.BindingSource1.EndEdit()
         Me.BindingContext(ds, tname).EndCurrentEdit()

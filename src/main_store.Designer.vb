@@ -71,6 +71,7 @@ Partial Class Main_Store
         Me.Dgv_main.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.Dgv_main.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Dgv_main.Location = New System.Drawing.Point(3, 17)
+        Me.Dgv_main.AllowUserToAddRows = False
         Me.Dgv_main.Name = "Dgv_main"
         Me.Dgv_main.Operate = ""
         Me.Dgv_main.RowTemplate.Height = 23
