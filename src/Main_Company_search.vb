@@ -132,7 +132,8 @@ Public Class Main_Company_search
             Return Cbb_type.SelectedValue
         End Get
         Set(ByVal value As String)
-            Cbb_type.SelectedValue = value
+            ' d_no is Int64, and Mono matches SelectedValue by type as well as value.
+            Cbb_type.SelectedValue = CLng(value)
         End Set
     End Property
 

@@ -236,6 +236,42 @@ Public Class BaseTests
     End Sub
 
     <Fact>
+    Public Sub SupplierSearchKeepsAllTypesAndFiltersByName()
+        Try
+            MyDB.ExecData("insert into main_company(d_name,d_type,d_enable) values('Acme',0,1),('AcmeShop',1,1),('Zeta',0,1)")
+            Dim l = Open(New welrono.Main_Company)
+            Invoke(l, "T_Search")
+            Dim s = Application.OpenForms.OfType(Of welrono.Main_Company_search)().Last()
+            ' The list opens the search with its own type 2, which the box shows as 全部.
+            Assert.Equal("全部", s.Cbb_type.Text)
+            s.P_name = "Acme"
+            Invoke(s, "T_Ok")
+            Assert.Equal(2, l.Dgv_main.Rows.Count)
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ProductSearchFiltersByNameAndBrand()
+        Try
+            MyDB.ExecData("insert into main_pro_brand(d_id,d_name,d_enable) values('11111111-1111-4111-8111-111111111111','Lipton',1)")
+            MyDB.ExecData("insert into main_pro(d_no,d_name,d_brand,d_enable) values('P1','Tea','11111111-1111-4111-8111-111111111111',1),('P2','Green Tea',null,1),('P3','Cola',null,1)")
+            Dim l = Open(New welrono.Main_Product)
+            Invoke(l, "T_Search")
+            Dim s = Application.OpenForms.OfType(Of welrono.Main_Product_search)().Last()
+            s.P_name = "Tea"
+            Invoke(s, "T_Ok")
+            Assert.Equal(2, l.Dgv_main.Rows.Count)
+            s.P_brand = "11111111-1111-4111-8111-111111111111"
+            Invoke(s, "T_Ok")
+            Assert.Equal(1, l.Dgv_main.Rows.Count)
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub J29Warehouses()
         Try
             ListJob(New welrono.Main_Store, "main_store", "请输入名称！")
