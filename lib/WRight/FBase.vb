@@ -83,13 +83,9 @@ Public Class FBase
         Return v.ToString().Trim().ToLower()
     End Function
 
-    ''' <summary>Puts an id into a row, as Guid or as text depending on the column type.</summary>
+    ''' <summary>Puts an id into a uniqueidentifier column (read as Guid).</summary>
     Public Shared Sub SetId(r As DataRow, col As String, id As String)
-        If r.Table.Columns(col).DataType Is GetType(Guid) Then
-            r(col) = New Guid(id)
-        Else
-            r(col) = id.ToLower()
-        End If
+        r(col) = New Guid(id)
     End Sub
 
     ''' <summary>Adds a bound column: kind 0 text, 1 check box.</summary>
@@ -158,6 +154,12 @@ Public Class FBase
         End Set
     End Property
 
+    ''' <summary>Called at the end of a subclass constructor, after its columns exist.</summary>
+    Protected Sub Start()
+        Run(AddressOf LoadData)
+        Action = 2
+    End Sub
+
     ''' <summary>Lets a subclass lock or unlock its editors for the current mode.</summary>
     Protected Overridable Sub ActionChanged()
     End Sub
@@ -167,7 +169,6 @@ Public Class FBase
     Protected Overridable Sub T_Add()
     End Sub
     Protected Overridable Sub T_Edit()
-        Action = 1
     End Sub
     Protected Overridable Sub T_Del()
     End Sub

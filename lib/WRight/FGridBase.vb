@@ -2,7 +2,7 @@ Imports System.Data.SQLite
 
 ''' <summary>
 ''' One table edited in a grid: 添加 appends a row, 修改 unlocks the grid, 删除 deletes the current
-''' row and saves at once, 保存 checks the changed rows and writes them through the command builder.
+''' row and saves at once, 保存 writes the changed rows through the command builder.
 ''' </summary>
 Public Class FGridBase
     Inherits FBase
@@ -16,27 +16,11 @@ Public Class FGridBase
         Dgv = NewGrid(False)
         Me.Controls.Add(Dgv)
         Dgv.BringToFront()
-        If pv IsNot Nothing Then ada = NewAdapter(sql)
-    End Sub
-
-    ''' <summary>Called at the end of a subclass constructor, after its columns exist.</summary>
-    Protected Sub Start()
-        Try
-            LoadData()
-        Catch ex As Exception
-            MessageBox.Show(ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-        End Try
-        Action = 2
-    End Sub
-
-    ''' <summary>Reloads the lookup lists of combo columns.</summary>
-    Protected Overridable Sub LoadLookups()
+        ada = NewAdapter(sql)
     End Sub
 
     Protected Overrides Sub LoadData()
         Conn()
-        Dgv.DataSource = Nothing
-        LoadLookups()
         dt = New DataTable()
         ada.Fill(dt)
         Dgv.DataSource = dt
@@ -50,23 +34,6 @@ Public Class FGridBase
     Protected Overridable Sub InitRow(r As DataRow)
     End Sub
 
-    ''' <summary>Returns a message when an added or changed row is not valid, else "".</summary>
-    Protected Overridable Function CheckRow(r As DataRow) As String
-        Return ""
-    End Function
-
-    Protected Overridable Function CanDelete(r As DataRow) As Boolean
-        Return True
-    End Function
-
-    ''' <summary>Runs just before Update (e.g. to fill computed columns).</summary>
-    Protected Overridable Sub BeforeUpdate()
-    End Sub
-
-    ''' <summary>Runs after a successful Update (e.g. to drop link rows of deleted records).</summary>
-    Protected Overridable Sub AfterUpdate()
-    End Sub
-
     Protected Function CurrentDataRow() As DataRow
         If Dgv.CurrentRow Is Nothing Then Return Nothing
         Dim drv As DataRowView = TryCast(Dgv.CurrentRow.DataBoundItem, DataRowView)
@@ -74,7 +41,8 @@ Public Class FGridBase
         Return drv.Row
     End Function
 
-    Protected Sub SelectRow(r As DataRow, Optional edit As Boolean = False)
+    ''' <summary>Puts the cursor into the first editable cell of a row and starts editing.</summary>
+    Private Sub EditRow(r As DataRow)
         For Each gr As DataGridViewRow In Dgv.Rows
             Dim drv As DataRowView = TryCast(gr.DataBoundItem, DataRowView)
             If drv IsNot Nothing AndAlso drv.Row Is r Then
@@ -84,40 +52,11 @@ Public Class FGridBase
                         Exit For
                     End If
                 Next
-                If edit Then Dgv.BeginEdit(True)
+                Dgv.BeginEdit(True)
                 Exit For
             End If
         Next
     End Sub
-
-    ''' <summary>True when another row has the same values (text compared without case).</summary>
-    Protected Function IsDup(r As DataRow, ParamArray cols() As String) As Boolean
-        For Each o As DataRow In dt.Rows
-            If o Is r OrElse o.RowState = DataRowState.Deleted Then Continue For
-            Dim same As Boolean = True
-            For Each c As String In cols
-                If IdStr(o(c)) <> IdStr(r(c)) Then
-                    same = False
-                    Exit For
-                End If
-            Next
-            If same Then Return True
-        Next
-        Return False
-    End Function
-
-    Protected Function IsBlank(v As Object) As Boolean
-        Return v Is Nothing OrElse IsDBNull(v) OrElse v.ToString().Trim() = ""
-    End Function
-
-    ''' <summary>Largest d_sort plus one.</summary>
-    Protected Function NextSort() As Integer
-        Dim m As Integer = 0
-        For Each o As DataRow In dt.Rows
-            If o.RowState <> DataRowState.Deleted AndAlso Not IsDBNull(o("d_sort")) Then m = Math.Max(m, CInt(o("d_sort")))
-        Next
-        Return m + 1
-    End Function
 
     Protected Overrides Sub T_Add()
         Dgv.EndEdit()
@@ -126,7 +65,7 @@ Public Class FGridBase
         InitRow(r)
         dt.Rows.Add(r)
         Action = 0
-        SelectRow(r, True)
+        EditRow(r)
     End Sub
 
     Protected Overrides Sub T_Edit()
@@ -138,15 +77,13 @@ Public Class FGridBase
     Protected Overrides Sub T_Del()
         Dim r As DataRow = CurrentDataRow()
         If r Is Nothing Then Exit Sub
-        If Not CanDelete(r) Then Exit Sub
         If MessageBox.Show("确定要删除该行数据吗？", "提示", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Exit Sub
         r.Delete()
         Try
             Conn()
             ada.Update(dt)
-            AfterUpdate()
         Catch ex As Exception
-            MessageBox.Show("删除失败：" & ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            MessageBox.Show("删除失败：" & Db.Sqlite3.CPubSys.ErrClass.GetErrDescript(ex.Message), "提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
         LoadData()
         Action = 2
@@ -155,25 +92,13 @@ Public Class FGridBase
     Protected Overrides Sub T_Save()
         Dgv.EndEdit()
         Me.BindingContext(dt).EndCurrentEdit()
-        For Each r As DataRow In dt.Rows
-            If r.RowState = DataRowState.Added OrElse r.RowState = DataRowState.Modified Then
-                Dim msg As String = CheckRow(r)
-                If msg <> "" Then
-                    SelectRow(r)
-                    MessageBox.Show(msg, "提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Exit Sub
-                End If
-            End If
-        Next
         Try
             Conn()
-            BeforeUpdate()
-            ' Rows written successfully are accepted; on an error the rest stay pending and the
-            ' mode stays add/edit, so the user can correct them and save again.
+            ' Rows written successfully are accepted; on an error (e.g. a user name that exists)
+            ' the rest stay pending and the mode stays add/edit, so they can be corrected.
             ada.Update(dt)
-            AfterUpdate()
         Catch ex As Exception
-            MessageBox.Show("保存失败：" & ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            MessageBox.Show("保存失败：" & Db.Sqlite3.CPubSys.ErrClass.GetErrDescript(ex.Message), "提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End Try
         LoadData()
@@ -182,8 +107,8 @@ Public Class FGridBase
 
     Private Sub Dgv_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles Dgv.DataError
         e.ThrowException = False
-        ' A lookup value missing from its list only shows blank; a bad typed value is reported.
-        If (e.Context And DataGridViewDataErrorContexts.Commit) <> 0 OrElse (e.Context And DataGridViewDataErrorContexts.Parsing) <> 0 Then
+        ' A typed value that does not fit its column (e.g. text in 排序) is reported.
+        If (e.Context And (DataGridViewDataErrorContexts.Commit Or DataGridViewDataErrorContexts.Parsing)) <> 0 Then
             MessageBox.Show("数据格式错误！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub

@@ -16,16 +16,4 @@ Public Class FGroup
         r("d_enable") = True
     End Sub
 
-    Protected Overrides Function CheckRow(r As DataRow) As String
-        If IsBlank(r("d_name")) Then Return "请输入名称！"
-        If Not IsBlank(r("d_no")) AndAlso IsDup(r, "d_no") Then Return "编号重复：" & r("d_no").ToString()
-        Return ""
-    End Function
-
-    Protected Overrides Sub AfterUpdate()
-        ' Members and rights of deleted groups; Login would otherwise still load them.
-        Exec("delete from r_grpusr where lower(d_grpid) not in (select lower(d_id) from r_grp)")
-        Exec("delete from r_grpright where lower(d_grpid) not in (select lower(d_id) from r_grp)")
-    End Sub
-
 End Class

@@ -10,7 +10,6 @@ Public Class FLinkBase
     Private ColSel As DataGridViewColumn
     Private _ownerSql, _itemSql, _linkTable, _ownerCol, _itemCol As String
     Private items As DataTable
-    Private _loading As Boolean
 
     Public Sub New(pv As PubVariable, ownerSql As String, ownerCaption As String, itemSql As String, itemCaption As String,
                    linkTable As String, ownerCol As String, itemCol As String)
@@ -34,16 +33,6 @@ Public Class FLinkBase
         right.BringToFront()
     End Sub
 
-    ''' <summary>Called at the end of a subclass constructor, after its columns exist.</summary>
-    Protected Sub Start()
-        Try
-            LoadData()
-        Catch ex As Exception
-            MessageBox.Show(ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-        End Try
-        Action = 2
-    End Sub
-
     Protected Overrides Sub ActionChanged()
         ' The owner is fixed while its items are being ticked.
         DgvOwner.Enabled = (Action = 2)
@@ -60,28 +49,15 @@ Public Class FLinkBase
     End Function
 
     Protected Overrides Sub LoadData()
-        Dim keep As String = OwnerId()
-        _loading = True
-        Try
-            DgvOwner.DataSource = GetTable(_ownerSql)
-            For Each gr As DataGridViewRow In DgvOwner.Rows
-                If IdStr(CType(gr.DataBoundItem, DataRowView)("d_id")) = keep Then
-                    DgvOwner.CurrentCell = gr.Cells(0)
-                    Exit For
-                End If
-            Next
-            items = GetTable(_itemSql)
-            items.Columns.Add("sel", GetType(Boolean))
-            DgvItem.DataSource = items
-        Finally
-            _loading = False
-        End Try
+        DgvOwner.DataSource = GetTable(_ownerSql)
+        items = GetTable(_itemSql)
+        items.Columns.Add("sel", GetType(Boolean))
+        DgvItem.DataSource = items
         LoadChecks()
     End Sub
 
     ''' <summary>Ticks the items linked to the current owner.</summary>
     Private Sub LoadChecks()
-        If items Is Nothing Then Exit Sub
         Dim linked As New HashSet(Of String)
         Dim owner As String = OwnerId()
         If owner <> "" Then
@@ -96,7 +72,7 @@ Public Class FLinkBase
     End Sub
 
     Private Sub DgvOwner_SelectionChanged(sender As Object, e As EventArgs) Handles DgvOwner.SelectionChanged
-        If _loading OrElse Action <> 2 Then Exit Sub
+        If Action <> 2 Then Exit Sub
         Try
             LoadChecks()
         Catch ex As Exception
@@ -127,16 +103,11 @@ Public Class FLinkBase
             ada.Fill(link)
             Dim have As New Dictionary(Of String, DataRow)
             For Each r As DataRow In link.Rows
-                Dim k As String = IdStr(r(_itemCol))
-                If have.ContainsKey(k) Then
-                    r.Delete() ' duplicate link
-                Else
-                    have.Add(k, r)
-                End If
+                have(IdStr(r(_itemCol))) = r
             Next
             For Each it As DataRow In items.Rows
                 Dim k As String = IdStr(it("d_id"))
-                Dim want As Boolean = (Not IsDBNull(it("sel"))) AndAlso CBool(it("sel"))
+                Dim want As Boolean = CBool(it("sel"))
                 If want AndAlso Not have.ContainsKey(k) Then
                     Dim n As DataRow = link.NewRow()
                     SetId(n, "d_id", NewId())

@@ -15,12 +15,6 @@ Public Class FModule
 
     Protected Overrides Sub InitRow(r As DataRow)
         r("d_enable") = True
-        r("d_sort") = NextSort()
     End Sub
-
-    Protected Overrides Function CheckRow(r As DataRow) As String
-        If IsBlank(r("d_name")) Then Return "请输入名称！"
-        Return ""
-    End Function
 
 End Class

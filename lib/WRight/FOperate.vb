@@ -12,20 +12,4 @@ Public Class FOperate
         Start()
     End Sub
 
-    Protected Overrides Sub InitRow(r As DataRow)
-        r("d_sort") = NextSort()
-    End Sub
-
-    Protected Overrides Function CheckRow(r As DataRow) As String
-        If IsBlank(r("d_no")) Then Return "请输入代码！"
-        If IsBlank(r("d_name")) Then Return "请输入名称！"
-        If IsDup(r, "d_no") Then Return "代码重复：" & r("d_no").ToString()
-        Return ""
-    End Function
-
-    Protected Overrides Sub AfterUpdate()
-        ' Window-operation links of deleted operations.
-        Exec("delete from r_winop where lower(d_opid) not in (select lower(d_id) from r_op)")
-    End Sub
-
 End Class

@@ -11,7 +11,6 @@ Public Class FRightBase
     Private _ownerSql, _rightTable, _ownerCol As String
     ' Operation nodes by key "mdlid|win|op" (lowercase).
     Private leaves As New Dictionary(Of String, TreeNode)
-    Private _loading As Boolean
     Private _busy As Boolean
 
     Public Sub New(pv As PubVariable, ownerSql As String, ownerCaption As String, rightTable As String, ownerCol As String)
@@ -34,15 +33,6 @@ Public Class FRightBase
         right.BringToFront()
     End Sub
 
-    Protected Sub Start()
-        Try
-            LoadData()
-        Catch ex As Exception
-            MessageBox.Show(ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-        End Try
-        Action = 2
-    End Sub
-
     Protected Overrides Sub ActionChanged()
         DgvOwner.Enabled = (Action = 2)
     End Sub
@@ -59,20 +49,8 @@ Public Class FRightBase
     End Function
 
     Protected Overrides Sub LoadData()
-        Dim keep As String = OwnerId()
-        _loading = True
-        Try
-            DgvOwner.DataSource = GetTable(_ownerSql)
-            For Each gr As DataGridViewRow In DgvOwner.Rows
-                If IdStr(CType(gr.DataBoundItem, DataRowView)("d_id")) = keep Then
-                    DgvOwner.CurrentCell = gr.Cells(0)
-                    Exit For
-                End If
-            Next
-            BuildTree()
-        Finally
-            _loading = False
-        End Try
+        DgvOwner.DataSource = GetTable(_ownerSql)
+        BuildTree()
         LoadChecks()
     End Sub
 
@@ -170,7 +148,7 @@ Public Class FRightBase
     End Sub
 
     Private Sub DgvOwner_SelectionChanged(sender As Object, e As EventArgs) Handles DgvOwner.SelectionChanged
-        If _loading OrElse Action <> 2 Then Exit Sub
+        If Action <> 2 Then Exit Sub
         Try
             LoadChecks()
         Catch ex As Exception
@@ -201,11 +179,10 @@ Public Class FRightBase
             For Each r As DataRow In rt.Rows
                 Dim k As String = MakeKey(r("d_mdlid"), r("d_win"), r("d_op"))
                 If Not leaves.ContainsKey(k) Then Continue For
-                ' Unticked or duplicate rows go.
-                If Not leaves(k).Checked OrElse have.Contains(k) Then
-                    r.Delete()
-                Else
+                If leaves(k).Checked Then
                     have.Add(k)
+                Else
+                    r.Delete()
                 End If
             Next
             For Each kv In leaves

@@ -2,7 +2,6 @@
 Public Class FUser
     Inherits FGridBase
 
-    Private Const SuperUser As String = "59873f12-57ab-4947-ba93-bb45c81b9bb4"
     Private TxtPsw As TextBox
 
     Public Sub New(pv As PubVariable)
@@ -41,32 +40,13 @@ Public Class FUser
         r("d_enable") = True
     End Sub
 
-    Protected Overrides Function CheckRow(r As DataRow) As String
-        If IsBlank(r("d_no")) Then Return "请输入用户名！"
-        If IsBlank(r("d_name")) Then Return "请输入姓名！"
-        If IsDup(r, "d_no") Then Return "用户名已存在：" & r("d_no").ToString()
-        Return ""
-    End Function
-
-    Protected Overrides Function CanDelete(r As DataRow) As Boolean
-        If IdStr(r("d_id")) = SuperUser Then
-            MessageBox.Show("系统管理员不能删除！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Return False
-        End If
-        Return True
-    End Function
-
-    Protected Overrides Sub BeforeUpdate()
+    Protected Overrides Sub T_Save()
+        ' A new user gets the password typed below, hashed as Login compares it.
         Dim psw As String = New FuncEx.Main().md5(TxtPsw.Text)
         For Each r As DataRow In dt.Rows
             If r.RowState = DataRowState.Added Then r("d_psw") = psw
         Next
-    End Sub
-
-    Protected Overrides Sub AfterUpdate()
-        ' Group memberships and rights of deleted users.
-        Exec("delete from r_grpusr where lower(d_usrid) not in (select lower(d_id) from r_usr)")
-        Exec("delete from r_usrright where lower(d_usrid) not in (select lower(d_id) from r_usr)")
+        MyBase.T_Save()
     End Sub
 
 End Class

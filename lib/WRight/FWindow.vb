@@ -40,7 +40,7 @@ Public Class FWindow
         Return IdStr(mdls.Rows(CbbMdl.SelectedIndex)("d_id"))
     End Function
 
-    Protected Overrides Sub LoadLookups()
+    Protected Overrides Sub LoadData()
         Dim keep As String = MdlId()
         mdls = GetTable("select d_id, d_name from r_mdl order by d_sort, d_no")
         CbbMdl.Items.Clear()
@@ -50,9 +50,6 @@ Public Class FWindow
             If IdStr(mdls.Rows(i)("d_id")) = keep Then sel = i
         Next
         CbbMdl.SelectedIndex = sel
-    End Sub
-
-    Protected Overrides Sub LoadData()
         MyBase.LoadData()
         ApplyFilter()
     End Sub
@@ -60,7 +57,7 @@ Public Class FWindow
     ''' <summary>Shows only the windows of the picked module.</summary>
     Private Sub ApplyFilter()
         If dt Is Nothing Then Exit Sub
-        dt.DefaultView.RowFilter = "Convert(d_mdlid, 'System.String') = '" & MdlId().Replace("'", "''") & "'"
+        dt.DefaultView.RowFilter = "Convert(d_mdlid, 'System.String') = '" & MdlId() & "'"
     End Sub
 
     Private Sub CbbMdl_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CbbMdl.SelectedIndexChanged
@@ -72,29 +69,8 @@ Public Class FWindow
         CbbMdl.Enabled = (Action = 2)
     End Sub
 
-    Protected Overrides Sub T_Add()
-        If MdlId() = "" Then
-            MessageBox.Show("请选择模块！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Exit Sub
-        End If
-        MyBase.T_Add()
-    End Sub
-
     Protected Overrides Sub InitRow(r As DataRow)
         SetId(r, "d_mdlid", MdlId())
-        r("d_sort") = NextSort()
-    End Sub
-
-    Protected Overrides Function CheckRow(r As DataRow) As String
-        If IsBlank(r("d_no")) Then Return "请输入窗体名！"
-        If IsBlank(r("d_name")) Then Return "请输入名称！"
-        If IsDup(r, "d_mdlid", "d_no") Then Return "窗体名重复：" & r("d_no").ToString()
-        Return ""
-    End Function
-
-    Protected Overrides Sub AfterUpdate()
-        ' Window-operation links of deleted windows.
-        Exec("delete from r_winop where lower(d_winid) not in (select lower(d_id) from r_win)")
     End Sub
 
 End Class

@@ -56,7 +56,7 @@ Public Class Fpsw
                 cmd.Parameters.AddWithValue("@id", _usrId.ToLower())
                 stored = cmd.ExecuteScalar()
             End Using
-            If stored Is Nothing OrElse IsDBNull(stored) OrElse CStr(stored) <> md.md5(TxtOld.Text) Then
+            If Convert.ToString(stored) <> md.md5(TxtOld.Text) Then
                 MessageBox.Show("原密码错误！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 TxtOld.Focus()
                 Exit Sub
