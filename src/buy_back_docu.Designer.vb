@@ -146,6 +146,7 @@ Partial Class buy_back_docu
         '
         'Dgv_main
         '
+        Me.Dgv_main.AllowUserToAddRows = False
         Me.Dgv_main.BackgroundColor = System.Drawing.Color.White
         DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle1.BackColor = System.Drawing.SystemColors.Control

@@ -66,4 +66,39 @@ Public Class W_DataGridView
                               r, Me.RowHeadersDefaultCellStyle.ForeColor,
                               TextFormatFlags.Right Or TextFormatFlags.VerticalCenter)
     End Sub
+
+    ' Mono's DataView raises ItemAdded again when a row made by AddNew is ended, and Mono's grid
+    ' then shows that row twice. A refresh of the list's manager rebuilds the rows; the current
+    ' cell is kept. The handler moves itself behind the grid's own after each change, so it sees
+    ' the grid's rows.
+    Private _cm As CurrencyManager
+
+    Protected Overrides Sub OnDataSourceChanged(ByVal e As EventArgs)
+        MyBase.OnDataSourceChanged(e)
+        WatchList()
+    End Sub
+
+    Protected Overrides Sub OnBindingContextChanged(ByVal e As EventArgs)
+        MyBase.OnBindingContextChanged(e)
+        WatchList()
+    End Sub
+
+    Private Sub WatchList()
+        If _cm IsNot Nothing Then RemoveHandler _cm.ListChanged, AddressOf List_Changed
+        _cm = Nothing
+        If Me.DataSource Is Nothing OrElse Me.BindingContext Is Nothing Then Return
+        _cm = TryCast(Me.BindingContext(Me.DataSource, Me.DataMember), CurrencyManager)
+        If _cm IsNot Nothing Then AddHandler _cm.ListChanged, AddressOf List_Changed
+    End Sub
+
+    Private Sub List_Changed(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs)
+        Dim cm As CurrencyManager = CType(sender, CurrencyManager)
+        RemoveHandler cm.ListChanged, AddressOf List_Changed
+        AddHandler cm.ListChanged, AddressOf List_Changed
+        If e.ListChangedType <> System.ComponentModel.ListChangedType.ItemAdded OrElse
+           Me.Rows.Count - If(Me.NewRowIndex >= 0, 1, 0) <= cm.Count Then Return
+        Dim cur As Point = Me.CurrentCellAddress
+        cm.Refresh()
+        If cur.X >= 0 AndAlso cur.Y >= 0 AndAlso cur.Y < Me.Rows.Count Then Me.CurrentCell = Me(cur.X, cur.Y)
+    End Sub
 End Class
