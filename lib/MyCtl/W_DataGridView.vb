@@ -67,6 +67,15 @@ Public Class W_DataGridView
                               TextFormatFlags.Right Or TextFormatFlags.VerticalCenter)
     End Sub
 
+    ' Mono's grid writes the edited value back and raises CellValueChanged at the end of every
+    ' edit. As in .NET, only an edit whose control reports a change raises it.
+    Protected Overrides Sub OnCellValueChanged(ByVal e As DataGridViewCellEventArgs)
+        Dim ec As IDataGridViewEditingControl = TryCast(Me.EditingControl, IDataGridViewEditingControl)
+        If ec IsNot Nothing AndAlso Me.IsCurrentCellInEditMode AndAlso Not ec.EditingControlValueChanged AndAlso
+           Me.CurrentCellAddress = New Point(e.ColumnIndex, e.RowIndex) Then Return
+        MyBase.OnCellValueChanged(e)
+    End Sub
+
     ' Mono's DataView raises ItemAdded again when a row made by AddNew is ended, and Mono's grid
     ' then shows that row twice. A refresh of the list's manager rebuilds the rows; the current
     ' cell is kept. The handler moves itself behind the grid's own after each change, so it sees
