@@ -58,6 +58,11 @@ Public Class W_ToolStrip
     ' ToolStrip has two constructors callable without arguments, so this one is explicit.
     Public Sub New()
         MyBase.New()
+        ' Mono raises ItemClicked for an item in the overflow only on the overflow drop-down;
+        ' .NET raises it on the tool strip too, where the forms handle it.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            AddHandler Me.OverflowButton.DropDown.ItemClicked, Sub(s, e) Me.OnItemClicked(e)
+        End If
     End Sub
     <DefaultValue("")> Public Property Operate As String = ""
 End Class
