@@ -16,6 +16,7 @@ Public Class Base_Rdlc
     Private _cb As SQLiteCommandBuilder
     Private _dt As DataTable
     Private _busy As Boolean
+    Private _papers As DataTable
 
     Public Sub New()
         InitializeComponent()
@@ -23,7 +24,7 @@ Public Class Base_Rdlc
     End Sub
 
     Private Sub IniGrid()
-        Dim papers As DataSet = MyDB.GetDataset("select d_id||'' as d_id,d_no from mast_rdlcpaper order by d_sort", "paper", Nothing)
+        _papers = MyDB.GetDataset("select d_id||'' as d_id,d_no from mast_rdlcpaper order by d_sort", "paper", Nothing).Tables(0)
         Dgv_main.AutoGenerateColumns = False
         Dgv_main.Columns.Clear()
         Dim txt As DataGridViewTextBoxColumn
@@ -34,7 +35,7 @@ Public Class Base_Rdlc
         Dim btn As New DataGridViewButtonColumn With {.Name = "c_path", .HeaderText = "", .Text = "...", .UseColumnTextForButtonValue = True, .Width = 30}
         Dgv_main.Columns.Add(btn)
         Dim cbb As New DataGridViewComboBoxColumn With {.Name = "d_page", .DataPropertyName = "d_page", .HeaderText = "纸张", .Width = 80}
-        cbb.DataSource = papers.Tables(0).DefaultView
+        cbb.DataSource = _papers.DefaultView
         cbb.DisplayMember = "d_no"
         cbb.ValueMember = "d_id"
         Dgv_main.Columns.Add(cbb)
@@ -186,6 +187,22 @@ Public Class Base_Rdlc
         cur("d_default") = IIf(ison, 1, 0)
         cur.EndEdit()
         _busy = False
+    End Sub
+
+    ' Mono's combo cell neither shows the DisplayMember of its value nor turns a picked name back
+    ' into the ValueMember, so the paper column maps id to name here and name to id at the end
+    ' of an edit.
+    Private Sub Dgv_main_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles Dgv_main.CellFormatting
+        If Dgv_main.Columns(e.ColumnIndex).Name <> "d_page" OrElse e.Value Is Nothing OrElse IsDBNull(e.Value) Then Return
+        Dim rows() As DataRow = _papers.Select("d_id='" & e.Value.ToString().Replace("'", "''") & "'")
+        If rows.Length > 0 Then e.Value = rows(0)("d_no") : e.FormattingApplied = True
+    End Sub
+
+    Private Sub Dgv_main_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Dgv_main.CellEndEdit
+        If e.RowIndex < 0 OrElse Dgv_main.Columns(e.ColumnIndex).Name <> "d_page" Then Return
+        Dim drv As DataRowView = CType(Dgv_main.Rows(e.RowIndex).DataBoundItem, DataRowView)
+        Dim rows() As DataRow = _papers.Select("d_no='" & (drv("d_page") & "").Replace("'", "''") & "'")
+        If rows.Length > 0 Then drv("d_page") = rows(0)("d_id")
     End Sub
 
     Private Sub Dgv_main_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles Dgv_main.DataError
