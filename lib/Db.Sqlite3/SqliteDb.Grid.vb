@@ -42,6 +42,8 @@ Partial Public Class SqliteDb
         With dgv
             ' Set before clearing too: Mono's grid regenerates bound columns while it is on.
             .AutoGenerateColumns = False
+            ' Mono's grid leaves the current cell on clearing and fails reading its gone row.
+            .CurrentCell = Nothing
             .Columns.Clear()
             For i As Integer = 0 To arr.Length - 1
                 Dim cola() As String = arr(i).Split("*"c)

@@ -68,11 +68,20 @@ Public Class W_DataGridView
     End Sub
 
     ' Mono's grid writes the edited value back and raises CellValueChanged at the end of every
-    ' edit. As in .NET, only an edit whose control reports a change raises it.
+    ' edit. As in .NET, an edit whose control reports no change and leaves the value as it was
+    ' raises nothing.
+    Private _editStartValue As Object
+
+    Protected Overrides Sub OnCellBeginEdit(ByVal e As DataGridViewCellCancelEventArgs)
+        MyBase.OnCellBeginEdit(e)
+        _editStartValue = Me(e.ColumnIndex, e.RowIndex).Value
+    End Sub
+
     Protected Overrides Sub OnCellValueChanged(ByVal e As DataGridViewCellEventArgs)
         Dim ec As IDataGridViewEditingControl = TryCast(Me.EditingControl, IDataGridViewEditingControl)
         If ec IsNot Nothing AndAlso Me.IsCurrentCellInEditMode AndAlso Not ec.EditingControlValueChanged AndAlso
-           Me.CurrentCellAddress = New Point(e.ColumnIndex, e.RowIndex) Then Return
+           Me.CurrentCellAddress = New Point(e.ColumnIndex, e.RowIndex) AndAlso
+           Object.Equals(Me(e.ColumnIndex, e.RowIndex).Value, _editStartValue) Then Return
         MyBase.OnCellValueChanged(e)
     End Sub
 
