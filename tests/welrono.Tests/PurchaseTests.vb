@@ -126,6 +126,30 @@ Public Class PurchaseTests
     End Sub
 
     <Fact>
+    Public Sub TypedSupplierIsAddedAndPicked()
+        Answer()
+        Dim m = LogIn("admin", "admin")
+        Try
+            Dim lst = Open(Of welrono.buy_in_main)(m, "SimpleButton1_Click")
+            Invoke(lst, "T_Add")
+            Dim d = Application.OpenForms.OfType(Of welrono.buy_in_docu)().Last()
+            Invoke(d, "Button1_Click", Nothing, EventArgs.Empty)
+            Assert.Equal({"请输入供应商名称！"}, Messages)
+
+            d.Lcb_provider.Text = "新供应商"
+            Answer()
+            Invoke(d, "Button1_Click", Nothing, EventArgs.Empty)
+            Assert.Empty(Messages)
+            Dim id = Scalar("select d_id from main_company where d_name='新供应商' and d_type=0").ToString()
+            Assert.Equal(id, d.Lcb_provider.Value.ToString())
+            Invoke(d, "Button1_Click", Nothing, EventArgs.Empty)
+            Assert.Equal({"供应商【新供应商】已经存在！"}, Messages)
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PostRefusesWhatCannotBeApproved()
         Answer()
         Dim m = LogIn("admin", "admin")
