@@ -66,6 +66,7 @@ Public Class W_DataGridView
     Protected Overrides Sub OnDataSourceChanged(ByVal e As EventArgs)
         _bs = TryCast(Me.DataSource, BindingSource)
         MyBase.OnDataSourceChanged(e)
+        WatchList()
     End Sub
 
     Private Sub Bs_DataSourceChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _bs.DataSourceChanged
@@ -106,11 +107,6 @@ Public Class W_DataGridView
     ' cell is kept. The handler moves itself behind the grid's own after each change, so it sees
     ' the grid's rows.
     Private _cm As CurrencyManager
-
-    Protected Overrides Sub OnDataSourceChanged(ByVal e As EventArgs)
-        MyBase.OnDataSourceChanged(e)
-        WatchList()
-    End Sub
 
     Protected Overrides Sub OnBindingContextChanged(ByVal e As EventArgs)
         MyBase.OnBindingContextChanged(e)
