@@ -248,10 +248,9 @@ Public Class Main_jf_rule
         ' Validation runs only in add or edit mode. A delete arrives here in browse mode and saves
         ' without these checks.
         If _action = 0 Or _action = 1 Then
-            ' Mono's EndEdit does not pull the controls' values, so they are written here; a value the column cannot take is skipped, as there.
-            For Each c As Control In W_GroupBox2.Controls : For Each b As Binding In c.DataBindings
-                Try : b.WriteValue() : Catch : End Try
-            Next : Next
+            ' Mono's EndEdit does not write the bound controls back, so they are written here; as
+            ' with .NET's EndEdit, a value that does not parse leaves the field as it was.
+            For Each b As Binding In BindingSource1.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
             '对数据的合法性进行检查
             If P_no = Guid.Empty Then
                 ErrPro.SetError(Cbb_no, "请输入商品编号！")

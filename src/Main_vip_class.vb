@@ -19,7 +19,7 @@ Public Class Main_vip_class
         Dim strheader As String = "d_name*名称*0*100*1*0*0#d_score*升级分数*0*100*1*0*0#d_pricename*会员价*0*100*1*0*0#d_discount*折扣*0*100*1*0*0#d_isjf*是否积分*1*100*1*0*0#d_enable*有效*1*40*1*0*0"
         Me.DgvHeader(strheader, Me.Dgv_main)
         ' Mono's grid adds its own new row to the view while T_Add allows new rows; rows are added by T_Add only.
-        Dgv_main.AllowUserToAddRows = False
+        Me.Dgv_main.AllowUserToAddRows = False
         ada = New SQLiteDataAdapter
         ada.SelectCommand = New SQLiteCommand("select * from " & tname, MyDB.P_conn)
         ' The builder attaches itself to ada and gives it the insert, update and delete commands
@@ -206,10 +206,9 @@ Public Class Main_vip_class
         Dim mess As String = ""
         Me.ErrPro.Clear()
         If _action = dp.add Or _action = dp.edit Then
-            ' Mono's EndEdit does not pull the controls' values, so they are written here; a value the column cannot take is skipped, as there.
-            For Each c As Control In Me.W_GroupBox2.Controls : For Each b As Binding In c.DataBindings
-                Try : b.WriteValue() : Catch : End Try
-            Next : Next
+            ' Mono's EndEdit does not write the bound controls back, so they are written here; as
+            ' with .NET's EndEdit, a value that does not parse leaves the field as it was.
+            For Each b As Binding In Me.BindingSource1.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
             If Me.Txt_name.Text.Trim = "" Then
                 Me.ErrPro.SetError(Me.Txt_name, "请输入姓名！")
                 Me.Txt_name.Focus()
