@@ -115,7 +115,7 @@ Partial Class Main_vip
         Me.W_GroupBox2.TabIndex = 6
         Me.W_GroupBox2.TabStop = False
         Me.W_GroupBox2.Text = "家庭成员列表"
-        Me.W_GroupBox2.Visible = False
+        Me.W_GroupBox2.Visible = True
         '
         'Dgv_docu
         '
