@@ -5,26 +5,16 @@ Public Class USB
     ''' <summary>One USB device; PnPDeviceID is the path the printer is written to.</summary>
     Public Class PnPEntityInfo
         Public PnPDeviceID As String
-
-        Public Sub New(ByVal id As String)
-            PnPDeviceID = id
-        End Sub
     End Class
 
-    ''' <summary>
-    ''' The USB printer devices (/dev/usb/lp*), sorted; Nothing when there are none.
-    ''' </summary>
+    ''' <summary>The USB printer devices (/dev/usb/lp*), sorted; Nothing when there are none.</summary>
     Public Shared ReadOnly Property AllUsbDevices As PnPEntityInfo()
         Get
-            Const dir As String = "/dev/usb"
-            Dim found As New List(Of String)
-            Try
-                If Directory.Exists(dir) Then found.AddRange(Directory.GetFiles(dir, "lp*"))
-            Catch
-            End Try
-            If found.Count = 0 Then Return Nothing
-            found.Sort(StringComparer.Ordinal)
-            Return found.Select(Function(p) New PnPEntityInfo(p)).ToArray()
+            If Not Directory.Exists("/dev/usb") Then Return Nothing
+            Dim found As String() = Directory.GetFiles("/dev/usb", "lp*")
+            If found.Length = 0 Then Return Nothing
+            Array.Sort(found, StringComparer.Ordinal)
+            Return found.Select(Function(p) New PnPEntityInfo With {.PnPDeviceID = p}).ToArray()
         End Get
     End Property
 End Class

@@ -3,8 +3,8 @@
 ''' </summary>
 Public Class Func
     ''' <summary>Current print format ("jxc" or "A4").</summary>
-    Public Shared Property P_format As String = ""
+    Public Shared P_format As String
 
     ''' <summary>Folder holding the print setups, e.g. BaseDir\printsetup\.</summary>
-    Public Shared Property P_rootPath As String = ""
+    Public Shared P_rootPath As String
 End Class

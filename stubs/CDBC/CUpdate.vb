@@ -1,10 +1,7 @@
 ' Stand-in for CDBC.CUpdate (maker's update client): there is no update server here.
 ''' <summary>Asks for updates of the program described by a CParams.</summary>
 Public Class CUpdate
-    Private ReadOnly _p As CParams
-
     Public Sub New(ByVal p As CParams)
-        _p = p
     End Sub
 
     ''' <summary>The update files as a DataSet; always Nothing, since no update server is known.</summary>
