@@ -9,7 +9,6 @@ Public Class Main_search
     Public Event EvgSearch As DeleSearch
 
     Private ReadOnly _dv As DataView
-    Private ReadOnly _db As SqliteDb
     Private ReadOnly _copy As DataTable
     Private WithEvents Dgv_main As DataGridView
     Private WithEvents Btn_ok As Button
@@ -17,7 +16,6 @@ Public Class Main_search
 
     Public Sub New(ByVal dv As DataView, ByVal db As SqliteDb)
         _dv = dv
-        _db = db
         _copy = dv.Table.Copy()
         InitializeComponent()
         Dgv_main.DataSource = New DataView(_copy, dv.RowFilter, dv.Sort, dv.RowStateFilter)
@@ -53,14 +51,13 @@ Public Class Main_search
         Me.CancelButton = Btn_cancel
     End Sub
 
-    ' The typed text is also the value searched for.
+    ' The typed text is also the value searched for; a first value gets "like" for text, else "=".
     Private Sub Dgv_main_CellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Dgv_main.CellValueChanged
         If e.RowIndex < 0 OrElse Dgv_main.Columns(e.ColumnIndex).Name <> "d_text" Then Return
-        Dim drv As DataRowView = TryCast(Dgv_main.Rows(e.RowIndex).DataBoundItem, DataRowView)
-        If drv Is Nothing Then Return
+        Dim drv As DataRowView = Dgv_main.Rows(e.RowIndex).DataBoundItem
         drv("d_value") = drv("d_text")
-        If Not IsDBNull(drv("d_text")) AndAlso drv("d_text").ToString() <> "" AndAlso IsDBNull(drv("d_operator")) Then
-            drv("d_operator") = If(drv.DataView.Table.Columns.Contains("d_type") AndAlso Not IsDBNull(drv("d_type")) AndAlso Convert.ToInt32(drv("d_type")) = 0, "like", "=")
+        If drv("d_text").ToString() <> "" AndAlso IsDBNull(drv("d_operator")) Then
+            drv("d_operator") = If(Convert.ToInt32(drv("d_type")) = 0, "like", "=")
         End If
     End Sub
 
@@ -72,12 +69,9 @@ Public Class Main_search
         Dgv_main.EndEdit()
         Me.BindingContext(Dgv_main.DataSource).EndCurrentEdit()
         ' Copy the edited columns back, row by row (the copy keeps the row order).
-        Dim src As DataTable = _dv.Table
-        For i As Integer = 0 To Math.Min(src.Rows.Count, _copy.Rows.Count) - 1
-            If src.Rows(i).RowState = DataRowState.Deleted OrElse _copy.Rows(i).RowState = DataRowState.Deleted Then Continue For
+        For i As Integer = 0 To _copy.Rows.Count - 1
             For Each name As String In New String() {"d_operator", "d_value", "d_text"}
-                If Not src.Columns.Contains(name) Then Continue For
-                If Not Object.Equals(src.Rows(i)(name), _copy.Rows(i)(name)) Then src.Rows(i)(name) = _copy.Rows(i)(name)
+                _dv.Table.Rows(i)(name) = _copy.Rows(i)(name)
             Next
         Next
         RaiseEvent EvgSearch(_dv)
