@@ -20,8 +20,7 @@ Public Class CPubBuy
     End Class
 
     Private Shared Sub PostDoc(ByVal no As String, ByVal check As Boolean, ByVal type As String, ByVal isIn As Boolean)
-        Dim tr As SQLiteTransaction = PostCommon.Begin()
-        Try
+        Using tr As SQLiteTransaction = PostCommon.Begin()
             Dim head As DataTable = PostCommon.Table(tr, "select p_no,p_provider,p_post from store_in_main where p_no=@p0 and p_type=@p1", no, type)
             If head.Rows.Count = 0 Then Throw New Exception("该单据不存在！")
             Dim posted As Boolean = PostCommon.Flag(head.Rows(0)("p_post"))
@@ -106,10 +105,7 @@ Public Class CPubBuy
 
             PostCommon.Exec(tr, "update store_in_main set p_post=@p0 where p_no=@p1 and p_type=@p2", check, no, type)
             tr.Commit()
-        Catch
-            PostCommon.Rollback(tr)
-            Throw
-        End Try
+        End Using
     End Sub
 
     ''' <summary>

@@ -9,8 +9,7 @@ Public Class CPubCw
     Public Class CwBuy
         Public Shared Sub Post(ByVal no As String, ByVal usrId As String, ByVal check As Boolean)
             Dim type As String = PostCommon.TypeCwBuy
-            Dim tr As SQLiteTransaction = PostCommon.Begin()
-            Try
+            Using tr As SQLiteTransaction = PostCommon.Begin()
                 Dim head As DataTable = PostCommon.Table(tr, "select p_provider,p_account,p_sum,p_rem,p_post from fina_fk_main where p_no=@p0 and p_type=@p1", no, type)
                 If head.Rows.Count = 0 Then Throw New Exception("该单据不存在！")
                 Dim h As DataRow = head.Rows(0)
@@ -41,10 +40,7 @@ Public Class CPubCw
 
                 PostCommon.Exec(tr, "update fina_fk_main set p_post=@p0 where p_no=@p1 and p_type=@p2", check, no, type)
                 tr.Commit()
-            Catch
-                PostCommon.Rollback(tr)
-                Throw
-            End Try
+            End Using
         End Sub
     End Class
 
@@ -55,8 +51,7 @@ Public Class CPubCw
     Public Class CwOrder
         Public Shared Sub Post(ByVal no As String, ByVal usrId As String, ByVal isIn As Boolean, ByVal check As Boolean)
             Dim type As String = If(isIn, PostCommon.TypeCwIn, PostCommon.TypeCwOut)
-            Dim tr As SQLiteTransaction = PostCommon.Begin()
-            Try
+            Using tr As SQLiteTransaction = PostCommon.Begin()
                 Dim head As DataTable = PostCommon.Table(tr, "select p_account,p_sum,p_rem,p_post from fina_order_main where p_no=@p0 and p_type=@p1", no, type)
                 If head.Rows.Count = 0 Then Throw New Exception("该单据不存在！")
                 Dim h As DataRow = head.Rows(0)
@@ -80,10 +75,7 @@ Public Class CPubCw
 
                 PostCommon.Exec(tr, "update fina_order_main set p_post=@p0 where p_no=@p1 and p_type=@p2", check, no, type)
                 tr.Commit()
-            Catch
-                PostCommon.Rollback(tr)
-                Throw
-            End Try
+            End Using
         End Sub
     End Class
 

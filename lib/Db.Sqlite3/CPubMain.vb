@@ -12,18 +12,14 @@ Public Class CPubMain
             If name Is Nothing OrElse name.Trim() = "" Then Throw New Exception("请输入供应商名称！")
             name = name.Trim()
             Dim id As Guid = Guid.NewGuid()
-            Dim tr As SQLiteTransaction = PostCommon.Begin()
-            Try
+            Using tr As SQLiteTransaction = PostCommon.Begin()
                 If PostCommon.Scalar(tr, "select d_id from main_company where d_type=0 and d_name=@p0", name) IsNot Nothing Then
                     Throw New Exception("供应商【" & name & "】已经存在！")
                 End If
                 PostCommon.Exec(tr, "insert into main_company(d_id,d_name,d_type,d_enable,d_input,d_inputtime) values(@p0,@p1,0,1,@p2,datetime('now','localtime'))",
                                 id, name, If(String.IsNullOrEmpty(usrId), Nothing, usrId.ToLowerInvariant()))
                 tr.Commit()
-            Catch
-                PostCommon.Rollback(tr)
-                Throw
-            End Try
+            End Using
             RaiseEvent UpdateEvent(id)
         End Sub
     End Class

@@ -16,8 +16,7 @@ Public Class CPubStore
             If cost <= 0 Then Throw New Exception("当前成本错误，请输入正确的成本！")
             Dim s As String = store.ToString().ToLowerInvariant()
             Dim p As String = pro.ToString().ToLowerInvariant()
-            Dim tr As SQLiteTransaction = PostCommon.Begin()
-            Try
+            Using tr As SQLiteTransaction = PostCommon.Begin()
                 If PostCommon.Scalar(tr, "select d_id from main_store where d_id=@p0", s) Is Nothing Then Throw New Exception("仓库不存在！")
                 If PostCommon.Scalar(tr, "select d_id from main_pro where d_id=@p0", p) Is Nothing Then Throw New Exception("商品不存在！")
                 Dim jxc As String = PostCommon.JxcDate(tr)
@@ -37,10 +36,7 @@ Public Class CPubStore
                 End If
                 PostCommon.Exec(tr, "update main_pro set d_cost=@p0 where d_id=@p1", cost, p)
                 tr.Commit()
-            Catch
-                PostCommon.Rollback(tr)
-                Throw
-            End Try
+            End Using
         End Sub
     End Class
 

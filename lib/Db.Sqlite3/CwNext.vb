@@ -11,8 +11,7 @@ Public Class CwNext
     ''' d_qc with d_in/d_out zeroed, and advances sys_con by d_jxclength months.
     ''' </summary>
     Public Shared Sub Post(ByVal usrId As String)
-        Dim tr As SQLiteTransaction = PostCommon.Begin()
-        Try
+        Using tr As SQLiteTransaction = PostCommon.Begin()
             Dim con As DataTable = PostCommon.Table(tr, "select d_id,d_jxcdate,d_jxclength,d_jxcbegin,d_jxcend from sys_con")
             If con.Rows.Count <> 1 Then Throw New Exception("系统参数设置错误，不允许结转！")
             Dim r As DataRow = con.Rows(0)
@@ -49,10 +48,7 @@ Public Class CwNext
             PostCommon.Exec(tr, "update sys_con set d_jxcdate=@p0,d_jxcyear=@p1,d_jxcmonth=@p2,d_jxcbegin=@p3,d_jxcend=@p4",
                             nextJxc, nextBegin.Year, nextBegin.Month, nextBegin, nextEnd)
             tr.Commit()
-        Catch
-            PostCommon.Rollback(tr)
-            Throw
-        End Try
+        End Using
     End Sub
 
 End Class

@@ -17,21 +17,10 @@ Friend NotInheritable Class PostCommon
     Private Sub New()
     End Sub
 
-    ''' <summary>Opens the shared connection if needed and starts a transaction on it.</summary>
+    ''' <summary>Starts a transaction on the shared connection (opened); disposing it uncommitted rolls back.</summary>
     Friend Shared Function Begin() As SQLiteTransaction
-        Dim conn As SQLiteConnection = SqliteDb.P_conn
-        If conn.State <> ConnectionState.Open Then conn.Open()
-        Return conn.BeginTransaction()
+        Return SqliteDb.OpenConn().BeginTransaction()
     End Function
-
-    ''' <summary>Rolls back without hiding the original error.</summary>
-    Friend Shared Sub Rollback(ByVal tr As SQLiteTransaction)
-        If tr Is Nothing Then Return
-        Try
-            tr.Rollback()
-        Catch
-        End Try
-    End Sub
 
     ' Parameters are @p0, @p1, ... in argument order. Guids go in as lowercase text.
     Private Shared Function Cmd(ByVal tr As SQLiteTransaction, ByVal sql As String, ByVal args() As Object) As SQLiteCommand

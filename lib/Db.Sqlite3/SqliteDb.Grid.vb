@@ -18,17 +18,12 @@ Partial Public Class SqliteDb
                 If Not IsDBNull(dr("d_name")) Then str1 &= dr("d_name").ToString & "*"
                 If Not IsDBNull(dr("d_type")) Then str1 &= dr("d_type").ToString & "*"
                 If Not IsDBNull(dr("d_width")) Then str1 &= dr("d_width").ToString & "*"
-                If Not IsDBNull(dr("d_display")) Then str1 &= If(Flag(dr("d_display")), "1", "0") & "*"
-                If Not IsDBNull(dr("d_edit")) Then str1 &= If(Flag(dr("d_edit")), "1", "0") & "*"
-                If Not IsDBNull(dr("d_immobility")) Then str1 &= If(Flag(dr("d_immobility")), "1", "0")
+                If Not IsDBNull(dr("d_display")) Then str1 &= Convert.ToInt32(dr("d_display")) & "*"
+                If Not IsDBNull(dr("d_edit")) Then str1 &= Convert.ToInt32(dr("d_edit")) & "*"
+                If Not IsDBNull(dr("d_immobility")) Then str1 &= Convert.ToInt32(dr("d_immobility"))
             End While
         End Using
         Return str1
-    End Function
-
-    Private Shared Function Flag(ByVal v As Object) As Boolean
-        If TypeOf v Is Boolean Then Return CBool(v)
-        Return Convert.ToInt64(v) <> 0
     End Function
 
     ''' <summary>
@@ -82,7 +77,6 @@ Partial Public Class SqliteDb
                     .Columns.Add(col)
                 End If
             Next
-            .AutoGenerateColumns = False
         End With
     End Sub
 #End Region
@@ -90,25 +84,10 @@ Partial Public Class SqliteDb
 #Region "Search rows"
     ''' <summary>
     ''' The search conditions of a search view (e.g. V_Search_Buy_In) in d_sort order, as an
-    ''' editable view that rows can be added to; d_operator, d_value and d_text are text.
+    ''' editable view that rows can be added to.
     ''' </summary>
     Public Shared Function IniSearchDv(ByVal viewName As String) As DataView
-        Dim dt As DataTable = GetDataset("select * from " & viewName & " order by d_sort", viewName).Tables(0)
-        For Each name As String In New String() {"d_operator", "d_value", "d_text"}
-            If dt.Columns.Contains(name) AndAlso dt.Columns(name).DataType IsNot GetType(String) AndAlso dt.Rows.Cast(Of DataRow).All(Function(r) IsDBNull(r(name))) Then
-                dt.Columns.Remove(name)
-            End If
-            If Not dt.Columns.Contains(name) Then dt.Columns.Add(name, GetType(String))
-        Next
-        For Each c As DataColumn In dt.Columns
-            c.ReadOnly = False
-            c.AllowDBNull = True
-        Next
-        Dim dv As DataView = dt.DefaultView
-        dv.AllowNew = True
-        dv.AllowEdit = True
-        dv.AllowDelete = True
-        Return dv
+        Return GetDataset("select * from " & viewName & " order by d_sort", viewName).Tables(0).DefaultView
     End Function
 #End Region
 
@@ -120,30 +99,26 @@ Partial Public Class SqliteDb
     ''' showNo) &amp; textField; Value = valueField; Tag = sortField.
     ''' </summary>
     Public Shared Sub BindTvn(ByVal root As MyCtl.W_TreeNode, ByVal dv As DataView, ByVal textField As String, ByVal valueField As String, ByVal parentField As String, ByVal sortField As String, ByVal noLen As Integer, ByVal showNo As Boolean)
-        Dim sort As String = sortField
-        If Not String.IsNullOrEmpty(valueField) AndAlso Not String.Equals(sortField, valueField, StringComparison.OrdinalIgnoreCase) Then sort = sortField & "," & valueField
-        Dim view As New DataView(dv.Table, dv.RowFilter, sort, dv.RowStateFilter)
         Dim children As New Dictionary(Of String, List(Of DataRowView))
-        For Each drv As DataRowView In view
-            Dim parent As String = If(IsDBNull(drv(parentField)), "", drv(parentField).ToString())
+        For Each drv As DataRowView In New DataView(dv.Table, dv.RowFilter, sortField, dv.RowStateFilter)
+            Dim parent As String = drv(parentField).ToString()
             If Not children.ContainsKey(parent) Then children(parent) = New List(Of DataRowView)
             children(parent).Add(drv)
         Next
-        AddNodes(root, If(root.Value, ""), children, textField, valueField, sortField, noLen, showNo, New HashSet(Of String))
+        AddNodes(root, root.Value, children, textField, valueField, sortField, noLen, showNo)
     End Sub
 
-    Private Shared Sub AddNodes(ByVal node As TreeNode, ByVal key As String, ByVal children As Dictionary(Of String, List(Of DataRowView)), ByVal textField As String, ByVal valueField As String, ByVal sortField As String, ByVal noLen As Integer, ByVal showNo As Boolean, ByVal done As HashSet(Of String))
-        If Not children.ContainsKey(key) OrElse Not done.Add(key) Then Return
+    Private Shared Sub AddNodes(ByVal node As TreeNode, ByVal key As String, ByVal children As Dictionary(Of String, List(Of DataRowView)), ByVal textField As String, ByVal valueField As String, ByVal sortField As String, ByVal noLen As Integer, ByVal showNo As Boolean)
+        If Not children.ContainsKey(key) Then Return
         For Each drv As DataRowView In children(key)
-            Dim value As String = If(IsDBNull(drv(valueField)), "", drv(valueField).ToString())
+            Dim value As String = drv(valueField).ToString()
             Dim child As New MyCtl.W_TreeNode
-            Dim prefix As String = ""
-            If showNo Then prefix = "[" & If(value.Length > noLen, value.Substring(value.Length - noLen), value) & "]"
-            child.Text = prefix & drv(textField).ToString()
+            If showNo Then child.Text = "[" & value.Substring(Math.Max(0, value.Length - noLen)) & "]"
+            child.Text &= drv(textField).ToString()
             child.Value = value
             child.Tag = drv(sortField)
             node.Nodes.Add(child)
-            If value <> key Then AddNodes(child, value, children, textField, valueField, sortField, noLen, showNo, done)
+            AddNodes(child, value, children, textField, valueField, sortField, noLen, showNo)
         Next
     End Sub
 

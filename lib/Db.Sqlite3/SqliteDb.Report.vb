@@ -9,38 +9,26 @@ Partial Public Class SqliteDb
 
     ''' <summary>
     ''' The report of print style rdlcId (mast_rdlc.d_id) with dvs bound as data sources named
-    ''' tnames (a view without a name keeps its table name). Throws when the style or its .rdlc
-    ''' file does not exist.
+    ''' tnames (a view past the end of tnames keeps its table name). Throws when the style does
+    ''' not exist.
     ''' </summary>
     Public Shared Function Rdlc_GetReport(ByVal rdlcId As String, ByVal paperId As String, ByVal dvs As DataView(), ByVal tnames As String()) As LocalReport
-        Dim dt As DataTable = GetDataset("select d_name,d_path from mast_rdlc where lower(d_id)=lower(@id)", "style", Nothing, New SQLiteParameter() {New SQLiteParameter("@id", If(rdlcId, ""))}).Tables(0)
+        Dim dt As DataTable = GetDataset("select d_name,d_path from mast_rdlc where lower(d_id)=lower(@id)", "style", Nothing, New SQLiteParameter() {New SQLiteParameter("@id", rdlcId)}).Tables(0)
         If dt.Rows.Count = 0 Then Throw New Exception("打印样式不存在，请先设置打印样式！")
         Dim rpt As New LocalReport
         rpt.DisplayName = dt.Rows(0)("d_name").ToString()
-        Dim path As String = dt.Rows(0)("d_path").ToString().Trim()
-        If path <> "" Then
-            path = path.Replace("\"c, IO.Path.DirectorySeparatorChar).Replace("/"c, IO.Path.DirectorySeparatorChar)
-            If Not IO.Path.IsPathRooted(path) Then path = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, path)
-            If Not File.Exists(path) Then Throw New Exception("打印样式文件不存在：" & path)
-            rpt.ReportPath = path
-        End If
-        If dvs IsNot Nothing Then
-            For i As Integer = 0 To dvs.Length - 1
-                If dvs(i) Is Nothing Then Continue For
-                Dim name As String = dvs(i).Table.TableName
-                If tnames IsNot Nothing AndAlso i < tnames.Length AndAlso Not String.IsNullOrEmpty(tnames(i)) Then name = tnames(i)
-                rpt.DataSources.Add(New ReportDataSource(name, dvs(i)))
-            Next
-        End If
+        ' d_path is relative to the program folder, e.g. rdlc\buy_docu.rdlc.
+        rpt.ReportPath = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, dt.Rows(0)("d_path").ToString().Replace("\"c, IO.Path.DirectorySeparatorChar))
+        For i As Integer = 0 To dvs.Length - 1
+            If dvs(i) IsNot Nothing Then rpt.DataSources.Add(New ReportDataSource(If(i < tnames.Length, tnames(i), dvs(i).Table.TableName), dvs(i)))
+        Next
         Return rpt
     End Function
 
     ''' <summary>Prints the report on the default printer, on the paper paperId.</summary>
     Public Shared Sub Rdlc_print(ByVal rdlcId As String, ByVal paperId As String, ByVal dvs As DataView(), ByVal tnames As String())
         Dim rpt As LocalReport = Rdlc_GetReport(rdlcId, paperId, dvs, tnames)
-        If PrinterSettings.InstalledPrinters.Count = 0 Then Throw New Exception("没有安装打印机，无法打印！")
         Using pd As New PrintDocument
-            If Not pd.PrinterSettings.IsValid Then Throw New Exception("打印机不可用：" & pd.PrinterSettings.PrinterName)
             pd.DocumentName = rpt.DisplayName
             Dim size As PaperSize = PrinterPaper(pd.PrinterSettings, PaperName(paperId))
             If size IsNot Nothing Then pd.DefaultPageSettings.PaperSize = size
@@ -74,7 +62,6 @@ Partial Public Class SqliteDb
             frm.Text = "打印预览 - " & rpt.DisplayName
             frm.Size = New Size(900, 700)
             frm.StartPosition = FormStartPosition.CenterScreen
-            frm.KeyPreview = True
             Dim flow As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoScroll = True, .FlowDirection = FlowDirection.TopDown, .WrapContents = False, .BackColor = Color.DimGray}
             For Each b As Byte() In pages
                 Dim img As Image
@@ -135,10 +122,7 @@ Partial Public Class SqliteDb
     Private Shared Function PrinterPaper(ByVal ps As PrinterSettings, ByVal name As String) As PaperSize
         If name = "" Then Return Nothing
         For Each p As PaperSize In ps.PaperSizes
-            If String.Equals(p.PaperName, name, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(p.Kind.ToString(), name, StringComparison.OrdinalIgnoreCase) Then Return p
-        Next
-        For Each p As PaperSize In ps.PaperSizes
-            If p.PaperName.IndexOf(name, StringComparison.OrdinalIgnoreCase) >= 0 Then Return p
+            If String.Equals(p.PaperName, name, StringComparison.OrdinalIgnoreCase) Then Return p
         Next
         Dim s As SizeF = KnownPaper(name)
         Return New PaperSize(name, CInt(s.Width * 100), CInt(s.Height * 100))

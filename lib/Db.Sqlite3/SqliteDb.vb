@@ -19,9 +19,8 @@ Partial Public Class SqliteDb
     ''' </summary>
     Public Shared ReadOnly Property P_dbfilepath As String
         Get
-            Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
-            If Not (dir.EndsWith("\") OrElse dir.EndsWith("/")) Then dir &= "\"
-            Return dir & "data\welrono.db"
+            ' BaseDirectory may lack the trailing separator (it does under the test runner).
+            Return AppDomain.CurrentDomain.BaseDirectory.TrimEnd("\"c, "/"c) & "\data\welrono.db"
         End Get
     End Property
 
@@ -54,7 +53,6 @@ Partial Public Class SqliteDb
     ''' <summary>The shared connection, opened.</summary>
     Friend Shared Function OpenConn() As SQLiteConnection
         Dim c As SQLiteConnection = P_conn
-        If c.State = ConnectionState.Broken Then c.Close()
         If c.State = ConnectionState.Closed Then c.Open()
         Return c
     End Function
@@ -157,31 +155,18 @@ Partial Public Class SqliteDb
         SyncLock _lock
             Dim conn As SQLiteConnection = OpenConn()
             Dim cmds As List(Of SQLiteCommand) = Commands(sql, params, conn).ToList()
-            Dim tr As SQLiteTransaction = Nothing
-            If cmds.Count > 1 AndAlso conn.AutoCommit Then tr = conn.BeginTransaction()
-            Dim total As Integer = 0
-            Try
+            ' Disposing an uncommitted transaction rolls it back.
+            Using tr As SQLiteTransaction = If(cmds.Count > 1 AndAlso conn.AutoCommit, conn.BeginTransaction(), Nothing)
+                Dim total As Integer = 0
                 For Each cmd As SQLiteCommand In cmds
-                    If tr IsNot Nothing Then cmd.Transaction = tr
-                    Dim n As Integer = cmd.ExecuteNonQuery()
-                    If n > 0 Then total += n
+                    Using cmd
+                        cmd.Transaction = tr
+                        total += Math.Max(0, cmd.ExecuteNonQuery())
+                    End Using
                 Next
                 If tr IsNot Nothing Then tr.Commit()
-            Catch
-                If tr IsNot Nothing Then
-                    Try
-                        tr.Rollback()
-                    Catch
-                    End Try
-                End If
-                Throw
-            Finally
-                If tr IsNot Nothing Then tr.Dispose()
-                For Each cmd As SQLiteCommand In cmds
-                    cmd.Dispose()
-                Next
-            End Try
-            Return total
+                Return total
+            End Using
         End SyncLock
     End Function
 
@@ -202,13 +187,9 @@ Partial Public Class SqliteDb
         Return DateTime.ParseExact(CStr(v), "yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture)
     End Function
 
-    ''' <summary>A new lowercase GUID for table.field that no row uses yet.</summary>
+    ''' <summary>A new lowercase GUID for an insert into table.field (GUIDs do not repeat).</summary>
     Public Shared Function GetId(ByVal table As String, ByVal field As String) As String
-        Do
-            Dim id As String = Guid.NewGuid().ToString().ToLowerInvariant()
-            Dim n As Object = ExecScalar("select count(*) from " & table & " where lower(" & field & ")=@id", New SQLiteParameter() {New SQLiteParameter("@id", id)})
-            If n Is Nothing OrElse Convert.ToInt64(n) = 0 Then Return id
-        Loop
+        Return Guid.NewGuid().ToString()
     End Function
 #End Region
 
@@ -221,12 +202,11 @@ Partial Public Class SqliteDb
     ''' grpIdList (a quoted SQL list such as 'g1','g2').
     ''' </summary>
     Public Shared Sub GetQxDv(ByVal grpIdList As String, ByVal usrId As String)
-        Dim list As String = If(String.IsNullOrEmpty(grpIdList), "''", grpIdList.ToLowerInvariant())
         Dim sql As String = "select d_mdlid,d_win,d_op from r_usrright where lower(d_usrid)=@usrid" & vbCrLf &
-            "union select d_mdlid,d_win,d_op from r_grpright where lower(d_grpid) in (" & list & ")" &
+            "union select d_mdlid,d_win,d_op from r_grpright where lower(d_grpid) in (" & grpIdList.ToLowerInvariant() & ")" &
             " and lower(d_grpid) in (select lower(d_id) from r_grp where ifnull(d_enable,1)<>0)"
         Dim found As New HashSet(Of String)
-        Using dr As SQLiteDataReader = ExecReader(sql, New SQLiteParameter() {New SQLiteParameter("@usrid", If(usrId, "").ToLowerInvariant())})
+        Using dr As SQLiteDataReader = ExecReader(sql, New SQLiteParameter() {New SQLiteParameter("@usrid", usrId.ToLowerInvariant())})
             While dr.Read()
                 found.Add(RightKey(Convert.ToString(dr(0)), Convert.ToString(dr(1)), Convert.ToString(dr(2))))
             End While
@@ -240,7 +220,7 @@ Partial Public Class SqliteDb
     End Function
 
     Private Shared Function RightKey(ByVal mdl As String, ByVal win As String, ByVal op As String) As String
-        Return (If(mdl, "").Trim() & "|" & If(win, "").Trim() & "|" & If(op, "").Trim()).ToLowerInvariant()
+        Return (mdl & "|" & win & "|" & op).ToLowerInvariant()
     End Function
 #End Region
 
