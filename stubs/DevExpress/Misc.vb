@@ -4,8 +4,6 @@ Imports System.ComponentModel
 Namespace DevExpress.LookAndFeel
     Public Class DefaultLookAndFeel
         Inherits Component
-        Public Sub New()
-        End Sub
         Public Sub New(ByVal container As IContainer)
             container.Add(Me)
         End Sub
@@ -34,8 +32,6 @@ End Namespace
 Namespace DevExpress.XtraBars.Alerter
     Public Class AlertControl
         Inherits Component
-        Public Sub New()
-        End Sub
         Public Sub New(ByVal container As IContainer)
             container.Add(Me)
         End Sub

@@ -9,14 +9,7 @@ Namespace DevExpress.XtraEditors
     Public Enum ImageLocation
         [Default]
         TopCenter
-        TopLeft
-        TopRight
         MiddleCenter
-        MiddleLeft
-        MiddleRight
-        BottomCenter
-        BottomLeft
-        BottomRight
     End Enum
 
     ''' <summary>A Form with DevExpress-style Appearance and background-image properties.</summary>
@@ -29,19 +22,13 @@ Namespace DevExpress.XtraEditors
 
         Public ReadOnly Property Appearance As AppearanceObject
 
-        Public Property BackgroundImageStore As Image
-            Get
-                Return BackgroundImage
-            End Get
+        Public WriteOnly Property BackgroundImageStore As Image
             Set(ByVal value As Image)
                 BackgroundImage = value
             End Set
         End Property
 
-        Public Property BackgroundImageLayoutStore As ImageLayout
-            Get
-                Return BackgroundImageLayout
-            End Get
+        Public WriteOnly Property BackgroundImageLayoutStore As ImageLayout
             Set(ByVal value As ImageLayout)
                 BackgroundImageLayout = value
             End Set
@@ -53,8 +40,6 @@ Namespace DevExpress.XtraEditors
 
         ' One tooltip component serves every button's SuperTip.
         Private Shared _tip As ToolTip
-        Private _imageLocation As ImageLocation = ImageLocation.Default
-        Private _superTip As SuperToolTip
 
         Public Sub New()
             Appearance = New AppearanceObject(Me)
@@ -64,18 +49,14 @@ Namespace DevExpress.XtraEditors
 
         ''' <summary>TopCenter: image above the text. MiddleCenter: image centred; the text stays
         ''' visible over it (the stand-in images are blank placeholders).</summary>
-        Public Property ImageLocation As ImageLocation
-            Get
-                Return _imageLocation
-            End Get
+        Public WriteOnly Property ImageLocation As ImageLocation
             Set(ByVal value As ImageLocation)
-                _imageLocation = value
                 Select Case value
-                    Case ImageLocation.TopCenter
+                    Case XtraEditors.ImageLocation.TopCenter
                         TextImageRelation = TextImageRelation.ImageAboveText
                         ImageAlign = ContentAlignment.TopCenter
                         TextAlign = ContentAlignment.BottomCenter
-                    Case ImageLocation.MiddleCenter
+                    Case XtraEditors.ImageLocation.MiddleCenter
                         TextImageRelation = TextImageRelation.Overlay
                         ImageAlign = ContentAlignment.MiddleCenter
                         TextAlign = ContentAlignment.MiddleCenter
@@ -87,14 +68,10 @@ Namespace DevExpress.XtraEditors
             End Set
         End Property
 
-        Public Property SuperTip As SuperToolTip
-            Get
-                Return _superTip
-            End Get
+        Public WriteOnly Property SuperTip As SuperToolTip
             Set(ByVal value As SuperToolTip)
-                _superTip = value
                 If _tip Is Nothing Then _tip = New ToolTip() With {.ShowAlways = True}
-                _tip.SetToolTip(Me, If(value Is Nothing, Nothing, value.GetText()))
+                _tip.SetToolTip(Me, value.GetText())
             End Set
         End Property
     End Class
@@ -147,13 +124,10 @@ Namespace DevExpress.XtraEditors
         Public ReadOnly Property Properties As RepositoryItemComboBox
 
         ''' <summary>The selected item.</summary>
-        Public Property EditValue As Object
+        Public ReadOnly Property EditValue As Object
             Get
                 Return SelectedItem
             End Get
-            Set(ByVal value As Object)
-                SelectedItem = value
-            End Set
         End Property
     End Class
 
@@ -171,10 +145,7 @@ Namespace DevExpress.XtraEditors.Repository
             _owner = owner
         End Sub
 
-        Public Property PasswordChar As Char
-            Get
-                Return _owner.PasswordChar
-            End Get
+        Public WriteOnly Property PasswordChar As Char
             Set(ByVal value As Char)
                 _owner.PasswordChar = value
             End Set
@@ -205,19 +176,13 @@ Namespace DevExpress.XtraEditors.Repository
             End Get
         End Property
 
-        Public Property TextEditStyle As TextEditStyles
-            Get
-                Return If(_owner.DropDownStyle = ComboBoxStyle.DropDownList, TextEditStyles.DisableTextEditor, TextEditStyles.Standard)
-            End Get
+        Public WriteOnly Property TextEditStyle As TextEditStyles
             Set(ByVal value As TextEditStyles)
                 _owner.DropDownStyle = If(value = TextEditStyles.DisableTextEditor, ComboBoxStyle.DropDownList, ComboBoxStyle.DropDown)
             End Set
         End Property
 
-        Public Property DropDownRows As Integer
-            Get
-                Return _owner.MaxDropDownItems
-            End Get
+        Public WriteOnly Property DropDownRows As Integer
             Set(ByVal value As Integer)
                 _owner.MaxDropDownItems = value
             End Set
@@ -244,10 +209,7 @@ Namespace DevExpress.XtraEditors.Controls
 
     Public Class EditorButton
         Public Sub New(ByVal kind As ButtonPredefines)
-            Me.Kind = kind
         End Sub
-
-        Public Property Kind As ButtonPredefines
     End Class
 
 End Namespace

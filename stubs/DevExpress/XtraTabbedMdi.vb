@@ -6,7 +6,6 @@ Namespace DevExpress.XtraTab
 
     <Flags()>
     Public Enum TabButtons
-        None = 0
         Prev = 1
         [Next] = 2
     End Enum
@@ -40,17 +39,15 @@ Namespace DevExpress.XtraTabbedMdi
     ''' <summary>
     ''' Puts a tab strip above the MDI client of MdiParent: one tab per visible child (maximized,
     ''' borderless), showing the child's Text. Picking a tab activates its child; the x on a tab
-    ''' closes the child. The strip scrolls its tabs when they overflow (HeaderButtons is kept
-    ''' only as a value).
+    ''' closes the child. The strip scrolls its tabs when they overflow (HeaderButtons and
+    ''' HeaderButtonsShowMode are kept only as values).
     ''' </summary>
     Public Class XtraTabbedMdiManager
         Inherits Component
         Implements ISupportInitialize
 
         Private _parent As Form
-        Private _client As MdiClient
         Private _strip As TabStrip
-        Private _initializing As Boolean
         ' True while the strip's selection is changed from code, so it does not activate a child.
         Private _busy As Boolean
         ' The child that SelectedPageChanged was last raised for.
@@ -58,9 +55,6 @@ Namespace DevExpress.XtraTabbedMdi
         Private _closeMode As ClosePageButtonShowMode
 
         Public Event SelectedPageChanged As EventHandler
-
-        Public Sub New()
-        End Sub
 
         Public Sub New(ByVal container As IContainer)
             container.Add(Me)
@@ -70,26 +64,17 @@ Namespace DevExpress.XtraTabbedMdi
         Public Property HeaderButtonsShowMode As TabButtonShowMode
 
         ''' <summary>Default: the selected tab has no close button; otherwise every tab has one.</summary>
-        Public Property ClosePageButtonShowMode As ClosePageButtonShowMode
-            Get
-                Return _closeMode
-            End Get
+        Public WriteOnly Property ClosePageButtonShowMode As ClosePageButtonShowMode
             Set(ByVal value As ClosePageButtonShowMode)
                 _closeMode = value
                 If _strip IsNot Nothing Then _strip.Invalidate()
             End Set
         End Property
 
-        Public Property MdiParent As Form
-            Get
-                Return _parent
-            End Get
+        Public WriteOnly Property MdiParent As Form
             Set(ByVal value As Form)
-                If value Is _parent Then Return
                 _parent = value
-                If value Is Nothing Then Return
                 AddHandler _parent.MdiChildActivate, AddressOf ParentChildActivate
-                If Not _initializing Then Attach()
             End Set
         End Property
 
@@ -102,39 +87,18 @@ Namespace DevExpress.XtraTabbedMdi
         End Property
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
-            _initializing = True
         End Sub
 
+        ' Creates the strip over the parent's MdiClient (the designer sets IsMdiContainer after MdiParent).
         Public Sub EndInit() Implements ISupportInitialize.EndInit
-            _initializing = False
-            Attach()
-        End Sub
-
-        ' Creates the strip once the parent has its MdiClient (IsMdiContainer may be set after
-        ' MdiParent in the designer code).
-        Private Sub Attach()
-            If _parent Is Nothing OrElse _strip IsNot Nothing Then Return
-            _client = _parent.Controls.OfType(Of MdiClient)().FirstOrDefault()
-            If _client Is Nothing Then
-                RemoveHandler _parent.HandleCreated, AddressOf ParentHandleCreated
-                AddHandler _parent.HandleCreated, AddressOf ParentHandleCreated
-                Return
-            End If
+            Dim client As MdiClient = _parent.Controls.OfType(Of MdiClient)().First()
             _strip = New TabStrip(Me)
             AddHandler _strip.SelectedIndexChanged, AddressOf StripSelectedIndexChanged
-            AddHandler _client.ControlAdded, AddressOf ClientControlAdded
-            AddHandler _client.ControlRemoved, AddressOf ClientControlRemoved
+            AddHandler client.ControlAdded, AddressOf ClientControlAdded
+            AddHandler client.ControlRemoved, AddressOf ClientControlRemoved
             _parent.Controls.Add(_strip)
             ' In front of the other docked controls, so it is docked last: right above the MDI area.
             _strip.BringToFront()
-            For Each f As Form In _parent.MdiChildren
-                Track(f)
-            Next
-        End Sub
-
-        Private Sub ParentHandleCreated(ByVal sender As Object, ByVal e As EventArgs)
-            RemoveHandler _parent.HandleCreated, AddressOf ParentHandleCreated
-            Attach()
         End Sub
 
         Private Sub ClientControlAdded(ByVal sender As Object, ByVal e As ControlEventArgs)
@@ -249,20 +213,12 @@ Namespace DevExpress.XtraTabbedMdi
         End Sub
 
         Friend Function HasCloseButton(ByVal index As Integer) As Boolean
-            Return index <> _strip.SelectedIndex OrElse _closeMode <> ClosePageButtonShowMode.Default
+            Return index <> _strip.SelectedIndex OrElse _closeMode <> XtraTab.ClosePageButtonShowMode.Default
         End Function
 
         Friend Sub ClosePage(ByVal index As Integer)
             Dim f As Form = CType(_strip.TabPages(index).Tag, XtraMdiTabPage).MdiChild
             _strip.BeginInvoke(New MethodInvoker(AddressOf f.Close))
-        End Sub
-
-        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-            If disposing AndAlso _parent IsNot Nothing Then
-                RemoveHandler _parent.MdiChildActivate, AddressOf ParentChildActivate
-                RemoveHandler _parent.HandleCreated, AddressOf ParentHandleCreated
-            End If
-            MyBase.Dispose(disposing)
         End Sub
 
         ''' <summary>Tab headers only (the pages stay empty), each with an x close box at its right.</summary>
