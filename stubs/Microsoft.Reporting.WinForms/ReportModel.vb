@@ -20,26 +20,10 @@ Friend Class ReportModel
     Public MarginRight As Double = 0.59
     Public MarginTop As Double = 0.59
     Public MarginBottom As Double = 0.59
-    Public StartPage As Integer
-    Public EndPage As Integer
-    Public OutputFormat As String = ""
-
-    Public Function ImageFormat(ByVal fallback As String) As String
-        Select Case OutputFormat.ToUpperInvariant()
-            Case "PNG", "JPEG", "BMP", "GIF", "TIFF"
-                Return OutputFormat.ToUpperInvariant()
-            Case "JPG"
-                Return "JPEG"
-            Case "EMF"
-                Return "PNG"
-            Case Else
-                Return fallback
-        End Select
-    End Function
 
     Public Shared Function Build(ByVal report As LocalReport, ByVal deviceInfo As String) As ReportModel
         Dim m As New ReportModel
-        m.Title = If(report.DisplayName, "")
+        m.Title = report.DisplayName
         Dim rdl As XElement = LoadRdlc(report.ReportPath)
         Dim layouts As New Dictionary(Of String, List(Of KeyValuePair(Of String, String)))(StringComparer.OrdinalIgnoreCase)
         If rdl IsNot Nothing Then
@@ -47,8 +31,7 @@ Friend Class ReportModel
         End If
         ReadDeviceInfo(deviceInfo, m)
         For Each src As ReportDataSource In report.DataSources
-            Dim dv As DataView = ToView(src.Value)
-            If dv Is Nothing Then Continue For
+            Dim dv As DataView = src.Value
             Dim t As New ReportTable
             Dim cols As New List(Of String)
             If rdl IsNot Nothing Then
@@ -79,12 +62,6 @@ Friend Class ReportModel
             m.Tables.Add(t)
         Next
         Return m
-    End Function
-
-    Private Shared Function ToView(ByVal value As Object) As DataView
-        If TypeOf value Is DataView Then Return CType(value, DataView)
-        If TypeOf value Is DataTable Then Return CType(value, DataTable).DefaultView
-        Return Nothing
     End Function
 
     Private Shared Function LoadRdlc(ByVal path As String) As XElement
@@ -162,29 +139,21 @@ Friend Class ReportModel
         End If
         Dim page As XElement = Kid(rdl, "Page")
         If page Is Nothing Then page = rdl
-        SetSize(Kid(page, "PageWidth"), m.PageWidth)
-        SetSize(Kid(page, "PageHeight"), m.PageHeight)
-        SetSize(Kid(page, "LeftMargin"), m.MarginLeft)
-        SetSize(Kid(page, "RightMargin"), m.MarginRight)
-        SetSize(Kid(page, "TopMargin"), m.MarginTop)
-        SetSize(Kid(page, "BottomMargin"), m.MarginBottom)
+        ReadSizes(page, "{0}Margin", m)
     End Sub
 
     Private Shared Sub ReadDeviceInfo(ByVal deviceInfo As String, ByVal m As ReportModel)
-        If String.IsNullOrEmpty(deviceInfo) Then Return
-        Dim di As XElement = XElement.Parse(deviceInfo)
-        SetSize(Kid(di, "PageWidth"), m.PageWidth)
-        SetSize(Kid(di, "PageHeight"), m.PageHeight)
-        SetSize(Kid(di, "MarginLeft"), m.MarginLeft)
-        SetSize(Kid(di, "MarginRight"), m.MarginRight)
-        SetSize(Kid(di, "MarginTop"), m.MarginTop)
-        SetSize(Kid(di, "MarginBottom"), m.MarginBottom)
-        Dim e As XElement = Kid(di, "StartPage")
-        If e IsNot Nothing Then Integer.TryParse(e.Value, m.StartPage)
-        e = Kid(di, "EndPage")
-        If e IsNot Nothing Then Integer.TryParse(e.Value, m.EndPage)
-        e = Kid(di, "OutputFormat")
-        If e IsNot Nothing Then m.OutputFormat = e.Value.Trim()
+        If deviceInfo IsNot Nothing Then ReadSizes(XElement.Parse(deviceInfo), "Margin{0}", m)
+    End Sub
+
+    ' Page size and margins under e; margin is the name pattern of the margin elements.
+    Private Shared Sub ReadSizes(ByVal e As XElement, ByVal margin As String, ByVal m As ReportModel)
+        SetSize(Kid(e, "PageWidth"), m.PageWidth)
+        SetSize(Kid(e, "PageHeight"), m.PageHeight)
+        SetSize(Kid(e, String.Format(margin, "Left")), m.MarginLeft)
+        SetSize(Kid(e, String.Format(margin, "Right")), m.MarginRight)
+        SetSize(Kid(e, String.Format(margin, "Top")), m.MarginTop)
+        SetSize(Kid(e, String.Format(margin, "Bottom")), m.MarginBottom)
     End Sub
 
     ' RDL sizes: "21cm", "8.5in", "210mm", "595pt"; kept in inches.

@@ -289,36 +289,6 @@ Friend NotInheritable Class ReportWriters
 #End Region
 
 #Region "Images"
-    Public Shared Function ImageMime(ByVal fmt As String) As String
-        Select Case fmt
-            Case "PNG" : Return "image/png"
-            Case "BMP" : Return "image/bmp"
-            Case "GIF" : Return "image/gif"
-            Case "TIFF" : Return "image/tiff"
-            Case Else : Return "image/jpeg"
-        End Select
-    End Function
-
-    Public Shared Function ImageExtension(ByVal fmt As String) As String
-        Select Case fmt
-            Case "PNG" : Return "png"
-            Case "BMP" : Return "bmp"
-            Case "GIF" : Return "gif"
-            Case "TIFF" : Return "tif"
-            Case Else : Return "jpg"
-        End Select
-    End Function
-
-    Private Shared Function GdiFormat(ByVal fmt As String) As ImageFormat
-        Select Case fmt
-            Case "PNG" : Return ImageFormat.Png
-            Case "BMP" : Return ImageFormat.Bmp
-            Case "GIF" : Return ImageFormat.Gif
-            Case "TIFF" : Return ImageFormat.Tiff
-            Case Else : Return ImageFormat.Jpeg
-        End Select
-    End Function
-
     ' A family that has Chinese glyphs when one is installed.
     Private Shared Function FontName() As String
         Dim wanted As String() = {"SimSun", "宋体", "Microsoft YaHei", "WenQuanYi Micro Hei", "WenQuanYi Zen Hei", "Noto Sans CJK SC", "Droid Sans Fallback", "AR PL UMing CN"}
@@ -334,17 +304,9 @@ Friend NotInheritable Class ReportWriters
 
     Private Const Dpi As Single = 100.0F
 
-    ''' <summary>One image per page, page size and margins from the model, at 100 dpi.</summary>
-    Public Shared Function ImagePages(ByVal doc As ReportModel, ByVal fmt As String) As List(Of Byte())
-        Return DrawPages(doc, fmt, False)
-    End Function
-
-    ''' <summary>Everything on one image as wide as the page.</summary>
-    Public Shared Function ImageWhole(ByVal doc As ReportModel, ByVal fmt As String) As Byte()
-        Return DrawPages(doc, fmt, True)(0)
-    End Function
-
-    Private Shared Function DrawPages(ByVal doc As ReportModel, ByVal fmt As String, ByVal whole As Boolean) As List(Of Byte())
+    ''' <summary>One image per page (or, whole, everything on one image as wide as the page), page
+    ''' size and margins from the model, at 100 dpi.</summary>
+    Friend Shared Function DrawPages(ByVal doc As ReportModel, ByVal fmt As ImageFormat, ByVal whole As Boolean) As List(Of Byte())
         Dim result As New List(Of Byte())
         Dim pw As Integer = CInt(doc.PageWidth * Dpi), ph As Integer = CInt(doc.PageHeight * Dpi)
         Dim left As Single = CSng(doc.MarginLeft * Dpi), top As Single = CSng(doc.MarginTop * Dpi)
@@ -397,7 +359,7 @@ Friend NotInheritable Class ReportWriters
                         Next
                     End Using
                     Using ms As New MemoryStream()
-                        bmp.Save(ms, GdiFormat(fmt))
+                        bmp.Save(ms, fmt)
                         result.Add(ms.ToArray())
                     End Using
                 End Using
