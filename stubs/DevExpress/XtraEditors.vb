@@ -135,9 +135,19 @@ End Namespace
 
 Namespace DevExpress.XtraEditors.Repository
 
+    ''' <summary>Base of the editors' Properties; the designers bracket them in BeginInit/EndInit.</summary>
+    Public Class RepositoryItem
+        Implements ISupportInitialize
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+    End Class
+
     ''' <summary>TextEdit.Properties: forwards PasswordChar to the text box.</summary>
     Public Class RepositoryItemTextEdit
-        Implements ISupportInitialize
+        Inherits RepositoryItem
 
         Private ReadOnly _owner As TextBox
 
@@ -150,16 +160,11 @@ Namespace DevExpress.XtraEditors.Repository
                 _owner.PasswordChar = value
             End Set
         End Property
-
-        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
-        End Sub
-        Public Sub EndInit() Implements ISupportInitialize.EndInit
-        End Sub
     End Class
 
     ''' <summary>ComboBoxEdit.Properties: forwards to the combo box.</summary>
     Public Class RepositoryItemComboBox
-        Implements ISupportInitialize
+        Inherits RepositoryItem
 
         Private ReadOnly _owner As ComboBox
 
@@ -187,11 +192,6 @@ Namespace DevExpress.XtraEditors.Repository
                 _owner.MaxDropDownItems = value
             End Set
         End Property
-
-        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
-        End Sub
-        Public Sub EndInit() Implements ISupportInitialize.EndInit
-        End Sub
     End Class
 
 End Namespace
