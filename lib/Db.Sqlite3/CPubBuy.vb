@@ -23,9 +23,7 @@ Public Class CPubBuy
         Using tr As SQLiteTransaction = PostCommon.Begin()
             Dim head As DataTable = PostCommon.Table(tr, "select p_no,p_provider,p_post from store_in_main where p_no=@p0 and p_type=@p1", no, type)
             If head.Rows.Count = 0 Then Throw New Exception("该单据不存在！")
-            Dim posted As Boolean = PostCommon.Flag(head.Rows(0)("p_post"))
-            If check AndAlso posted Then Throw New Exception("该单据已经审核！")
-            If Not check AndAlso Not posted Then Throw New Exception("该单据还没有审核！")
+            PostCommon.CheckState(PostCommon.Flag(head.Rows(0)("p_post")), check)
             Dim provider As String = PostCommon.IdText(head.Rows(0)("p_provider"))
             If provider = "" Then Throw New Exception("该单据没有供应商，不允许该操作！")
 
@@ -42,11 +40,9 @@ Public Class CPubBuy
 
             Dim total As Double = 0
             ' Unapproving walks the lines backwards so the cost steps undo in reverse order.
-            Dim order As New List(Of DataRow)
-            For Each r As DataRow In lines.Rows
-                order.Add(r)
-            Next
+            Dim order As List(Of DataRow) = lines.Rows.Cast(Of DataRow)().ToList()
             If Not check Then order.Reverse()
+            Dim sign As Integer = If(check, 1, -1)
 
             For Each r As DataRow In order
                 Dim store As String = PostCommon.IdText(r("d_store"))
@@ -63,42 +59,19 @@ Public Class CPubBuy
                 End If
                 total += amount
 
-                If isIn Then
-                    UpdateCost(tr, pro, qty, amount, check)
-                    If check Then
-                        PostCommon.StockChange(tr, jxc, store, pro, qty, 0, True)
-                    Else
-                        PostCommon.StockChange(tr, jxc, store, pro, -qty, 0, False)
-                    End If
-                Else
-                    If check Then
-                        PostCommon.StockChange(tr, jxc, store, pro, 0, qty, False)
-                    Else
-                        PostCommon.StockChange(tr, jxc, store, pro, 0, -qty, False)
-                    End If
-                End If
+                If isIn Then UpdateCost(tr, pro, qty, amount, check)
+                PostCommon.StockChange(tr, jxc, store, pro, If(isIn, sign * qty, 0), If(isIn, 0, sign * qty), isIn AndAlso check)
                 If check Then
-                    If isIn Then
-                        PostCommon.StockLedger(tr, jxc, store, pro, no, type, qty, 0, If(qty = 0, price, amount / qty))
-                        PostCommon.Exec(tr, "update main_pro set d_lastbuy=datetime('now','localtime') where d_id=@p0", pro)
-                    Else
-                        PostCommon.StockLedger(tr, jxc, store, pro, no, type, 0, qty, If(qty = 0, price, amount / qty))
-                    End If
+                    PostCommon.StockLedger(tr, jxc, store, pro, no, type, If(isIn, qty, 0), If(isIn, 0, qty), If(qty = 0, price, amount / qty))
+                    If isIn Then PostCommon.Exec(tr, "update main_pro set d_lastbuy=datetime('now','localtime') where d_id=@p0", pro)
                 End If
             Next
 
+            Dim yin As Double = If(isIn, total, 0), yout As Double = If(isIn, 0, total)
             If check Then
-                If isIn Then
-                    PostCommon.PayableMove(tr, jxc, provider, total, 0, no, type)
-                Else
-                    PostCommon.PayableMove(tr, jxc, provider, 0, total, no, type)
-                End If
+                PostCommon.PayableMove(tr, jxc, provider, yin, yout, no, type)
             Else
-                If isIn Then
-                    PostCommon.PayableChange(tr, jxc, provider, -total, 0)
-                Else
-                    PostCommon.PayableChange(tr, jxc, provider, 0, -total)
-                End If
+                PostCommon.PayableChange(tr, jxc, provider, -yin, -yout)
                 PostCommon.Exec(tr, "delete from store_main_docu where d_no=@p0 and d_type=@p1", no, type)
                 PostCommon.Exec(tr, "delete from fina_yf_main_docu where d_no=@p0 and d_type=@p1", no, type)
             End If

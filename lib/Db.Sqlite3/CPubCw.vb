@@ -13,7 +13,7 @@ Public Class CPubCw
                 Dim head As DataTable = PostCommon.Table(tr, "select p_provider,p_account,p_sum,p_rem,p_post from fina_fk_main where p_no=@p0 and p_type=@p1", no, type)
                 If head.Rows.Count = 0 Then Throw New Exception("该单据不存在！")
                 Dim h As DataRow = head.Rows(0)
-                CheckState(PostCommon.Flag(h("p_post")), check)
+                PostCommon.CheckState(PostCommon.Flag(h("p_post")), check)
                 Dim provider As String = PostCommon.IdText(h("p_provider"))
                 Dim account As String = PostCommon.IdText(h("p_account"))
                 If provider = "" Then Throw New Exception("该单据没有供应商，不允许该操作！")
@@ -24,11 +24,8 @@ Public Class CPubCw
                 If check Then
                     If total = 0 Then Throw New Exception("付款金额不能为0！")
                     ' When lines name the paid documents, they must add up to the header amount.
-                    Dim lineCount As Double = PostCommon.Num(PostCommon.Scalar(tr, "select count(*) from fina_fk_docu where d_no=@p0", no))
-                    If lineCount > 0 Then
-                        Dim lineSum As Double = PostCommon.Num(PostCommon.Scalar(tr, "select sum(d_sum) from fina_fk_docu where d_no=@p0", no))
-                        If Math.Abs(lineSum - total) > 0.005 Then Throw New Exception("付款金额与明细金额合计不一致！")
-                    End If
+                    Dim lineSum As Object = PostCommon.Scalar(tr, "select sum(d_sum) from fina_fk_docu where d_no=@p0", no)
+                    If lineSum IsNot Nothing AndAlso Math.Abs(PostCommon.Num(lineSum) - total) > 0.005 Then Throw New Exception("付款金额与明细金额合计不一致！")
                     PostCommon.AccountMove(tr, jxc, account, 0, total, no, type, h("p_rem"))
                     PostCommon.PayableMove(tr, jxc, provider, 0, total, no, type)
                 Else
@@ -55,7 +52,7 @@ Public Class CPubCw
                 Dim head As DataTable = PostCommon.Table(tr, "select p_account,p_sum,p_rem,p_post from fina_order_main where p_no=@p0 and p_type=@p1", no, type)
                 If head.Rows.Count = 0 Then Throw New Exception("该单据不存在！")
                 Dim h As DataRow = head.Rows(0)
-                CheckState(PostCommon.Flag(h("p_post")), check)
+                PostCommon.CheckState(PostCommon.Flag(h("p_post")), check)
                 Dim account As String = PostCommon.IdText(h("p_account"))
                 If account = "" Then Throw New Exception("该单据没有账户，不允许该操作！")
                 Dim total As Double = PostCommon.Num(h("p_sum"))
@@ -63,11 +60,7 @@ Public Class CPubCw
 
                 If check Then
                     If total = 0 Then Throw New Exception("金额不能为0！")
-                    If isIn Then
-                        PostCommon.AccountMove(tr, jxc, account, total, 0, no, type, h("p_rem"))
-                    Else
-                        PostCommon.AccountMove(tr, jxc, account, 0, total, no, type, h("p_rem"))
-                    End If
+                    PostCommon.AccountMove(tr, jxc, account, If(isIn, total, 0), If(isIn, 0, total), no, type, h("p_rem"))
                 Else
                     PostCommon.CheckLedgerOpen(tr, "fina_docu", no, type, jxc)
                     Undo(tr, jxc, no, type)
@@ -78,11 +71,6 @@ Public Class CPubCw
             End Using
         End Sub
     End Class
-
-    Private Shared Sub CheckState(ByVal posted As Boolean, ByVal check As Boolean)
-        If check AndAlso posted Then Throw New Exception("该单据已经审核！")
-        If Not check AndAlso Not posted Then Throw New Exception("该单据还没有审核！")
-    End Sub
 
     ''' <summary>Reverses and removes a document's account and payable ledger rows.</summary>
     Private Shared Sub Undo(ByVal tr As SQLiteTransaction, ByVal jxc As String, ByVal no As String, ByVal type As String)

@@ -9,15 +9,13 @@ Public Class CPubMain
         Public Shared Event UpdateEvent(ByVal id As Guid)
 
         Public Shared Sub Add(ByVal name As String, ByVal usrId As String)
-            If name Is Nothing OrElse name.Trim() = "" Then Throw New Exception("请输入供应商名称！")
-            name = name.Trim()
             Dim id As Guid = Guid.NewGuid()
             Using tr As SQLiteTransaction = PostCommon.Begin()
                 If PostCommon.Scalar(tr, "select d_id from main_company where d_type=0 and d_name=@p0", name) IsNot Nothing Then
                     Throw New Exception("供应商【" & name & "】已经存在！")
                 End If
                 PostCommon.Exec(tr, "insert into main_company(d_id,d_name,d_type,d_enable,d_input,d_inputtime) values(@p0,@p1,0,1,@p2,datetime('now','localtime'))",
-                                id, name, If(String.IsNullOrEmpty(usrId), Nothing, usrId.ToLowerInvariant()))
+                                id, name, usrId.ToLowerInvariant())
                 tr.Commit()
             End Using
             RaiseEvent UpdateEvent(id)

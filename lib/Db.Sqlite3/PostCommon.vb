@@ -25,21 +25,19 @@ Friend NotInheritable Class PostCommon
     ' Parameters are @p0, @p1, ... in argument order. Guids go in as lowercase text.
     Private Shared Function Cmd(ByVal tr As SQLiteTransaction, ByVal sql As String, ByVal args() As Object) As SQLiteCommand
         Dim c As New SQLiteCommand(sql, tr.Connection, tr)
-        If args IsNot Nothing Then
-            For i As Integer = 0 To args.Length - 1
-                Dim v As Object = args(i)
-                If v Is Nothing Then
-                    v = DBNull.Value
-                ElseIf TypeOf v Is Guid Then
-                    v = CType(v, Guid).ToString().ToLowerInvariant()
-                ElseIf TypeOf v Is Boolean Then
-                    v = If(CBool(v), 1, 0)
-                ElseIf TypeOf v Is DateTime Then
-                    v = CType(v, DateTime).ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture)
-                End If
-                c.Parameters.Add(New SQLiteParameter("@p" & i.ToString(), v))
-            Next
-        End If
+        For i As Integer = 0 To args.Length - 1
+            Dim v As Object = args(i)
+            If v Is Nothing Then
+                v = DBNull.Value
+            ElseIf TypeOf v Is Guid Then
+                v = CType(v, Guid).ToString().ToLowerInvariant()
+            ElseIf TypeOf v Is Boolean Then
+                v = If(CBool(v), 1, 0)
+            ElseIf TypeOf v Is DateTime Then
+                v = CType(v, DateTime).ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture)
+            End If
+            c.Parameters.Add(New SQLiteParameter("@p" & i.ToString(), v))
+        Next
         Return c
     End Function
 
@@ -98,6 +96,12 @@ Friend NotInheritable Class PostCommon
         If o Is Nothing OrElse o.ToString().Trim() = "" Then Throw New Exception("系统未设置进销存期间！")
         Return o.ToString().Trim()
     End Function
+
+    ''' <summary>Approving needs an unapproved document, unapproving an approved one.</summary>
+    Friend Shared Sub CheckState(ByVal posted As Boolean, ByVal check As Boolean)
+        If check AndAlso posted Then Throw New Exception("该单据已经审核！")
+        If Not check AndAlso Not posted Then Throw New Exception("该单据还没有审核！")
+    End Sub
 
     ''' <summary>
     ''' A posted document may be unposted only while all its ledger rows lie in the open period.
