@@ -60,51 +60,31 @@ Partial Public Class SqliteDb
 
 #Region "Commands"
     ''' <summary>
-    ''' Commands for each statement of sql, in order. Parameters are copied into each command:
+    ''' Commands for each statement, in order. The given parameters are copied into each command:
     ''' named ones (@x) into all of them, positional ones (?) in order of the placeholders.
     ''' </summary>
-    Private Shared Iterator Function Commands(ByVal sql As String, ByVal params As SQLiteParameter(), ByVal conn As SQLiteConnection) As IEnumerable(Of SQLiteCommand)
-        Dim stmts As List(Of SqlStatement) = SqlText.Split(sql)
+    Private Shared Iterator Function Commands(ByVal stmts As List(Of SqlStatement), ByVal params As SQLiteParameter(), ByVal conn As SQLiteConnection) As IEnumerable(Of SQLiteCommand)
+        Dim given As SQLiteParameter() = If(params, {}).Where(Function(p) p IsNot Nothing).ToArray()
         Dim positional As Boolean = stmts.Any(Function(s) s.Placeholders > 0)
         Dim nextParam As Integer = 0
         For Each st As SqlStatement In stmts
             Dim cmd As New SQLiteCommand(st.Text, conn)
-            If params IsNot Nothing Then
-                If positional Then
-                    For i As Integer = 1 To st.Placeholders
-                        If nextParam >= params.Length Then Exit For
-                        cmd.Parameters.Add(Unnamed(params(nextParam)))
-                        nextParam += 1
-                    Next
-                Else
-                    For Each p As SQLiteParameter In params
-                        If p IsNot Nothing Then cmd.Parameters.Add(CType(p.Clone(), SQLiteParameter))
-                    Next
-                End If
-            End If
+            For Each p As SQLiteParameter In If(positional, given.Skip(nextParam).Take(st.Placeholders), given)
+                Dim c As SQLiteParameter = CType(p.Clone(), SQLiteParameter)
+                ' A copy without a name binds to the next "?".
+                If positional Then c.ParameterName = Nothing
+                cmd.Parameters.Add(c)
+            Next
+            nextParam += st.Placeholders
             Yield cmd
         Next
     End Function
 
-    ' A copy without a name, so it binds to the next "?".
-    Private Shared Function Unnamed(ByVal p As SQLiteParameter) As SQLiteParameter
-        Dim c As SQLiteParameter = CType(p.Clone(), SQLiteParameter)
-        c.ParameterName = Nothing
-        Return c
-    End Function
-
-    ''' <summary>One command for all statements (readers and scalars); "?" parameters lose their names.</summary>
+    ''' <summary>One command for all statements of sql (readers and scalars).</summary>
     Private Shared Function Command(ByVal sql As String, ByVal params As SQLiteParameter()) As SQLiteCommand
         Dim stmts As List(Of SqlStatement) = SqlText.Split(sql)
-        Dim cmd As New SQLiteCommand(String.Join(";" & vbLf, stmts.Select(Function(s) s.Text)), OpenConn())
-        If params IsNot Nothing Then
-            Dim positional As Boolean = stmts.Any(Function(s) s.Placeholders > 0)
-            For Each p As SQLiteParameter In params
-                If p Is Nothing Then Continue For
-                cmd.Parameters.Add(If(positional, Unnamed(p), CType(p.Clone(), SQLiteParameter)))
-            Next
-        End If
-        Return cmd
+        Dim one As New SqlStatement With {.Text = String.Join(";" & vbLf, stmts.Select(Function(s) s.Text)), .Placeholders = stmts.Sum(Function(s) s.Placeholders)}
+        Return Commands(New List(Of SqlStatement) From {one}, params, OpenConn()).First()
     End Function
 
     ''' <summary>
@@ -120,7 +100,7 @@ Partial Public Class SqliteDb
             Dim conn As SQLiteConnection = OpenConn()
             Dim baseName As String = If(String.IsNullOrEmpty(tablename), "Table", tablename)
             Dim k As Integer = 0
-            For Each cmd As SQLiteCommand In Commands(sql, params, conn)
+            For Each cmd As SQLiteCommand In Commands(SqlText.Split(sql), params, conn)
                 Using cmd
                     Using da As New SQLiteDataAdapter(cmd)
                         Dim dt As New DataTable
@@ -154,7 +134,7 @@ Partial Public Class SqliteDb
     Public Shared Function ExecData(ByVal sql As String, Optional ByVal params As SQLiteParameter() = Nothing) As Integer
         SyncLock _lock
             Dim conn As SQLiteConnection = OpenConn()
-            Dim cmds As List(Of SQLiteCommand) = Commands(sql, params, conn).ToList()
+            Dim cmds As List(Of SQLiteCommand) = Commands(SqlText.Split(sql), params, conn).ToList()
             ' Disposing an uncommitted transaction rolls it back.
             Using tr As SQLiteTransaction = If(cmds.Count > 1 AndAlso conn.AutoCommit, conn.BeginTransaction(), Nothing)
                 Dim total As Integer = 0
