@@ -96,26 +96,18 @@ Friend NotInheritable Class ReportWriters
                 w.WriteProcessingInstruction("mso-application", "progid=""Excel.Sheet""")
                 w.WriteStartElement("", "Workbook", ns)
                 w.WriteAttributeString("xmlns", "ss", Nothing, ns)
-                w.WriteStartElement("", "Styles", ns)
-                w.WriteStartElement("", "Style", ns)
-                w.WriteAttributeString("ss", "ID", ns, "h")
-                w.WriteStartElement("", "Font", ns)
-                w.WriteAttributeString("ss", "Bold", ns, "1")
-                w.WriteEndElement()
-                w.WriteEndElement()
-                w.WriteEndElement()
                 w.WriteStartElement("", "Worksheet", ns)
                 w.WriteAttributeString("ss", "Name", ns, SheetName(doc.Title))
                 w.WriteStartElement("", "Table", ns)
                 If doc.Title <> "" Then
-                    WriteRow(w, ns, New Object() {doc.Title}, True)
-                    WriteRow(w, ns, New Object() {}, False)
+                    WriteRow(w, ns, New Object() {doc.Title})
+                    WriteRow(w, ns, New Object() {})
                 End If
                 For ti As Integer = 0 To doc.Tables.Count - 1
-                    If ti > 0 Then WriteRow(w, ns, New Object() {}, False)
-                    WriteRow(w, ns, doc.Tables(ti).Headers.ToArray(), True)
+                    If ti > 0 Then WriteRow(w, ns, New Object() {})
+                    WriteRow(w, ns, doc.Tables(ti).Headers.ToArray())
                     For Each r As Object() In doc.Tables(ti).Rows
-                        WriteRow(w, ns, r, False)
+                        WriteRow(w, ns, r)
                     Next
                 Next
                 w.WriteEndElement()
@@ -138,11 +130,10 @@ Friend NotInheritable Class ReportWriters
         Return s
     End Function
 
-    Private Shared Sub WriteRow(ByVal w As XmlWriter, ByVal ns As String, ByVal cells As Object(), ByVal bold As Boolean)
+    Private Shared Sub WriteRow(ByVal w As XmlWriter, ByVal ns As String, ByVal cells As Object())
         w.WriteStartElement("", "Row", ns)
         For Each v As Object In cells
             w.WriteStartElement("", "Cell", ns)
-            If bold Then w.WriteAttributeString("ss", "StyleID", ns, "h")
             If v IsNot Nothing AndAlso Not IsDBNull(v) Then
                 w.WriteStartElement("", "Data", ns)
                 If ReportModel.IsNumber(v) Then
@@ -163,24 +154,16 @@ Friend NotInheritable Class ReportWriters
 #Region "PDF"
     ' Text widths in em: ASCII is half width in the Adobe GB1 font, everything else full width.
     Private Shared Function EmWidth(ByVal s As String) As Single
-        Dim n As Single = 0
-        For Each c As Char In s
-            n += If(AscW(c) < 128, 0.6F, 1.0F)
-        Next
-        Return n
+        Return s.Sum(Function(c) If(AscW(c) < 128, 0.6F, 1.0F))
     End Function
 
+    ' The longest start of s at most maxEm wide.
     Private Shared Function FitText(ByVal s As String, ByVal maxEm As Single) As String
-        If EmWidth(s) <= maxEm Then Return s
-        Dim n As Single = 0
-        Dim sb As New StringBuilder
-        For Each c As Char In s
-            Dim cw As Single = If(AscW(c) < 128, 0.6F, 1.0F)
-            If n + cw > maxEm Then Exit For
-            sb.Append(c)
-            n += cw
-        Next
-        Return sb.ToString()
+        Dim n As Integer = s.Length
+        While EmWidth(s.Substring(0, n)) > maxEm
+            n -= 1
+        End While
+        Return s.Substring(0, n)
     End Function
 
     ' One text item: ASCII runs in Helvetica (F2), other runs in the GB1 font (F1, UCS-2 hex).
