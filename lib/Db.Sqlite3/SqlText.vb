@@ -20,7 +20,6 @@ Friend NotInheritable Class SqlText
 
     Public Shared Function Split(ByVal sql As String) As List(Of SqlStatement)
         Dim result As New List(Of SqlStatement)
-        If sql Is Nothing Then Return result
         Dim cur As New StringBuilder
         Dim ph As Integer = 0
         Dim depth As Integer = 0
@@ -29,13 +28,12 @@ Friend NotInheritable Class SqlText
         Dim n As Integer = sql.Length
         While i < n
             Dim c As Char = sql(i)
-            ' Quoted text and identifiers.
-            If c = "'"c OrElse c = """"c OrElse c = "`"c OrElse c = "["c Then
-                Dim close As Char = If(c = "["c, "]"c, c)
+            ' Quoted text ('' inside stays quoted).
+            If c = "'"c Then
                 Dim j As Integer = i + 1
                 While j < n
-                    If sql(j) = close Then
-                        If close <> "]"c AndAlso j + 1 < n AndAlso sql(j + 1) = close Then
+                    If sql(j) = "'"c Then
+                        If j + 1 < n AndAlso sql(j + 1) = "'"c Then
                             j += 2
                             Continue While
                         End If
@@ -47,21 +45,6 @@ Friend NotInheritable Class SqlText
                 cur.Append(sql, i, j - i + 1)
                 i = j + 1
                 lineStart = False
-                Continue While
-            End If
-            ' Comments.
-            If c = "-"c AndAlso i + 1 < n AndAlso sql(i + 1) = "-"c Then
-                Dim j As Integer = sql.IndexOf(ControlChars.Lf, i)
-                If j < 0 Then j = n
-                cur.Append(sql, i, j - i)
-                i = j
-                Continue While
-            End If
-            If c = "/"c AndAlso i + 1 < n AndAlso sql(i + 1) = "*"c Then
-                Dim j As Integer = sql.IndexOf("*/", i + 2, StringComparison.Ordinal)
-                j = If(j < 0, n, j + 2)
-                cur.Append(sql, i, j - i)
-                i = j
                 Continue While
             End If
             If c = ControlChars.Lf OrElse c = ControlChars.Cr Then
