@@ -146,10 +146,7 @@ Friend NotInheritable Class PostCommon
     End Sub
 
     Friend Shared Sub AccountChange(ByVal tr As SQLiteTransaction, ByVal jxc As String, ByVal account As String, ByVal ain As Double, ByVal aout As Double)
-        Dim n As Integer = Exec(tr, "update fina_main set d_in=d_in+@p0,d_out=d_out+@p1,d_qm=d_qm+@p0-@p1,d_lastsave=datetime('now','localtime') where d_account=@p2", ain, aout, account)
-        If n = 0 Then
-            Exec(tr, "insert into fina_main(d_account,d_jxcdate,d_qc,d_in,d_out,d_qm,d_lastsave) values(@p0,@p1,0,@p2,@p3,@p2-@p3,datetime('now','localtime'))", account, jxc, ain, aout)
-        End If
+        BalanceChange(tr, "fina_main", "d_account", jxc, account, ain, aout)
     End Sub
 
     ''' <summary>Payable to a supplier in fina_yf_main plus a fina_yf_main_docu ledger row.</summary>
@@ -161,9 +158,14 @@ Friend NotInheritable Class PostCommon
     End Sub
 
     Friend Shared Sub PayableChange(ByVal tr As SQLiteTransaction, ByVal jxc As String, ByVal provider As String, ByVal yin As Double, ByVal yout As Double)
-        Dim n As Integer = Exec(tr, "update fina_yf_main set d_in=d_in+@p0,d_out=d_out+@p1,d_qm=d_qm+@p0-@p1,d_lastsave=datetime('now','localtime') where d_provider=@p2", yin, yout, provider)
+        BalanceChange(tr, "fina_yf_main", "d_provider", jxc, provider, yin, yout)
+    End Sub
+
+    ' Adds qin/qout to the balance row of key in table (keyed by keyCol), making the row when missing.
+    Private Shared Sub BalanceChange(ByVal tr As SQLiteTransaction, ByVal table As String, ByVal keyCol As String, ByVal jxc As String, ByVal key As String, ByVal qin As Double, ByVal qout As Double)
+        Dim n As Integer = Exec(tr, "update " & table & " set d_in=d_in+@p0,d_out=d_out+@p1,d_qm=d_qm+@p0-@p1,d_lastsave=datetime('now','localtime') where " & keyCol & "=@p2", qin, qout, key)
         If n = 0 Then
-            Exec(tr, "insert into fina_yf_main(d_provider,d_jxcdate,d_qc,d_in,d_out,d_qm,d_lastsave) values(@p0,@p1,0,@p2,@p3,@p2-@p3,datetime('now','localtime'))", provider, jxc, yin, yout)
+            Exec(tr, "insert into " & table & "(" & keyCol & ",d_jxcdate,d_qc,d_in,d_out,d_qm,d_lastsave) values(@p0,@p1,0,@p2,@p3,@p2-@p3,datetime('now','localtime'))", key, jxc, qin, qout)
         End If
     End Sub
 #End Region
