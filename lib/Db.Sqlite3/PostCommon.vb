@@ -17,40 +17,27 @@ Friend NotInheritable Class PostCommon
     Private Sub New()
     End Sub
 
-    ''' <summary>Opens the shared connection if needed and starts a transaction on it.</summary>
+    ''' <summary>Starts a transaction on the shared connection (opened); disposing it uncommitted rolls back.</summary>
     Friend Shared Function Begin() As SQLiteTransaction
-        Dim conn As SQLiteConnection = SqliteDb.P_conn
-        If conn.State <> ConnectionState.Open Then conn.Open()
-        Return conn.BeginTransaction()
+        Return SqliteDb.OpenConn().BeginTransaction()
     End Function
-
-    ''' <summary>Rolls back without hiding the original error.</summary>
-    Friend Shared Sub Rollback(ByVal tr As SQLiteTransaction)
-        If tr Is Nothing Then Return
-        Try
-            tr.Rollback()
-        Catch
-        End Try
-    End Sub
 
     ' Parameters are @p0, @p1, ... in argument order. Guids go in as lowercase text.
     Private Shared Function Cmd(ByVal tr As SQLiteTransaction, ByVal sql As String, ByVal args() As Object) As SQLiteCommand
         Dim c As New SQLiteCommand(sql, tr.Connection, tr)
-        If args IsNot Nothing Then
-            For i As Integer = 0 To args.Length - 1
-                Dim v As Object = args(i)
-                If v Is Nothing Then
-                    v = DBNull.Value
-                ElseIf TypeOf v Is Guid Then
-                    v = CType(v, Guid).ToString().ToLowerInvariant()
-                ElseIf TypeOf v Is Boolean Then
-                    v = If(CBool(v), 1, 0)
-                ElseIf TypeOf v Is DateTime Then
-                    v = CType(v, DateTime).ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture)
-                End If
-                c.Parameters.Add(New SQLiteParameter("@p" & i.ToString(), v))
-            Next
-        End If
+        For i As Integer = 0 To args.Length - 1
+            Dim v As Object = args(i)
+            If v Is Nothing Then
+                v = DBNull.Value
+            ElseIf TypeOf v Is Guid Then
+                v = CType(v, Guid).ToString().ToLowerInvariant()
+            ElseIf TypeOf v Is Boolean Then
+                v = If(CBool(v), 1, 0)
+            ElseIf TypeOf v Is DateTime Then
+                v = CType(v, DateTime).ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture)
+            End If
+            c.Parameters.Add(New SQLiteParameter("@p" & i.ToString(), v))
+        Next
         Return c
     End Function
 
@@ -110,6 +97,12 @@ Friend NotInheritable Class PostCommon
         Return o.ToString().Trim()
     End Function
 
+    ''' <summary>Approving needs an unapproved document, unapproving an approved one.</summary>
+    Friend Shared Sub CheckState(ByVal posted As Boolean, ByVal check As Boolean)
+        If check AndAlso posted Then Throw New Exception("该单据已经审核！")
+        If Not check AndAlso Not posted Then Throw New Exception("该单据还没有审核！")
+    End Sub
+
     ''' <summary>
     ''' A posted document may be unposted only while all its ledger rows lie in the open period.
     ''' </summary>
@@ -153,10 +146,7 @@ Friend NotInheritable Class PostCommon
     End Sub
 
     Friend Shared Sub AccountChange(ByVal tr As SQLiteTransaction, ByVal jxc As String, ByVal account As String, ByVal ain As Double, ByVal aout As Double)
-        Dim n As Integer = Exec(tr, "update fina_main set d_in=d_in+@p0,d_out=d_out+@p1,d_qm=d_qm+@p0-@p1,d_lastsave=datetime('now','localtime') where d_account=@p2", ain, aout, account)
-        If n = 0 Then
-            Exec(tr, "insert into fina_main(d_account,d_jxcdate,d_qc,d_in,d_out,d_qm,d_lastsave) values(@p0,@p1,0,@p2,@p3,@p2-@p3,datetime('now','localtime'))", account, jxc, ain, aout)
-        End If
+        BalanceChange(tr, "fina_main", "d_account", jxc, account, ain, aout)
     End Sub
 
     ''' <summary>Payable to a supplier in fina_yf_main plus a fina_yf_main_docu ledger row.</summary>
@@ -168,9 +158,14 @@ Friend NotInheritable Class PostCommon
     End Sub
 
     Friend Shared Sub PayableChange(ByVal tr As SQLiteTransaction, ByVal jxc As String, ByVal provider As String, ByVal yin As Double, ByVal yout As Double)
-        Dim n As Integer = Exec(tr, "update fina_yf_main set d_in=d_in+@p0,d_out=d_out+@p1,d_qm=d_qm+@p0-@p1,d_lastsave=datetime('now','localtime') where d_provider=@p2", yin, yout, provider)
+        BalanceChange(tr, "fina_yf_main", "d_provider", jxc, provider, yin, yout)
+    End Sub
+
+    ' Adds qin/qout to the balance row of key in table (keyed by keyCol), making the row when missing.
+    Private Shared Sub BalanceChange(ByVal tr As SQLiteTransaction, ByVal table As String, ByVal keyCol As String, ByVal jxc As String, ByVal key As String, ByVal qin As Double, ByVal qout As Double)
+        Dim n As Integer = Exec(tr, "update " & table & " set d_in=d_in+@p0,d_out=d_out+@p1,d_qm=d_qm+@p0-@p1,d_lastsave=datetime('now','localtime') where " & keyCol & "=@p2", qin, qout, key)
         If n = 0 Then
-            Exec(tr, "insert into fina_yf_main(d_provider,d_jxcdate,d_qc,d_in,d_out,d_qm,d_lastsave) values(@p0,@p1,0,@p2,@p3,@p2-@p3,datetime('now','localtime'))", provider, jxc, yin, yout)
+            Exec(tr, "insert into " & table & "(" & keyCol & ",d_jxcdate,d_qc,d_in,d_out,d_qm,d_lastsave) values(@p0,@p1,0,@p2,@p3,@p2-@p3,datetime('now','localtime'))", key, jxc, qin, qout)
         End If
     End Sub
 #End Region

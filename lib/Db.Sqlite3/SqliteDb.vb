@@ -19,9 +19,8 @@ Partial Public Class SqliteDb
     ''' </summary>
     Public Shared ReadOnly Property P_dbfilepath As String
         Get
-            Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
-            If Not (dir.EndsWith("\") OrElse dir.EndsWith("/")) Then dir &= "\"
-            Return dir & "data\welrono.db"
+            ' BaseDirectory may lack the trailing separator (it does under the test runner).
+            Return AppDomain.CurrentDomain.BaseDirectory.TrimEnd("\"c, "/"c) & "\data\welrono.db"
         End Get
     End Property
 
@@ -54,7 +53,6 @@ Partial Public Class SqliteDb
     ''' <summary>The shared connection, opened.</summary>
     Friend Shared Function OpenConn() As SQLiteConnection
         Dim c As SQLiteConnection = P_conn
-        If c.State = ConnectionState.Broken Then c.Close()
         If c.State = ConnectionState.Closed Then c.Open()
         Return c
     End Function
@@ -62,51 +60,31 @@ Partial Public Class SqliteDb
 
 #Region "Commands"
     ''' <summary>
-    ''' Commands for each statement of sql, in order. Parameters are copied into each command:
+    ''' Commands for each statement, in order. The given parameters are copied into each command:
     ''' named ones (@x) into all of them, positional ones (?) in order of the placeholders.
     ''' </summary>
-    Private Shared Iterator Function Commands(ByVal sql As String, ByVal params As SQLiteParameter(), ByVal conn As SQLiteConnection) As IEnumerable(Of SQLiteCommand)
-        Dim stmts As List(Of SqlStatement) = SqlText.Split(sql)
+    Private Shared Iterator Function Commands(ByVal stmts As List(Of SqlStatement), ByVal params As SQLiteParameter(), ByVal conn As SQLiteConnection) As IEnumerable(Of SQLiteCommand)
+        Dim given As SQLiteParameter() = If(params, {}).Where(Function(p) p IsNot Nothing).ToArray()
         Dim positional As Boolean = stmts.Any(Function(s) s.Placeholders > 0)
         Dim nextParam As Integer = 0
         For Each st As SqlStatement In stmts
             Dim cmd As New SQLiteCommand(st.Text, conn)
-            If params IsNot Nothing Then
-                If positional Then
-                    For i As Integer = 1 To st.Placeholders
-                        If nextParam >= params.Length Then Exit For
-                        cmd.Parameters.Add(Unnamed(params(nextParam)))
-                        nextParam += 1
-                    Next
-                Else
-                    For Each p As SQLiteParameter In params
-                        If p IsNot Nothing Then cmd.Parameters.Add(CType(p.Clone(), SQLiteParameter))
-                    Next
-                End If
-            End If
+            For Each p As SQLiteParameter In If(positional, given.Skip(nextParam).Take(st.Placeholders), given)
+                Dim c As SQLiteParameter = CType(p.Clone(), SQLiteParameter)
+                ' A copy without a name binds to the next "?".
+                If positional Then c.ParameterName = Nothing
+                cmd.Parameters.Add(c)
+            Next
+            nextParam += st.Placeholders
             Yield cmd
         Next
     End Function
 
-    ' A copy without a name, so it binds to the next "?".
-    Private Shared Function Unnamed(ByVal p As SQLiteParameter) As SQLiteParameter
-        Dim c As SQLiteParameter = CType(p.Clone(), SQLiteParameter)
-        c.ParameterName = Nothing
-        Return c
-    End Function
-
-    ''' <summary>One command for all statements (readers and scalars); "?" parameters lose their names.</summary>
+    ''' <summary>One command for all statements of sql (readers and scalars).</summary>
     Private Shared Function Command(ByVal sql As String, ByVal params As SQLiteParameter()) As SQLiteCommand
         Dim stmts As List(Of SqlStatement) = SqlText.Split(sql)
-        Dim cmd As New SQLiteCommand(String.Join(";" & vbLf, stmts.Select(Function(s) s.Text)), OpenConn())
-        If params IsNot Nothing Then
-            Dim positional As Boolean = stmts.Any(Function(s) s.Placeholders > 0)
-            For Each p As SQLiteParameter In params
-                If p Is Nothing Then Continue For
-                cmd.Parameters.Add(If(positional, Unnamed(p), CType(p.Clone(), SQLiteParameter)))
-            Next
-        End If
-        Return cmd
+        Dim one As New SqlStatement With {.Text = String.Join(";" & vbLf, stmts.Select(Function(s) s.Text)), .Placeholders = stmts.Sum(Function(s) s.Placeholders)}
+        Return Commands(New List(Of SqlStatement) From {one}, params, OpenConn()).First()
     End Function
 
     ''' <summary>
@@ -122,7 +100,7 @@ Partial Public Class SqliteDb
             Dim conn As SQLiteConnection = OpenConn()
             Dim baseName As String = If(String.IsNullOrEmpty(tablename), "Table", tablename)
             Dim k As Integer = 0
-            For Each cmd As SQLiteCommand In Commands(sql, params, conn)
+            For Each cmd As SQLiteCommand In Commands(SqlText.Split(sql), params, conn)
                 Using cmd
                     Using da As New SQLiteDataAdapter(cmd)
                         Dim dt As New DataTable
@@ -156,32 +134,19 @@ Partial Public Class SqliteDb
     Public Shared Function ExecData(ByVal sql As String, Optional ByVal params As SQLiteParameter() = Nothing) As Integer
         SyncLock _lock
             Dim conn As SQLiteConnection = OpenConn()
-            Dim cmds As List(Of SQLiteCommand) = Commands(sql, params, conn).ToList()
-            Dim tr As SQLiteTransaction = Nothing
-            If cmds.Count > 1 AndAlso conn.AutoCommit Then tr = conn.BeginTransaction()
-            Dim total As Integer = 0
-            Try
+            Dim cmds As List(Of SQLiteCommand) = Commands(SqlText.Split(sql), params, conn).ToList()
+            ' Disposing an uncommitted transaction rolls it back.
+            Using tr As SQLiteTransaction = If(cmds.Count > 1 AndAlso conn.AutoCommit, conn.BeginTransaction(), Nothing)
+                Dim total As Integer = 0
                 For Each cmd As SQLiteCommand In cmds
-                    If tr IsNot Nothing Then cmd.Transaction = tr
-                    Dim n As Integer = cmd.ExecuteNonQuery()
-                    If n > 0 Then total += n
+                    Using cmd
+                        cmd.Transaction = tr
+                        total += Math.Max(0, cmd.ExecuteNonQuery())
+                    End Using
                 Next
                 If tr IsNot Nothing Then tr.Commit()
-            Catch
-                If tr IsNot Nothing Then
-                    Try
-                        tr.Rollback()
-                    Catch
-                    End Try
-                End If
-                Throw
-            Finally
-                If tr IsNot Nothing Then tr.Dispose()
-                For Each cmd As SQLiteCommand In cmds
-                    cmd.Dispose()
-                Next
-            End Try
-            Return total
+                Return total
+            End Using
         End SyncLock
     End Function
 
@@ -202,13 +167,9 @@ Partial Public Class SqliteDb
         Return DateTime.ParseExact(CStr(v), "yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture)
     End Function
 
-    ''' <summary>A new lowercase GUID for table.field that no row uses yet.</summary>
+    ''' <summary>A new lowercase GUID for an insert into table.field (GUIDs do not repeat).</summary>
     Public Shared Function GetId(ByVal table As String, ByVal field As String) As String
-        Do
-            Dim id As String = Guid.NewGuid().ToString().ToLowerInvariant()
-            Dim n As Object = ExecScalar("select count(*) from " & table & " where lower(" & field & ")=@id", New SQLiteParameter() {New SQLiteParameter("@id", id)})
-            If n Is Nothing OrElse Convert.ToInt64(n) = 0 Then Return id
-        Loop
+        Return Guid.NewGuid().ToString()
     End Function
 #End Region
 
@@ -221,12 +182,11 @@ Partial Public Class SqliteDb
     ''' grpIdList (a quoted SQL list such as 'g1','g2').
     ''' </summary>
     Public Shared Sub GetQxDv(ByVal grpIdList As String, ByVal usrId As String)
-        Dim list As String = If(String.IsNullOrEmpty(grpIdList), "''", grpIdList.ToLowerInvariant())
         Dim sql As String = "select d_mdlid,d_win,d_op from r_usrright where lower(d_usrid)=@usrid" & vbCrLf &
-            "union select d_mdlid,d_win,d_op from r_grpright where lower(d_grpid) in (" & list & ")" &
+            "union select d_mdlid,d_win,d_op from r_grpright where lower(d_grpid) in (" & grpIdList.ToLowerInvariant() & ")" &
             " and lower(d_grpid) in (select lower(d_id) from r_grp where ifnull(d_enable,1)<>0)"
         Dim found As New HashSet(Of String)
-        Using dr As SQLiteDataReader = ExecReader(sql, New SQLiteParameter() {New SQLiteParameter("@usrid", If(usrId, "").ToLowerInvariant())})
+        Using dr As SQLiteDataReader = ExecReader(sql, New SQLiteParameter() {New SQLiteParameter("@usrid", usrId.ToLowerInvariant())})
             While dr.Read()
                 found.Add(RightKey(Convert.ToString(dr(0)), Convert.ToString(dr(1)), Convert.ToString(dr(2))))
             End While
@@ -240,7 +200,7 @@ Partial Public Class SqliteDb
     End Function
 
     Private Shared Function RightKey(ByVal mdl As String, ByVal win As String, ByVal op As String) As String
-        Return (If(mdl, "").Trim() & "|" & If(win, "").Trim() & "|" & If(op, "").Trim()).ToLowerInvariant()
+        Return (mdl & "|" & win & "|" & op).ToLowerInvariant()
     End Function
 #End Region
 
