@@ -22,17 +22,22 @@ Public Class PortWork
     Public Sub Write(ByVal s As String)
         Dim data As Byte() = ToBytes(s)
         If P_port.StartsWith("COM", StringComparison.OrdinalIgnoreCase) OrElse P_port.StartsWith("/dev/tty", StringComparison.Ordinal) Then
-            Using sp As New SerialPort(P_port, _rate)
-                sp.Open()
-                sp.Write(data, 0, data.Length)
-            End Using
-        Else
-            Using fs As New FileStream(P_port, FileMode.Open, FileAccess.Write, FileShare.ReadWrite)
-                ' A plain file takes each write after the last, as a device would.
-                If fs.CanSeek Then fs.Seek(0, SeekOrigin.End)
-                fs.Write(data, 0, data.Length)
-            End Using
+            Try
+                Using sp As New SerialPort(P_port, _rate)
+                    sp.Open()
+                    sp.Write(data, 0, data.Length)
+                End Using
+                Return
+            Catch ex As IOException When P_port.StartsWith("/dev/")
+                ' Mono can't set up a pseudo-terminal (a socat stand-in) as a serial port; it takes
+                ' the bytes as a file.
+            End Try
         End If
+        Using fs As New FileStream(P_port, FileMode.Open, FileAccess.Write, FileShare.ReadWrite)
+            ' A plain file takes each write after the last, as a device would.
+            If fs.CanSeek Then fs.Seek(0, SeekOrigin.End)
+            fs.Write(data, 0, data.Length)
+        End Using
     End Sub
 
     ''' <summary>
