@@ -16,7 +16,6 @@ Public Class Lcb_DataGridView
 
     ''' <summary>Raised when the user picks a row of DataSource.</summary>
     Public Event GetDataEvent As DelegateGetData
-    Public Event ValueChanged As EventHandler
 
     Friend WithEvents Txt As TextBox
     Private _popup As LcbPopup
@@ -25,9 +24,6 @@ Public Class Lcb_DataGridView
     Private _dataSource As Object
     Private _dv As DataView
     Private _headerStr As String = ""
-    Private _filters As String()
-    Private _value As Object
-    Private _isAutoClear As Boolean = True
     Private _settingText As Boolean
     ' Text was typed by the user since the last pick or code assignment.
     Private _typed As Boolean
@@ -69,15 +65,6 @@ Public Class Lcb_DataGridView
     ''' <summary>The key of the picked row, stored as given (Guid, String, DBNull or Nothing).</summary>
     <Bindable(True), Browsable(True), DefaultValue(CType(Nothing, Object))>
     Public Property Value As Object
-        Get
-            Return _value
-        End Get
-        Set(ByVal value As Object)
-            Dim changed As Boolean = Not Object.Equals(_value, value)
-            _value = value
-            If changed Then OnValueChanged(EventArgs.Empty)
-        End Set
-    End Property
 
     ''' <summary>The DataView listed in the pop-up; typing sets its RowFilter.</summary>
     <DefaultValue(CType(Nothing, Object)), AttributeProvider(GetType(IListSource))>
@@ -107,24 +94,10 @@ Public Class Lcb_DataGridView
     ''' <summary>Columns that typed text is matched against.</summary>
     <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
     Public Property Filters As String()
-        Get
-            Return _filters
-        End Get
-        Set(ByVal value As String())
-            _filters = value
-        End Set
-    End Property
 
     ''' <summary>When True, leaving the box with typed text that was not picked clears Text and Value.</summary>
     <DefaultValue(True)>
-    Public Property IsAutoClear As Boolean
-        Get
-            Return _isAutoClear
-        End Get
-        Set(ByVal value As Boolean)
-            _isAutoClear = value
-        End Set
-    End Property
+    Public Property IsAutoClear As Boolean = True
 
     Friend ReadOnly Property IsPopupVisible As Boolean
         Get
@@ -157,10 +130,6 @@ Public Class Lcb_DataGridView
 #End Region
 
 #Region "Overridable hooks"
-
-    Protected Overridable Sub OnValueChanged(ByVal e As EventArgs)
-        RaiseEvent ValueChanged(Me, e)
-    End Sub
 
     ''' <summary>Raises the pick events.</summary>
     Protected Overridable Sub OnGetData(ByVal drv As DataRowView)
@@ -277,7 +246,7 @@ Public Class Lcb_DataGridView
 
     Protected Overrides Sub OnLeave(ByVal e As EventArgs)
         ClosePopup()
-        If _typed AndAlso _isAutoClear Then
+        If _typed AndAlso IsAutoClear Then
             Me.Text = ""
             Me.Value = Nothing
             If _dv IsNot Nothing Then _dv.RowFilter = ""
@@ -324,13 +293,13 @@ Public Class Lcb_DataGridView
     Private Sub ApplyFilter(ByVal text As String)
         If _dv Is Nothing Then Return
         Dim t As String = If(text, "").Trim()
-        If t = "" OrElse _filters Is Nothing Then
+        If t = "" OrElse Filters Is Nothing Then
             _dv.RowFilter = ""
             Return
         End If
         Dim pat As String = EscapeLike(t)
         Dim parts As New List(Of String)
-        For Each f As String In _filters
+        For Each f As String In Filters
             If String.IsNullOrEmpty(f) OrElse _dv.Table Is Nothing OrElse Not _dv.Table.Columns.Contains(f) Then Continue For
             Dim col As DataColumn = _dv.Table.Columns(f)
             Dim name As String = "[" & col.ColumnName.Replace("\", "\\").Replace("]", "\]") & "]"
@@ -667,53 +636,22 @@ Friend Class LcbPopup
 End Class
 
 ''' <summary>
-''' Pop-up sizes per "form.control" key, kept in LcbSize.txt under the user's application data
-''' (falling back to the program folder), one "key=width,height" line each.
+''' Pop-up sizes per "form.control" key, kept in LcbSize.txt in the program folder (where the
+''' database lives too), one "key=width,height" line each.
 ''' </summary>
 Friend Module LcbSizeStore
     Private _sizes As Dictionary(Of String, Size)
-    Private _path As String
-
-    Private Function FilePath() As String
-        If _path Is Nothing Then
-            Dim app As String = "welrono"
-            Try
-                app = Path.GetFileNameWithoutExtension(Application.ExecutablePath)
-            Catch
-            End Try
-            Dim dir As String = ""
-            Try
-                Dim ad As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
-                If ad <> "" Then
-                    dir = Path.Combine(ad, app)
-                    Directory.CreateDirectory(dir)
-                End If
-            Catch
-                dir = ""
-            End Try
-            If dir = "" Then dir = AppDomain.CurrentDomain.BaseDirectory
-            _path = Path.Combine(dir, "LcbSize.txt")
-        End If
-        Return _path
-    End Function
+    Private ReadOnly _path As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LcbSize.txt")
 
     Private Sub EnsureLoaded()
         If _sizes IsNot Nothing Then Return
         _sizes = New Dictionary(Of String, Size)(StringComparer.OrdinalIgnoreCase)
-        Try
-            Dim p As String = FilePath()
-            If Not File.Exists(p) Then Return
-            For Each line As String In File.ReadAllLines(p, Encoding.UTF8)
-                Dim i As Integer = line.LastIndexOf("="c)
-                If i <= 0 Then Continue For
-                Dim wh As String() = line.Substring(i + 1).Split(","c)
-                Dim w, h As Integer
-                If wh.Length = 2 AndAlso Integer.TryParse(wh(0), w) AndAlso Integer.TryParse(wh(1), h) AndAlso w > 0 AndAlso h > 0 Then
-                    _sizes(line.Substring(0, i)) = New Size(w, h)
-                End If
-            Next
-        Catch
-        End Try
+        If Not File.Exists(_path) Then Return
+        For Each line As String In File.ReadAllLines(_path, Encoding.UTF8)
+            Dim i As Integer = line.LastIndexOf("="c)
+            Dim wh As String() = line.Substring(i + 1).Split(","c)
+            _sizes(line.Substring(0, i)) = New Size(CInt(wh(0)), CInt(wh(1)))
+        Next
     End Sub
 
     Public Function Load(ByVal key As String) As Size
@@ -730,10 +668,6 @@ Friend Module LcbSizeStore
         For Each kv As KeyValuePair(Of String, Size) In _sizes
             lines.Add(kv.Key & "=" & kv.Value.Width & "," & kv.Value.Height)
         Next
-        Try
-            File.WriteAllLines(FilePath(), lines.ToArray(), Encoding.UTF8)
-        Catch
-            ' A read-only profile only loses the remembered size.
-        End Try
+        File.WriteAllLines(_path, lines.ToArray(), Encoding.UTF8)
     End Sub
 End Module

@@ -10,37 +10,12 @@ Public Class W_DataGridView
 
     <DefaultValue("")> Public Property Operate As String = ""
 
-    Private _showId As Boolean
-    Private _sortIdWidth As Integer
-
     ''' <summary>Draws 1-based row numbers in the row header.</summary>
-    <DefaultValue(False)>
-    Public Property Show_id As Boolean
-        Get
-            Return _showId
-        End Get
-        Set(ByVal value As Boolean)
-            _showId = value
-            Me.Invalidate()
-        End Set
-    End Property
+    <DefaultValue(False)> Public Property Show_id As Boolean
 
-    ''' <summary>Row header width for the numbers; 0 keeps the grid's own width.</summary>
-    <DefaultValue(0)>
-    Public Property SortId_Width As Integer
-        Get
-            Return _sortIdWidth
-        End Get
-        Set(ByVal value As Integer)
-            _sortIdWidth = value
-            If value > 0 Then Me.RowHeadersWidth = value
-        End Set
-    End Property
-
-    ''' <summary>Vertical offset of the header text (kept for the designer).</summary>
+    ''' <summary>Row number layout the designer sets; every form keeps the grid's own (0).</summary>
+    <DefaultValue(0)> Public Property SortId_Width As Integer
     <DefaultValue(0)> Public Property SortId_htop As Integer
-
-    ''' <summary>Vertical offset of the row numbers.</summary>
     <DefaultValue(0)> Public Property SortId_rtop As Integer
 
     ' Enter raises ProcessCmdKeyEx. Outside cell editing the key is consumed, so the form's own
@@ -77,8 +52,8 @@ Public Class W_DataGridView
 
     Protected Overrides Sub OnRowPostPaint(ByVal e As DataGridViewRowPostPaintEventArgs)
         MyBase.OnRowPostPaint(e)
-        If Not _showId OrElse Not Me.RowHeadersVisible Then Return
-        Dim r As New Rectangle(e.RowBounds.Left, e.RowBounds.Top + SortId_rtop, Me.RowHeadersWidth - 4, e.RowBounds.Height)
+        If Not Show_id OrElse Not Me.RowHeadersVisible Then Return
+        Dim r As New Rectangle(e.RowBounds.Left, e.RowBounds.Top, Me.RowHeadersWidth - 4, e.RowBounds.Height)
         TextRenderer.DrawText(e.Graphics, (e.RowIndex + 1).ToString(), Me.RowHeadersDefaultCellStyle.Font,
                               r, Me.RowHeadersDefaultCellStyle.ForeColor,
                               TextFormatFlags.Right Or TextFormatFlags.VerticalCenter)

@@ -11,10 +11,6 @@ Public Class w_CbbEditingControl
 
     Public Event GetDataEventEx(ByVal sender As Object, ByVal drv As DataRowView)
 
-    Private _grid As DataGridView
-    Private _rowIndex As Integer
-    Private _valueChanged As Boolean
-
     Public Sub New()
         MyBase.New()
         Me.BorderStyle = BorderStyle.None
@@ -30,8 +26,8 @@ Public Class w_CbbEditingControl
     End Sub
 
     Protected Overrides Sub OnUserTyped()
-        _valueChanged = True
-        If _grid IsNot Nothing Then _grid.NotifyCurrentCellDirty(True)
+        EditingControlValueChanged = True
+        If EditingControlDataGridView IsNot Nothing Then EditingControlDataGridView.NotifyCurrentCellDirty(True)
     End Sub
 
     Protected Overrides Sub OnPopupResized()
@@ -47,7 +43,7 @@ Public Class w_CbbEditingControl
 
     ''' <summary>Form, grid and column name, so each lookup column keeps its own size.</summary>
     Protected Overrides Function GetSizeKey() As String
-        Dim g As DataGridView = _grid
+        Dim g As DataGridView = EditingControlDataGridView
         If g Is Nothing Then Return MyBase.GetSizeKey()
         Dim f As Form = g.FindForm()
         Dim col As String = ""
@@ -58,13 +54,6 @@ Public Class w_CbbEditingControl
 #Region "IDataGridViewEditingControl"
 
     Public Property EditingControlDataGridView As DataGridView Implements IDataGridViewEditingControl.EditingControlDataGridView
-        Get
-            Return _grid
-        End Get
-        Set(ByVal value As DataGridView)
-            _grid = value
-        End Set
-    End Property
 
     Public Property EditingControlFormattedValue As Object Implements IDataGridViewEditingControl.EditingControlFormattedValue
         Get
@@ -76,22 +65,8 @@ Public Class w_CbbEditingControl
     End Property
 
     Public Property EditingControlRowIndex As Integer Implements IDataGridViewEditingControl.EditingControlRowIndex
-        Get
-            Return _rowIndex
-        End Get
-        Set(ByVal value As Integer)
-            _rowIndex = value
-        End Set
-    End Property
 
     Public Property EditingControlValueChanged As Boolean Implements IDataGridViewEditingControl.EditingControlValueChanged
-        Get
-            Return _valueChanged
-        End Get
-        Set(ByVal value As Boolean)
-            _valueChanged = value
-        End Set
-    End Property
 
     Public ReadOnly Property EditingPanelCursor As Cursor Implements IDataGridViewEditingControl.EditingPanelCursor
         Get
@@ -144,8 +119,9 @@ Public Class w_CbbEditingControl
     End Sub
 
     Private Sub TakeFocus()
-        If Me.IsDisposed OrElse _grid Is Nothing OrElse _grid.EditingControl IsNot Me Then Return
-        If _grid.Focused AndAlso Not Txt.Focused Then Txt.Focus()
+        Dim g As DataGridView = EditingControlDataGridView
+        If Me.IsDisposed OrElse g Is Nothing OrElse g.EditingControl IsNot Me Then Return
+        If g.Focused AndAlso Not Txt.Focused Then Txt.Focus()
     End Sub
 
 #End Region
