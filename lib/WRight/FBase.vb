@@ -71,25 +71,19 @@ Public Class FBase
         Return dt
     End Function
 
-    Protected Sub Exec(sql As String)
-        Using cmd As New SQLiteCommand(sql, Conn())
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
     ''' <summary>An id value as the lowercase dashed text the tables store.</summary>
-    Public Shared Function IdStr(v As Object) As String
+    Protected Shared Function IdStr(v As Object) As String
         If v Is Nothing OrElse IsDBNull(v) Then Return ""
         Return v.ToString().Trim().ToLower()
     End Function
 
     ''' <summary>Puts an id into a uniqueidentifier column (read as Guid).</summary>
-    Public Shared Sub SetId(r As DataRow, col As String, id As String)
+    Protected Shared Sub SetId(r As DataRow, col As String, id As String)
         r(col) = New Guid(id)
     End Sub
 
     ''' <summary>Adds a bound column: kind 0 text, 1 check box.</summary>
-    Public Shared Function AddCol(dgv As DataGridView, col As String, header As String, width As Integer, Optional kind As Integer = 0) As DataGridViewColumn
+    Protected Shared Function AddCol(dgv As DataGridView, col As String, header As String, width As Integer, Optional kind As Integer = 0) As DataGridViewColumn
         Dim c As DataGridViewColumn
         If kind = 1 Then
             c = New DataGridViewCheckBoxColumn()
@@ -106,7 +100,7 @@ Public Class FBase
     End Function
 
     ''' <summary>A grid for lists: no user-added rows, whole-row selection when read-only.</summary>
-    Public Shared Function NewGrid(readOnlyList As Boolean) As DataGridView
+    Protected Shared Function NewGrid(readOnlyList As Boolean) As DataGridView
         Dim g As New DataGridView()
         g.Dock = DockStyle.Fill
         g.AutoGenerateColumns = False
@@ -124,7 +118,7 @@ Public Class FBase
     End Function
 
     ''' <summary>A group box with a caption around one docked control.</summary>
-    Public Shared Function Boxed(ctl As Control, caption As String, dock As DockStyle, width As Integer) As GroupBox
+    Protected Shared Function Boxed(ctl As Control, caption As String, dock As DockStyle, width As Integer) As GroupBox
         Dim gb As New GroupBox()
         gb.Text = caption
         gb.Dock = dock
@@ -134,7 +128,7 @@ Public Class FBase
         Return gb
     End Function
 
-    Public Shared Function NewId() As String
+    Protected Shared Function NewId() As String
         Return Guid.NewGuid().ToString("D").ToLower()
     End Function
 

@@ -4,52 +4,27 @@
 ''' ticked operation. Stored rows that the tree does not show are left alone.
 ''' </summary>
 Public Class FRightBase
-    Inherits FBase
+    Inherits FOwnerBase
 
-    Protected WithEvents DgvOwner As DataGridView
     Protected WithEvents Tree As TreeView
-    Private _ownerSql, _rightTable, _ownerCol As String
     ' Operation nodes by key "mdlid|win|op" (lowercase).
     Private leaves As New Dictionary(Of String, TreeNode)
     Private _busy As Boolean
 
     Public Sub New(pv As PubVariable, ownerSql As String, ownerCaption As String, rightTable As String, ownerCol As String)
-        MyBase.New(pv)
-        _ownerSql = ownerSql
-        _rightTable = rightTable
-        _ownerCol = ownerCol
-        Tadd.Visible = False
-        Tdel.Visible = False
-        DgvOwner = NewGrid(True)
+        MyBase.New(pv, ownerSql, rightTable, ownerCol)
         Tree = New TreeView()
         Tree.CheckBoxes = True
         Tree.HideSelection = False
-        Dim right As GroupBox = Boxed(Tree, "权限", DockStyle.Fill, 0)
-        Dim left As GroupBox = Boxed(DgvOwner, ownerCaption, DockStyle.Left, 330)
-        Me.Controls.Add(right)
-        Me.Controls.Add(left)
-        ' Docking order: tool bar across the top, then the owner list, then the rest.
-        Tool.SendToBack()
-        right.BringToFront()
+        PlaceOwner(ownerCaption, 330, Tree, "权限")
     End Sub
-
-    Protected Overrides Sub ActionChanged()
-        DgvOwner.Enabled = (Action = 2)
-    End Sub
-
-    Private Function OwnerId() As String
-        If DgvOwner.CurrentRow Is Nothing Then Return ""
-        Dim drv As DataRowView = TryCast(DgvOwner.CurrentRow.DataBoundItem, DataRowView)
-        If drv Is Nothing Then Return ""
-        Return IdStr(drv("d_id"))
-    End Function
 
     Private Shared Function MakeKey(mdl As Object, win As Object, op As Object) As String
         Return IdStr(mdl) & "|" & IdStr(win) & "|" & IdStr(op)
     End Function
 
     Protected Overrides Sub LoadData()
-        DgvOwner.DataSource = GetTable(_ownerSql)
+        MyBase.LoadData()
         BuildTree()
         LoadChecks()
     End Sub
@@ -83,14 +58,11 @@ Public Class FRightBase
     End Sub
 
     ''' <summary>Ticks the operations the current owner holds.</summary>
-    Private Sub LoadChecks()
+    Protected Overrides Sub LoadChecks()
         Dim have As New HashSet(Of String)
-        Dim owner As String = OwnerId()
-        If owner <> "" Then
-            For Each r As DataRow In GetTable("select d_mdlid, d_win, d_op from " & _rightTable & " where lower(" & _ownerCol & ")=@o", "@o", owner).Rows
-                have.Add(MakeKey(r("d_mdlid"), r("d_win"), r("d_op")))
-            Next
-        End If
+        For Each r As DataRow In OwnerRows("d_mdlid, d_win, d_op").Rows
+            have.Add(MakeKey(r("d_mdlid"), r("d_win"), r("d_op")))
+        Next
         _busy = True
         Try
             For Each kv In leaves
@@ -147,63 +119,27 @@ Public Class FRightBase
         End Try
     End Sub
 
-    Private Sub DgvOwner_SelectionChanged(sender As Object, e As EventArgs) Handles DgvOwner.SelectionChanged
-        If Action <> 2 Then Exit Sub
-        Try
-            LoadChecks()
-        Catch ex As Exception
-            MessageBox.Show(ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-        End Try
-    End Sub
-
-    Protected Overrides Sub T_Edit()
-        If OwnerId() = "" Then Exit Sub
-        Action = 1
-    End Sub
-
-    Protected Overrides Sub T_Cancel()
-        LoadChecks()
-        Action = 2
-    End Sub
-
-    Protected Overrides Sub T_Save()
-        Dim owner As String = OwnerId()
-        If owner = "" Then Exit Sub
-        Try
-            Dim ada = NewAdapter("select * from " & _rightTable & " where lower(" & _ownerCol & ")=@o")
-            ada.SelectCommand.Parameters.AddWithValue("@o", owner)
-            Conn()
-            Dim rt As New DataTable()
-            ada.Fill(rt)
-            Dim have As New HashSet(Of String)
-            For Each r As DataRow In rt.Rows
-                Dim k As String = MakeKey(r("d_mdlid"), r("d_win"), r("d_op"))
-                If Not leaves.ContainsKey(k) Then Continue For
-                If leaves(k).Checked Then
-                    have.Add(k)
-                Else
-                    r.Delete()
-                End If
-            Next
-            For Each kv In leaves
-                If kv.Value.Checked AndAlso Not have.Contains(kv.Key) Then
-                    Dim v() As String = CType(kv.Value.Tag, String())
-                    Dim n As DataRow = rt.NewRow()
-                    SetId(n, "d_id", NewId())
-                    SetId(n, _ownerCol, owner)
-                    SetId(n, "d_mdlid", v(0))
-                    n("d_win") = v(1)
-                    n("d_op") = v(2)
-                    rt.Rows.Add(n)
-                End If
-            Next
-            ada.Update(rt)
-        Catch ex As Exception
-            MessageBox.Show("保存失败：" & ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Exit Sub
-        End Try
-        LoadChecks()
-        Action = 2
+    Protected Overrides Sub SaveRows(rt As DataTable, owner As String)
+        Dim have As New HashSet(Of String)
+        For Each r As DataRow In rt.Rows
+            Dim k As String = MakeKey(r("d_mdlid"), r("d_win"), r("d_op"))
+            If Not leaves.ContainsKey(k) Then Continue For
+            If leaves(k).Checked Then
+                have.Add(k)
+            Else
+                r.Delete()
+            End If
+        Next
+        For Each kv In leaves
+            If kv.Value.Checked AndAlso Not have.Contains(kv.Key) Then
+                Dim v() As String = CType(kv.Value.Tag, String())
+                Dim n As DataRow = NewOwnerRow(rt, owner)
+                SetId(n, "d_mdlid", v(0))
+                n("d_win") = v(1)
+                n("d_op") = v(2)
+                rt.Rows.Add(n)
+            End If
+        Next
     End Sub
 
 End Class
