@@ -68,15 +68,6 @@ Public Class Base_Rdlc
         End Try
     End Sub
 
-    ' Writes a text id into a column that may be typed Guid or String.
-    Private Shared Sub SetId(ByVal dr As DataRow, ByVal field As String, ByVal id As String)
-        If dr.Table.Columns(field).DataType Is GetType(Guid) Then
-            dr(field) = New Guid(id)
-        Else
-            dr(field) = id
-        End If
-    End Sub
-
     Protected Overrides Sub SetToolStripVisible()
         MyBase.SetToolStripVisible()
         Me.W_ToolStrip1.Visible = True
@@ -92,8 +83,8 @@ Public Class Base_Rdlc
         Dim mx As Object = _dt.Compute("max(d_sort)", "")
         ' Added to the table directly, so the grid gets one committed row.
         Dim dr As DataRow = _dt.NewRow()
-        SetId(dr, "d_id", Guid.NewGuid().ToString)
-        SetId(dr, "d_no", P_ReportNo)
+        dr("d_id") = Guid.NewGuid()
+        dr("d_no") = New Guid(P_ReportNo)
         dr("d_sort") = If(IsDBNull(mx), 1, CInt(mx) + 1)
         dr("d_default") = 0
         dr("c_default") = False

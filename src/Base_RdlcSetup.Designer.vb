@@ -24,9 +24,6 @@ Partial Class Base_RdlcSetup
         Me.Cbb_style = New System.Windows.Forms.ComboBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Cbb_paper = New System.Windows.Forms.ComboBox()
-        Me.Label3 = New System.Windows.Forms.Label()
-        Me.Txt_printer = New System.Windows.Forms.TextBox()
-        Me.Btn_printer = New System.Windows.Forms.Button()
         Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -36,13 +33,10 @@ Partial Class Base_RdlcSetup
         Me.Panel1.Controls.Add(Me.Cbb_style)
         Me.Panel1.Controls.Add(Me.Label2)
         Me.Panel1.Controls.Add(Me.Cbb_paper)
-        Me.Panel1.Controls.Add(Me.Label3)
-        Me.Panel1.Controls.Add(Me.Txt_printer)
-        Me.Panel1.Controls.Add(Me.Btn_printer)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel1.Location = New System.Drawing.Point(0, 25)
         Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(380, 115)
+        Me.Panel1.Size = New System.Drawing.Size(380, 85)
         Me.Panel1.TabIndex = 10
         '
         'Label1
@@ -81,37 +75,11 @@ Partial Class Base_RdlcSetup
         Me.Cbb_paper.Size = New System.Drawing.Size(120, 20)
         Me.Cbb_paper.TabIndex = 2
         '
-        'Label3
-        '
-        Me.Label3.AutoSize = True
-        Me.Label3.Location = New System.Drawing.Point(12, 78)
-        Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(65, 12)
-        Me.Label3.TabIndex = 0
-        Me.Label3.Text = "打 印 机："
-        '
-        'Txt_printer
-        '
-        Me.Txt_printer.Location = New System.Drawing.Point(80, 74)
-        Me.Txt_printer.Name = "Txt_printer"
-        Me.Txt_printer.ReadOnly = True
-        Me.Txt_printer.Size = New System.Drawing.Size(210, 21)
-        Me.Txt_printer.TabIndex = 3
-        '
-        'Btn_printer
-        '
-        Me.Btn_printer.Location = New System.Drawing.Point(296, 73)
-        Me.Btn_printer.Name = "Btn_printer"
-        Me.Btn_printer.Size = New System.Drawing.Size(64, 23)
-        Me.Btn_printer.TabIndex = 4
-        Me.Btn_printer.Text = "选择..."
-        Me.Btn_printer.UseVisualStyleBackColor = True
-        '
         'Base_RdlcSetup
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(380, 140)
+        Me.ClientSize = New System.Drawing.Size(380, 110)
         Me.Controls.Add(Me.Panel1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
@@ -132,7 +100,4 @@ Partial Class Base_RdlcSetup
     Friend WithEvents Cbb_style As System.Windows.Forms.ComboBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Cbb_paper As System.Windows.Forms.ComboBox
-    Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents Txt_printer As System.Windows.Forms.TextBox
-    Friend WithEvents Btn_printer As System.Windows.Forms.Button
 End Class

@@ -1,16 +1,12 @@
 Imports Db.Sqlite3
 Imports System.Data.SQLite
-Imports System.Drawing.Printing
 Imports MyCtl
 
 ''' <summary>
-''' 打印设置: picks the default print style and paper of the owner's order type, and the printer.
+''' 打印设置: picks the default print style and paper of the owner's order type.
 ''' The owner is the document form (Fmain) whose toolbar holds the style and paper combos.
 ''' </summary>
 Public Class Base_RdlcSetup
-
-    ''' <summary>The printer picked here for this session; "" means the system default.</summary>
-    Public Shared Property P_PrinterName As String = ""
 
     Private _owner As Fmain
     Private _dvStyle As DataView
@@ -23,8 +19,7 @@ Public Class Base_RdlcSetup
     End Sub
 
     Private Sub Base_RdlcSetup_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        _owner = TryCast(Me.Owner, Fmain)
-        If _owner Is Nothing Then Return
+        _owner = CType(Me.Owner, Fmain)
         Try
             Dim ds As DataSet = MyDB.GetDataset("select d_id,d_name,d_page from mast_rdlc where d_no=@no order by d_sort", "style", Nothing, New SQLiteParameter() {New SQLiteParameter("@no", _owner.p_ordertype)})
             ds = MyDB.GetDataset("select d_id,d_no from mast_rdlcpaper order by d_sort", "paper", ds)
@@ -47,15 +42,6 @@ Public Class Base_RdlcSetup
         Catch ex As Exception
             MessageBox.Show("加载数据出错：" & ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        If P_PrinterName <> "" Then
-            Txt_printer.Text = P_PrinterName
-        Else
-            Try
-                Txt_printer.Text = New PrinterSettings().PrinterName
-            Catch ex As Exception
-                Txt_printer.Text = ""
-            End Try
-        End If
     End Sub
 
     Private Sub Cbb_style_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbb_style.SelectedIndexChanged
@@ -67,23 +53,8 @@ Public Class Base_RdlcSetup
         End If
     End Sub
 
-    Private Sub Btn_printer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_printer.Click
-        Try
-            Dim pd As New PrintDialog
-            pd.PrinterSettings = New PrinterSettings
-            If P_PrinterName <> "" Then pd.PrinterSettings.PrinterName = P_PrinterName
-            If pd.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                P_PrinterName = pd.PrinterSettings.PrinterName
-                Txt_printer.Text = P_PrinterName
-            End If
-        Catch ex As Exception
-            MessageBox.Show("打印机设置出错：" & ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        End Try
-    End Sub
-
     Protected Overrides Sub T_Ok()
         MyBase.T_Ok()
-        If _owner Is Nothing Then Return
         If Cbb_style.SelectedItem Is Nothing Then
             MessageBox.Show("请选择打印样式！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return
