@@ -61,14 +61,6 @@ Public Class Main_Product_docu
         End Set
     End Property
 #Region "属性"
-    Public Property P_id As String
-        Get
-            Return _proid
-        End Get
-        Set(value As String)
-            _proid = value
-        End Set
-    End Property
     Public Property P_no() As String
         Get
             Return Trim(Txt_no.Text)

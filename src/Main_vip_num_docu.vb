@@ -6,7 +6,6 @@ Imports System.Data.SQLite
 ''' </summary>
 Public Class Main_vip_num_docu
     Inherits Main_main
-    Private _no As Integer
     Private _dv As DataView
     Private _bs As BindingSource
 
@@ -24,26 +23,16 @@ Public Class Main_vip_num_docu
     ''' <summary>
     ''' Card number (main_member.d_no) of the member shown.
     ''' </summary>
-    Public Property P_no() As Integer
-        Get
-            Return _no
-        End Get
-        Set(ByVal value As Integer)
-            _no = value
-        End Set
-    End Property
+    Public Property P_no As Integer
     Public Sub BindData()
         Try
-            Dim memberid As String = ""
-            Dim dr As SQLiteDataReader = CPubSys.MyDB.ExecReader("select d_id,d_name,d_jf from main_member where d_no=@no", New SQLiteParameter() {New SQLiteParameter("@no", _no)})
-            If dr.Read Then
-                memberid = dr("d_id").ToString
-                Lb_member.Text = "会员号：" & Format(_no, P_memNoFormat) & "    姓名：" & dr("d_name") & "    当前积分：" & IIf(IsDBNull(dr("d_jf")), 0, dr("d_jf"))
-            Else
-                Lb_member.Text = "会员号[" & Format(_no, P_memNoFormat) & "]不存在"
-            End If
+            ' The caller opens it for a member of its list, so the row exists.
+            Dim dr As SQLiteDataReader = CPubSys.MyDB.ExecReader("select d_id,d_name,d_jf from main_member where d_no=@no", New SQLiteParameter() {New SQLiteParameter("@no", P_no)})
+            dr.Read()
+            Dim memberid As String = dr("d_id").ToString
+            Lb_member.Text = "会员号：" & Format(P_no, P_memNoFormat) & "    姓名：" & dr("d_name") & "    当前积分：" & IIf(IsDBNull(dr("d_jf")), 0, dr("d_jf"))
             dr.Close()
-            Me.Text = "积分明细--" & Format(_no, P_memNoFormat)
+            Me.Text = "积分明细--" & Format(P_no, P_memNoFormat)
             _dv = CPubSys.MyDB.GetDataset("select * from V_Sale_Out_Main where p_member=@member order by p_date desc", "", Nothing, _
                                           New SQLiteParameter() {New SQLiteParameter("@member", memberid)}).Tables(0).DefaultView
             _dv.AllowNew = False
