@@ -43,9 +43,7 @@ Public Class saleop_account
             If o Is Nothing OrElse IsDBNull(o) Then
                 ' Not an open ticket: an on-account ticket owes its remaining balance.
                 posid = New SQLiteParameter("@posid", P_sysconfig.P_posid)
-                o = MyDB.ExecScalar("select ifnull((select d_ye from sale_main_post p where p.d_no=a.p_no and p.d_posid=a.p_posid)," _
-                                    & "ifnull(a.p_sum,0)-(select ifnull(sum(d_sum),0) from sale_pay s where s.d_no=a.p_no and s.d_posid=a.p_posid))" _
-                                    & " from sale_main a where p_no=@no and p_posid=@posid", _
+                o = MyDB.ExecScalar("select d_ye from sale_main_post where d_no=@no and d_posid=@posid", _
                                     New SQLiteParameter() {New SQLiteParameter("@no", _no), posid})
                 If o Is Nothing OrElse IsDBNull(o) Then
                     Throw New Exception("单据不存在！")
@@ -166,8 +164,6 @@ Public Class saleop_account
         Return CDbl(o)
     End Function
     Private Shared Function Par(ByVal name As String, ByVal value As Object) As SQLiteParameter
-        If value Is Nothing Then value = DBNull.Value
-        If TypeOf value Is Guid Then value = value.ToString
         Return New SQLiteParameter(name, value)
     End Function
 
@@ -232,13 +228,9 @@ Public Class saleop_account
             If Not _ispay Then
                 PostSale(trans, paid, nowstr, posid, jxc, user)
             Else
-                Dim n As Integer = Exec(trans, "update sale_main_post set d_ss=ifnull(d_ss,0)+@paid,d_ye=ifnull(d_ye,0)-@paid,d_edittime=@now where d_no=@no and d_posid=@posid", _
-                                        Par("@paid", paid), Par("@now", nowstr), Par("@no", _no), Par("@posid", posid))
-                If n = 0 Then
-                    Exec(trans, "insert into sale_main_post(d_no,d_posid,d_ss,d_ye,d_edittime) select p_no,p_posid,(select ifnull(sum(d_sum),0) from sale_pay s where s.d_no=a.p_no and s.d_posid=a.p_posid)+@paid,@ye,@now" _
-                         & " from sale_main a where p_no=@no and p_posid=@posid", _
-                         Par("@paid", paid), Par("@ye", Math.Round(_ys - paid, 2)), Par("@now", nowstr), Par("@no", _no), Par("@posid", posid))
-                End If
+                ' PostSale wrote the ticket's sale_main_post row.
+                Exec(trans, "update sale_main_post set d_ss=d_ss+@paid,d_ye=d_ye-@paid,d_edittime=@now where d_no=@no and d_posid=@posid", _
+                     Par("@paid", paid), Par("@now", nowstr), Par("@no", _no), Par("@posid", posid))
             End If
             ' Payments and the account receipts (fina_main balance plus fina_docu ledger).
             For Each kv As KeyValuePair(Of String, Double) In pays
@@ -255,10 +247,7 @@ Public Class saleop_account
             Next
             trans.Commit()
         Catch ex As Exception
-            Try
-                If trans IsNot Nothing Then trans.Rollback()
-            Catch ex2 As Exception
-            End Try
+            If trans IsNot Nothing Then trans.Rollback()
             MessageBox.Show("结账出错：" & ErrClass.GetErrDescript(ex.Message), "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
@@ -370,10 +359,8 @@ Public Class saleop_account
             Dim dtmain As DataTable = ds.Tables(0)
             dtmain.Columns.Add("p_ss", GetType(Double))
             dtmain.Columns.Add("p_zl", GetType(Double))
-            If dtmain.Rows.Count = 1 Then
-                dtmain.Rows(0)("p_ss") = ss
-                dtmain.Rows(0)("p_zl") = zl
-            End If
+            dtmain.Rows(0)("p_ss") = ss
+            dtmain.Rows(0)("p_zl") = zl
             Dim str As String = P_SaleParam.GetPrintStr(dtmain.DefaultView, ds.Tables(1).DefaultView, ds.Tables(2).DefaultView)
             RaiseEvent Evg_GetPrintStr(str)
             If P_SaleParam.P_pPrint AndAlso Not P_PortPrint Is Nothing Then
