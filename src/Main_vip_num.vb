@@ -85,11 +85,6 @@ Public Class Main_vip_num
             Txt_end.Focus()
             Exit Sub
         End If
-        If nend - nstart >= 10000 Then
-            ErrPro.SetError(Txt_end, "每次最多生成10000个会员号！")
-            Txt_end.Focus()
-            Exit Sub
-        End If
         If Dtp_end.Value.Date < Dtp_start.Value.Date Then
             ErrPro.SetError(Dtp_end, "有效期不能早于开卡日期！")
             Dtp_end.Focus()
