@@ -589,19 +589,12 @@ Public Class Main_Product_docu
 
     Private Sub Main_Product_docu_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ' Main_Product hands over its new view and binding manager after each reload.
-        If Not Me.Owner Is Nothing Then
-            If TypeOf Me.Owner Is Main_Product Then
-                Dim fname = CType(Me.Owner, Main_Product)
-                AddHandler fname.Evg_GetDv, AddressOf GetDv
-            End If
-        End If
+        AddHandler CType(Me.Owner, Main_Product).Evg_GetDv, AddressOf GetDv
         If _action <> 0 Then
             Me.BindData()
         End If
     End Sub
     Private Sub Main_Product_docu_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
-        If Not Me.Owner Is Nothing AndAlso TypeOf Me.Owner Is Main_Product Then
-            RemoveHandler CType(Me.Owner, Main_Product).Evg_GetDv, AddressOf GetDv
-        End If
+        RemoveHandler CType(Me.Owner, Main_Product).Evg_GetDv, AddressOf GetDv
     End Sub
 End Class

@@ -16,7 +16,7 @@ Public Class Main_vip_docu
         ' 在 InitializeComponent() 调用之后添加任何初始化。
         P_wname = "main_vip"
         ' The list's total row has no d_id, so it opens like an empty card.
-        If action <> 0 AndAlso Not dv Is Nothing AndAlso mybind.Position >= 0 AndAlso mybind.Position < dv.Count Then
+        If action <> 0 AndAlso mybind.Position >= 0 AndAlso mybind.Position < dv.Count Then
             If Not IsDBNull(dv.Item(mybind.Position).Item("d_id")) Then
                 _memberid = dv.Item(mybind.Position).Item("d_id").ToString
             End If

@@ -18,11 +18,7 @@ Public Class Main_vip_docufamily
         ' 在 InitializeComponent() 调用之后添加任何初始化。
         P_wname = "main_vip"
         _parid = parentId
-        If action <> 0 AndAlso Not dv Is Nothing AndAlso Not mybind Is Nothing Then
-            If mybind.Position >= 0 And mybind.Position < dv.Count Then
-                _memberid = dv.Item(mybind.Position).Item("d_id").ToString
-            End If
-        End If
+        If action <> 0 Then _memberid = dv.Item(mybind.Position).Item("d_id").ToString
         Cbb_sex.DisplayMember = "d_name"
         Cbb_sex.ValueMember = "d_no"
         Cbb_brithtype.DisplayMember = "d_name"

@@ -617,12 +617,7 @@ Public Class cw_buy_docu
             BindData()
         Catch ex As Exception
             MessageBox.Show("保存数据出错：" & CPubSys.ErrClass.GetErrDescript(ex.Message), "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            If _trans IsNot Nothing Then
-                Try
-                    _trans.Rollback()
-                Catch
-                End Try
-            End If
+            If _trans IsNot Nothing Then _trans.Rollback()
         End Try
     End Sub
 
@@ -687,15 +682,11 @@ Public Class cw_buy_docu
     End Sub
 
     Private Sub cw_buy_docu_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        If TypeOf Me.Owner Is cw_buy_main Then
-            AddHandler CType(Me.Owner, cw_buy_main).Evg_GetDv, AddressOf GetDv
-        End If
+        AddHandler CType(Me.Owner, cw_buy_main).Evg_GetDv, AddressOf GetDv
     End Sub
 
     Private Sub cw_buy_docu_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If TypeOf Me.Owner Is cw_buy_main Then
-            RemoveHandler CType(Me.Owner, cw_buy_main).Evg_GetDv, AddressOf GetDv
-        End If
+        RemoveHandler CType(Me.Owner, cw_buy_main).Evg_GetDv, AddressOf GetDv
     End Sub
 
     Private Sub Field_Changed(ByVal sender As Object, ByVal e As System.EventArgs)
