@@ -624,15 +624,6 @@ Friend Class LcbPopup
         _dragging = False
         _owner.PopupResized(Me.Size)
     End Sub
-
-    ' Closing by the system only hides it; the box owns the window.
-    Protected Overrides Sub OnFormClosing(ByVal e As FormClosingEventArgs)
-        If e.CloseReason = CloseReason.UserClosing Then
-            e.Cancel = True
-            Me.Hide()
-        End If
-        MyBase.OnFormClosing(e)
-    End Sub
 End Class
 
 ''' <summary>
