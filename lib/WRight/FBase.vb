@@ -128,6 +128,22 @@ Public Class FBase
         Return gb
     End Function
 
+    ''' <summary>A strip docked at the top or bottom: a caption and one control after it.</summary>
+    Protected Sub AddBar(dock As DockStyle, caption As String, ctl As Control, left As Integer, width As Integer)
+        Dim pnl As New Panel()
+        pnl.Dock = dock
+        pnl.Height = 32
+        Dim lbl As New Label()
+        lbl.Text = caption
+        lbl.AutoSize = True
+        lbl.Location = New Point(8, 9)
+        ctl.Location = New Point(left, 5)
+        ctl.Width = width
+        pnl.Controls.Add(lbl)
+        pnl.Controls.Add(ctl)
+        Me.Controls.Add(pnl)
+    End Sub
+
     Protected Shared Function NewId() As String
         Return Guid.NewGuid().ToString("D").ToLower()
     End Function

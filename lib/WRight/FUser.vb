@@ -11,20 +11,9 @@ Public Class FUser
         AddCol(Dgv, "d_no", "用户名", 120)
         AddCol(Dgv, "d_name", "姓名", 160)
         AddCol(Dgv, "d_enable", "有效", 50, 1)
-        Dim pnl As New Panel()
-        pnl.Dock = DockStyle.Bottom
-        pnl.Height = 34
-        Dim lbl As New Label()
-        lbl.Text = "新用户密码："
-        lbl.AutoSize = True
-        lbl.Location = New Point(8, 10)
         TxtPsw = New TextBox()
         TxtPsw.PasswordChar = "*"c
-        TxtPsw.Location = New Point(100, 6)
-        TxtPsw.Width = 160
-        pnl.Controls.Add(lbl)
-        pnl.Controls.Add(TxtPsw)
-        Me.Controls.Add(pnl)
+        AddBar(DockStyle.Bottom, "新用户密码：", TxtPsw, 100, 160)
         Dgv.BringToFront()
         Start()
     End Sub

@@ -12,20 +12,9 @@ Public Class FWindow
         MyBase.New(pv, "select * from r_win order by d_sort, d_no")
         Me.Name = "FWindow"
         Me.Text = "窗体设置"
-        Dim pnl As New Panel()
-        pnl.Dock = DockStyle.Top
-        pnl.Height = 32
-        Dim lbl As New Label()
-        lbl.Text = "模块："
-        lbl.AutoSize = True
-        lbl.Location = New Point(8, 9)
         CbbMdl = New ComboBox()
         CbbMdl.DropDownStyle = ComboBoxStyle.DropDownList
-        CbbMdl.Location = New Point(60, 5)
-        CbbMdl.Width = 200
-        pnl.Controls.Add(lbl)
-        pnl.Controls.Add(CbbMdl)
-        Me.Controls.Add(pnl)
+        AddBar(DockStyle.Top, "模块：", CbbMdl, 60, 200)
         ' Docking order: tool bar on top, then the module picker, then the grid.
         Tool.SendToBack()
         Dgv.BringToFront()
