@@ -56,7 +56,7 @@ Public Class CPubSys
 
         Public Shared Sub Init(ByVal machineCode As String)
             Dim p As SQLiteParameter() = {New SQLiteParameter("@m", machineCode)}
-            SqliteDb.ExecData("insert into main_pos(d_no,d_machine,d_enable) select ifnull(max(d_no),0)+1,@m,1 from main_pos" &
+            SqliteDb.ExecData("insert into main_pos(d_no,d_machine,d_enable) select (select ifnull(max(d_no),0)+1 from main_pos),@m,1" &
                 " where not exists(select 1 from main_pos where upper(d_machine)=upper(@m))", p)
             Dim r As DataRow = SqliteDb.GetDataset("select d_no,d_enable from main_pos where upper(d_machine)=upper(@m) order by d_no", "pos", Nothing, p).Tables(0).Rows(0)
             _enable = Not IsDBNull(r("d_enable")) AndAlso Convert.ToBoolean(r("d_enable"))

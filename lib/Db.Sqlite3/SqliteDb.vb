@@ -14,6 +14,22 @@ Partial Public Class SqliteDb
 
 #Region "Connection"
     ''' <summary>
+    ''' System.Data.SQLite leaves a command whose step failed (a save the database refused)
+    ''' un-reset, and a data adapter runs the same command for the next save, whose binding then
+    ''' fails ("bad parameter or other API misuse"). So every command is reset before it runs; the
+    ''' reset repeats the old failure, which its caller has already had.
+    ''' </summary>
+    Shared Sub New()
+        AddHandler SQLiteConnection.Changed, Sub(sender As Object, e As ConnectionEventArgs)
+                                                 If e.EventType <> SQLiteConnectionEventType.NewDataReader Then Return
+                                                 Try
+                                                     CType(e.Command, SQLiteCommand).Reset(True, True)
+                                                 Catch ex As SQLiteException
+                                                 End Try
+                                             End Sub
+    End Sub
+
+    ''' <summary>
     ''' Full path of the database file: BaseDir &amp; "data\welrono.db" (backslashes, as the program
     ''' builds its other paths; MONO_IOMAP maps them on Linux).
     ''' </summary>

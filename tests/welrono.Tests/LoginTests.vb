@@ -39,6 +39,10 @@ Public Class LoginTests
         CloseAll()
         LogIn("admin", "admin")
         CloseAll()
+        ' A later login keeps the machine's one row.
+        LogIn("admin", "admin")
+        CloseAll()
+        Assert.Equal(1L, Scalar("select count(*) from main_pos"))
         MyDB.ExecData("update main_pos set d_enable=0")
         Answer()
         Assert.Null(LogIn("admin", "admin"))

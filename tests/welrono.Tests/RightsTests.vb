@@ -59,9 +59,14 @@ Public Class RightsTests
             usr("d_name") = "Clerk"
             CType(Fld(fu, "TxtPsw"), TextBox).Text = "pw1"
             Invoke(fu, "T_Save")
-            ' A second user of the same name is refused by the table, in the program's words.
-            NewRow(fu)("d_no") = "clerk"
+            ' A second user of the same name is refused by the table, in the program's words;
+            ' corrected, it saves.
+            Dim dup As DataRow = NewRow(fu)
+            dup("d_no") = "clerk"
             Invoke(fu, "T_Save")
+            dup("d_no") = "clerk2"
+            Invoke(fu, "T_Save")
+            Assert.Equal(1L, Scalar("select count(*) from r_usr where d_no='clerk2'"))
 
             Dim fg = Click(Of WRight.FGroup)(map, "SimpleButton4")
             Dim grp As DataRow = NewRow(fg)
