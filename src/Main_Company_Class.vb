@@ -136,9 +136,14 @@ Public Class Main_Company_Class
         Dim  W_TreeNode1 As New MyCtl.W_TreeNode
         Trv_main.SelectedNode.Nodes.Add(W_TreeNode1)
         Trv_main.SelectedNode = W_TreeNode1
-        ' The code segment is the new node's position among its siblings. For example, a third
-        ' child gets "0002".
-        Txt_no.Text = Format(W_TreeNode1.Index, "0000")
+        ' The code segment is the first from the new node's position among its siblings up that no
+        ' sibling has, so a code left free by an earlier sibling's delete is passed over. For
+        ' example, a third child next to "0001" and "0002" gets "0003".
+        Dim i As Integer = W_TreeNode1.Index
+        Do While W_TreeNode1.Parent.Nodes.Cast(Of MyCtl.W_TreeNode).Any(Function(n) n.Value.EndsWith(Format(i, "0000")))
+            i += 1
+        Loop
+        Txt_no.Text = Format(i, "0000")
         ' The tree is disabled until save or cancel, which keeps SelectedNode on the new node that
         ' both rely on.
         Action = 0
@@ -201,9 +206,10 @@ Public Class Main_Company_Class
                 mynode.Value = myr!d_no
                 mynode.Tag = myr!d_sort
                 ' Reloading and rebuilding puts the new node at its sorted position under d_parid
-                ' and d_sort.
+                ' and d_sort; the rebuilt node is selected.
                 BindData()
                 BindData_Trv()
+                Trv_main.SelectedNode = p_root.Nodes.Find(myr!d_no, True)(0)
                 Action = 2
             Catch ex As Exception
                 MessageBox.Show(CPubSys.ErrClass.GetErrDescript(ex.Message), "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -290,6 +296,7 @@ Public Class Main_Company_Class
                     ds_changes = p_ds.Tables(0).GetChanges()
                     p_ada.Update(ds_changes)
                     p_ds.Tables(0).AcceptChanges()
+                    Trv_main.SelectedNode = mynode.Parent
                     mynode.Remove()
                 Catch ex As Exception
                     MessageBox.Show(CPubSys.ErrClass.GetErrDescript(ex.Message), "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -138,9 +138,14 @@ Public Class Main_Product_Class2
         Trv_main.SelectedNode.Nodes.Add(new_tn)
         Trv_main.SelectedNode = new_tn
 
-        ' The default code is the count of siblings that already exist. With three existing
-        ' children the new one gets "0003".
-        Txt_no.Text = Format(new_tn.Index, "0000")
+        ' The default code is the first from the count of siblings up that no sibling has, so a
+        ' code left free by an earlier sibling's delete is passed over. With existing children
+        ' "0001" and "0002" the new one gets "0003".
+        Dim i As Integer = new_tn.Index
+        Do While new_tn.Parent.Nodes.Cast(Of W_TreeNode).Any(Function(n) n.Value.EndsWith(Format(i, "0000")))
+            i += 1
+        Loop
+        Txt_no.Text = Format(i, "0000")
         Action = 0
     End Sub
 
@@ -208,9 +213,10 @@ Public Class Main_Product_Class2
                 cnode.Value = dr("d_no")
                 cnode.Tag = dr("d_sort")
                 ' Both the data and the tree are reloaded so the new node takes its place by
-                ' d_sort.
+                ' d_sort; the rebuilt node is selected.
                 BindData()
                 BindData_Trv()
+                Trv_main.SelectedNode = p_root.Nodes.Find(dr("d_no"), True)(0)
                 Action = 2
             Catch ex As Exception
                 MessageBox.Show(ErrClass.GetErrDescript(ex.Message), "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -300,6 +306,7 @@ Public Class Main_Product_Class2
                     Dim dt As DataTable = p_ds.Tables(0).GetChanges
                     p_ada.Update(dt)
                     p_ds.Tables(0).AcceptChanges()
+                    Trv_main.SelectedNode = cnode.Parent
                     cnode.Remove()
                 Catch ex As Exception
                     MessageBox.Show(ErrClass.GetErrDescript(ex.Message), "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)

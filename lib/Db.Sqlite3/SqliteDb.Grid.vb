@@ -96,7 +96,7 @@ Partial Public Class SqliteDb
     ''' Adds the rows of dv under root as MyCtl.W_TreeNode: a row's parentField names its
     ''' parent's valueField; rows whose parent is root.Value (or NULL/"" when root.Value is "")
     ''' are top level. Sorted by sortField. Text = ("[" last noLen chars of the value "]" when
-    ''' showNo) &amp; textField; Value = valueField; Tag = sortField.
+    ''' showNo) &amp; textField; Value and Name = valueField; Tag = sortField.
     ''' </summary>
     Public Shared Sub BindTvn(ByVal root As MyCtl.W_TreeNode, ByVal dv As DataView, ByVal textField As String, ByVal valueField As String, ByVal parentField As String, ByVal sortField As String, ByVal noLen As Integer, ByVal showNo As Boolean)
         Dim children As New Dictionary(Of String, List(Of DataRowView))
@@ -116,6 +116,7 @@ Partial Public Class SqliteDb
             If showNo Then child.Text = "[" & value.Substring(Math.Max(0, value.Length - noLen)) & "]"
             child.Text &= drv(textField).ToString()
             child.Value = value
+            child.Name = value
             child.Tag = drv(sortField)
             node.Nodes.Add(child)
             AddNodes(child, value, children, textField, valueField, sortField, noLen, showNo)

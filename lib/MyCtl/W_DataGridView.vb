@@ -81,7 +81,7 @@ Public Class W_DataGridView
     ' then shows that row twice. A refresh of the list's manager rebuilds the rows; the current
     ' cell is kept. The handler moves itself behind the grid's own after each change, so it sees
     ' the grid's rows.
-    Private _cm As CurrencyManager
+    Private WithEvents _cm As CurrencyManager
 
     Protected Overrides Sub OnBindingContextChanged(ByVal e As EventArgs)
         MyBase.OnBindingContextChanged(e)
@@ -105,5 +105,16 @@ Public Class W_DataGridView
         Dim cur As Point = Me.CurrentCellAddress
         cm.Refresh()
         If cur.X >= 0 AndAlso cur.Y >= 0 AndAlso cur.Y < Me.Rows.Count Then Me.CurrentCell = Me(cur.X, cur.Y)
+    End Sub
+
+    ' When a BindingSource gets a shorter list (取消 after 添加 rebinds without the added row),
+    ' Mono's manager tells of the new list's fields while its position is still past the list's
+    ' end; the grid then fails moving there, and so would the bound boxes reading that row. A
+    ' refresh with the boxes held back brings the position into the list first.
+    Private Sub Cm_MetaDataChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _cm.MetaDataChanged
+        If _cm.Position < _cm.Count Then Return
+        _cm.SuspendBinding()
+        _cm.Refresh()
+        _cm.ResumeBinding()
     End Sub
 End Class

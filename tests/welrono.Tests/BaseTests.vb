@@ -132,6 +132,39 @@ Public Class BaseTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' In both class trees, add, rename and delete follow one another with no click on a node, and
+    ''' an add after an earlier sibling's delete gets a free code.
+    ''' </summary>
+    <Fact>
+    Public Sub ClassTreesAddRenameDeleteInAnyOrder()
+        Try
+            For Each f As Form In {New welrono.Main_Product_Class2, New welrono.Main_Company_Class}
+                Open(f)
+                Dim tv As TreeView = f.Controls.Find("Trv_main", True)(0)
+                Dim name As TextBox = f.Controls.Find("Txt_name", True)(0)
+                AddClass(f, tv, "", "A")
+                AddClass(f, tv, "", "B")
+                tv.SelectedNode = Node(tv.Nodes, "A")
+                Answer(DialogResult.Yes)
+                Invoke(f, "T_Del")
+                Invoke(f, "T_Add")
+                name.Text = "C"
+                Invoke(f, "T_Save")
+                Invoke(f, "T_Edit")
+                name.Text = "D"
+                Invoke(f, "T_Save")
+                Answer(DialogResult.Yes)
+                Invoke(f, "T_Del")
+                Assert.Equal({"确定要删除分类【D】吗？"}, Messages)
+                Assert.Equal("B", Scalar("select group_concat(d_name) from " & If(TypeOf f Is welrono.Main_Company_Class, "main_company_class", "main_pro_class")))
+                f.Dispose()
+            Next
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub J25ProductsAddEditDeleteAndOfferedToPurchase()
         Try
@@ -266,6 +299,28 @@ Public Class BaseTests
             s.P_brand = "11111111-1111-4111-8111-111111111111"
             Invoke(s, "T_Ok")
             Assert.Equal(1, l.Dgv_main.Rows.Count)
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    ''' <summary>In each list form, 取消 after 添加 on a list with rows drops the added row and leaves the form browsing.</summary>
+    <Fact>
+    Public Sub ListFormsCancelAnAdd()
+        Try
+            For Each f As Form In {New welrono.Main_Product_brand, New welrono.Main_Store, New welrono.Main_jbr, New welrono.Main_fin_xj, New welrono.Main_xj_item}
+                Open(f)
+                Dim g As DataGridView = f.Controls.Find("Dgv_main", True)(0)
+                Invoke(f, "T_Add")
+                f.Controls.Find("Txt_name", True)(0).Text = "N"
+                Invoke(f, "T_Save")
+                Dim n = g.Rows.Count
+                Invoke(f, "T_Add")
+                Invoke(f, "T_Cancel")
+                Assert.Equal(n, g.Rows.Count)
+                Assert.Equal(2, CObj(f).Action)
+                f.Dispose()
+            Next
         Finally
             CloseAll()
         End Try
