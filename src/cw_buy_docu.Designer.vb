@@ -215,7 +215,7 @@ Partial Class cw_buy_docu
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(758, 518)
+        Me.ClientSize = New System.Drawing.Size(880, 518)
         Me.Controls.Add(Me.Dgv_main)
         Me.Controls.Add(Me.Panel1)
         Me.Name = "cw_buy_docu"

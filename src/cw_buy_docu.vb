@@ -288,7 +288,8 @@ Public Class cw_buy_docu
 
     ''' <summary>
     ''' Adds a line for a purchase document picked in cw_buy_select. The amount is what is still
-    ''' unpaid on it by other payment documents.
+    ''' unpaid on it by other approved payment documents, as the picker counts it (only approval
+    ''' lowers the payable).
     ''' </summary>
     Private Sub ChkOrder_Event(ByVal orderno As String)
         Try
@@ -307,7 +308,7 @@ Public Class cw_buy_docu
 
             Dim sign As Double = IIf(dr("p_type").ToString.ToLower = TypeBuyBack, -1, 1)
             Dim total As Double = sign * IIf(IsDBNull(dr("p_sum")), 0, dr("p_sum"))
-            Dim o As Object = MyDB.ExecScalar("select ifnull(sum(d_sum),0) from Fina_fk_docu where d_order=@order and d_no<>@no", New SQLiteParameter() {New SQLiteParameter("@order", orderno), New SQLiteParameter("@no", P_no)})
+            Dim o As Object = MyDB.ExecScalar("select ifnull(sum(k.d_sum),0) from Fina_fk_docu k inner join Fina_fk_main m on m.p_no=k.d_no where k.d_order=@order and k.d_no<>@no and m.p_post=1", New SQLiteParameter() {New SQLiteParameter("@order", orderno), New SQLiteParameter("@no", P_no)})
             Dim paid As Double = 0
             If o IsNot Nothing AndAlso Not IsDBNull(o) Then paid = CDbl(o)
             If total - paid = 0 Then

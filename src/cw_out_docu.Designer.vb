@@ -227,7 +227,7 @@ Partial Class cw_out_docu
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(520, 255)
+        Me.ClientSize = New System.Drawing.Size(800, 255)
         Me.Controls.Add(Me.Panel1)
         Me.Name = "cw_out_docu"
         Me.Text = "财务其它支出单"

@@ -390,9 +390,9 @@ Public Class Sale_out
 #End Region
 #Region "操作保存"
     ''' <summary>
-    ''' This runs before the focused control sees the key. The function never sets a result, so it
-    ''' returns False and every key also reaches Txt afterwards. Txt_KeyDown swallows the arrows so
-    ''' they move the grid row without moving the caret.
+    ''' This runs before the focused control sees the key. A key handled here returns True and goes
+    ''' no further, so Txt does not take it as typed text (under Mono, Ctrl+G would add a "g"); any
+    ''' other key returns False and reaches Txt.
     ''' </summary>
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
 
@@ -466,7 +466,10 @@ Public Class Sale_out
                 ToolStripButton13_Click(Nothing, Nothing)
             Case Keys.Escape
                 Me.Close()
+            Case Else
+                Return False
         End Select
+        Return True
     End Function
 
 
@@ -698,6 +701,9 @@ Public Class Sale_out
         If MessageBox.Show("确定要删除第【" & (BindingSource1.Position + 1).ToString & "】行？", "提示", MessageBoxButtons.YesNo) = DialogResult.Yes Then
             ' The removal is saved at once; the adapter turns it into a delete on Sale_docu_temp.
             BindingSource1.RemoveCurrent()
+            Lb_sum.Text = P_sum
+            Lb_discountje.Text = P_discountsum
+            Lb_jf.Text = P_jf
             T_Save()
         End If
     End Sub

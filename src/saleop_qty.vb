@@ -8,7 +8,9 @@ Public Class saleop_qty
     End Sub
     Public Property P_qty() As Integer
         Get
-            Return Nud_qty.Value
+            ' The number the box shows: under Mono, Value stays at a refused 0 after the user types
+            ' another number over it.
+            Return Val(Nud_qty.Text)
         End Get
         Set(ByVal value As Integer)
             ' A value outside ±100000000 throws.

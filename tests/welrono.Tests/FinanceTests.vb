@@ -44,6 +44,7 @@ Public Class FinanceTests
         Dim sel = Application.OpenForms.OfType(Of cw_buy_select)().Last()
         Invoke(sel, "Button1_Click", Nothing, EventArgs.Empty)
         Assert.Equal({"JH1"}, Col(sel.Dgv_main, "d_no"))
+        Assert.Equal({"100"}, Col(sel.Dgv_main, "d_ye"))
         sel.Dgv_main.Rows(0).Selected = True
         Invoke(sel, "T_Ok")
         ' The picked line offers what is unpaid; part of it is paid.
@@ -84,6 +85,39 @@ Public Class FinanceTests
             Dim qm = Col(led.Dgv_main, "d_qm")
             Assert.Equal({"0", "40", "40"}, {qm(0), qm(2), qm(3)})
             Assert.Empty(Messages)
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UnapprovedPaymentLeavesThePurchaseUnpaid()
+        Answer()
+        Dim m = LogIn("admin", "admin")
+        Try
+            ' Only approval lowers the payable, so after an unapproved payment the picker and the
+            ' picked line both offer 100 again.
+            Dim lst As New cw_buy_main
+            Pay(m, lst)
+            Pay(m, lst)
+            Assert.Empty(Messages)
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DocumentWindowsShowTheirWholeToolbar()
+        Answer()
+        Dim m = LogIn("admin", "admin")
+        Try
+            For Each lst As Fmain In {New cw_buy_main, New cw_out_main}
+                P_funDb.MdiOpenWin(lst, m)
+                Invoke(lst, "T_Add")
+                Dim d = Application.OpenForms.Cast(Of Form).Last()
+                Dim ts = CType(d.Controls.Find("W_ToolStrip1", True)(0), ToolStrip)
+                Assert.DoesNotContain(ts.Items.Cast(Of ToolStripItem), Function(i) i.Placement = ToolStripItemPlacement.Overflow)
+            Next
         Finally
             CloseAll()
         End Try

@@ -91,6 +91,7 @@ Public Class TillTests
             Answer(DialogResult.Yes)
             Invoke(till, "Tdel2_Click", Nothing, EventArgs.Empty)
             Assert.Equal({"确定要删除第【3】行？"}, Messages)
+            Assert.Equal({"23.75", "3.75"}, {till.Lb_sum.Text, till.Lb_discountje.Text})
             Dim dt = MyDB.GetDataset("select d_prono,d_qty,d_price,d_discount,d_je,d_discountje from sale_docu_temp where d_no=@p0 order by d_item", "", Nothing, {New SQLite.SQLiteParameter("@p0", till.P_no)}).Tables(0)
             Assert.Equal(2, dt.Rows.Count)
             Assert.Equal({"1001", 1.0, 3.5, 1.0, 3.5, 0.0}, dt.Rows(0).ItemArray)
@@ -102,15 +103,34 @@ Public Class TillTests
     End Sub
 
     <Fact>
+    Public Sub HandledShortcutDoesNotReachTheInputBox()
+        Dim till = OpenTill()
+        Try
+            ' Ctrl+G opens the on-account list, closed here at once. A key the till reports as
+            ' handled goes no further; under Mono an unhandled Ctrl+G reaches the input box as "g".
+            Dim t As New Timer With {.Interval = 100, .Enabled = True}
+            AddHandler t.Tick, Sub() Application.OpenForms.OfType(Of saleop_getpay)().ToList().ForEach(Sub(f) f.Close())
+            Assert.True(CBool(Invoke(till, "ProcessCmdKey", New Message(), Keys.Control Or Keys.G)))
+            t.Dispose()
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub QuantityZeroIsRefused()
         Answer()
         Dim frm As New saleop_qty(1)
         Dim got As Integer = -1
         AddHandler frm.Evg_Return, Sub(q) got = q
-        frm.Nud_qty.Value = 0
+        frm.Nud_qty.Text = "0"
         Invoke(frm, "Button1_Click", Nothing, EventArgs.Empty)
         Assert.Equal({"输入无效！"}, Messages)
         Assert.Equal(-1, got)
+        ' The corrected number is taken.
+        frm.Nud_qty.Text = "3"
+        Invoke(frm, "Button1_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(3, got)
         frm.Dispose()
     End Sub
 
