@@ -336,6 +336,16 @@ Public Class Fmain
         ' Sending the docked strip to the back makes it dock first, so it keeps the top edge above
         ' other docked controls.
         W_ToolStrip1.SendToBack()
+        WatchEnabled(Me)
+    End Sub
+
+    ' Mono leaves the focus (and the keys) on a box when it or its panel is disabled; like .NET, this
+    ' moves it on to the next control that can take it, so the next click in a box takes.
+    Private Sub WatchEnabled(ByVal parent As Control)
+        For Each c As Control In parent.Controls
+            AddHandler c.EnabledChanged, Sub(s, e) If Not c.Enabled AndAlso c.ContainsFocus Then c.FindForm().SelectNextControl(c, True, False, True, True)
+            WatchEnabled(c)
+        Next
     End Sub
 
     ''' <summary>

@@ -42,7 +42,7 @@ Partial Class Main_Product_docu
         Me.W_Label_fzunit = New MyCtl.W_Label
         Me.Txt_fzunit = New MyCtl.W_TextBox
         Me.W_Label_fzrate = New MyCtl.W_Label
-        Me.Nud_fzrate = New System.Windows.Forms.NumericUpDown
+        Me.Nud_fzrate = New MyCtl.W_NumericUpDown
         Me.W_Label_brand = New MyCtl.W_Label
         Me.Cbb_brand = New MyCtl.Lcb_DataGridView
         Me.W_Label_provider = New MyCtl.W_Label
@@ -52,11 +52,11 @@ Partial Class Main_Product_docu
         Me.W_Label_cd = New MyCtl.W_Label
         Me.Txt_cd = New MyCtl.W_TextBox
         Me.W_Label_buyprice = New MyCtl.W_Label
-        Me.Nud_buyprice = New System.Windows.Forms.NumericUpDown
+        Me.Nud_buyprice = New MyCtl.W_NumericUpDown
         Me.W_Label_saleprice = New MyCtl.W_Label
-        Me.Nud_saleprice = New System.Windows.Forms.NumericUpDown
+        Me.Nud_saleprice = New MyCtl.W_NumericUpDown
         Me.W_Label_memberprice = New MyCtl.W_Label
-        Me.Nud_memberprice = New System.Windows.Forms.NumericUpDown
+        Me.Nud_memberprice = New MyCtl.W_NumericUpDown
         Me.W_Label_cost = New MyCtl.W_Label
         Me.Txt_cost = New MyCtl.W_TextBox
         Me.W_Label_rem = New MyCtl.W_Label
@@ -675,7 +675,7 @@ Partial Class Main_Product_docu
     Friend WithEvents W_Label_fzunit As MyCtl.W_Label
     Friend WithEvents Txt_fzunit As MyCtl.W_TextBox
     Friend WithEvents W_Label_fzrate As MyCtl.W_Label
-    Friend WithEvents Nud_fzrate As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Nud_fzrate As MyCtl.W_NumericUpDown
     Friend WithEvents W_Label_brand As MyCtl.W_Label
     Friend WithEvents Cbb_brand As MyCtl.Lcb_DataGridView
     Friend WithEvents W_Label_provider As MyCtl.W_Label
@@ -685,11 +685,11 @@ Partial Class Main_Product_docu
     Friend WithEvents W_Label_cd As MyCtl.W_Label
     Friend WithEvents Txt_cd As MyCtl.W_TextBox
     Friend WithEvents W_Label_buyprice As MyCtl.W_Label
-    Friend WithEvents Nud_buyprice As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Nud_buyprice As MyCtl.W_NumericUpDown
     Friend WithEvents W_Label_saleprice As MyCtl.W_Label
-    Friend WithEvents Nud_saleprice As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Nud_saleprice As MyCtl.W_NumericUpDown
     Friend WithEvents W_Label_memberprice As MyCtl.W_Label
-    Friend WithEvents Nud_memberprice As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Nud_memberprice As MyCtl.W_NumericUpDown
     Friend WithEvents W_Label_cost As MyCtl.W_Label
     Friend WithEvents Txt_cost As MyCtl.W_TextBox
     Friend WithEvents W_Label_rem As MyCtl.W_Label

@@ -235,7 +235,9 @@ Public Class Lcb_DataGridView
 
     Private Sub FocusText()
         Dim f As Form = TryCast(Me.TopLevelControl, Form)
-        If f IsNot Nothing AndAlso Form.ActiveForm IsNot f Then f.Activate()
+        ' Only when the pop-up took the activation: activating an MDI parent refocuses its child,
+        ' which (under Mono) fires Leave on this box and clears what was typed.
+        If f IsNot Nothing AndAlso Form.ActiveForm Is _popup Then f.Activate()
         If Not Txt.Focused Then Txt.Focus()
     End Sub
 

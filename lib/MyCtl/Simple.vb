@@ -28,6 +28,18 @@ Public Class W_Button
     <DefaultValue("")> Public Property Operate As String = ""
 End Class
 
+''' <summary>
+''' Mono leaves ChangingText set when the redrawn number reads as before, so the next typed change
+''' was not taken as the user's and Value kept the old number; .NET clears it, as this does.
+''' </summary>
+Public Class W_NumericUpDown
+    Inherits NumericUpDown
+    Protected Overrides Sub UpdateEditText()
+        MyBase.UpdateEditText()
+        ChangingText = False
+    End Sub
+End Class
+
 Public Class W_GroupBox
     Inherits GroupBox
     <DefaultValue("")> Public Property Operate As String = ""

@@ -281,6 +281,37 @@ Public Class BaseTests
     End Sub
 
     <Fact>
+    Public Sub AfterASaveAClickedBoxTakesTheTypingAndWhatIsShownIsSaved()
+        Try
+            ' Saved from the last box, whose panel the save disables.
+            Dim f = Open(New welrono.Main_Store)
+            Invoke(f, "T_Add")
+            f.Txt_name.Text = "East"
+            f.Txt_sort.Focus()
+            f.Txt_sort.Text = "3"
+            Invoke(f, "T_Save")
+            Pump(100)
+            Invoke(f, "T_Add")
+            f.Txt_name.Focus()
+            Pump(100)
+            Assert.True(f.Txt_name.Focused)
+            ' A price typed again in the product card.
+            Invoke(Open(New welrono.Main_Product), "T_Add")
+            Dim d = Application.OpenForms.OfType(Of welrono.Main_Product_docu)().Last()
+            d.P_no = "P001"
+            d.P_name = "Tea"
+            d.Nud_saleprice.Text = "13"
+            Invoke(d, "T_Save")
+            Invoke(d, "T_Edit")
+            d.Nud_saleprice.Text = "9"
+            Invoke(d, "T_Save")
+            Assert.Equal(9.0, Scalar("select d_saleprice from main_pro"))
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub J30Promoters()
         Try
             ListJob(New welrono.Main_jbr, "main_jbr", "请输入姓名！")

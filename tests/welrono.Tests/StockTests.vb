@@ -140,6 +140,30 @@ Public Class StockTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub StocktakeTakesWhatIsTypedInTheTabsLookupBoxes()
+        Answer()
+        Dim m = LogIn("admin", "admin")
+        Try
+            MyDB.ExecData("insert into main_pro(d_no,d_name) values('P002','新商品')")
+            Dim f = Open(Of welrono.store_kc_pandian)(m, "SimpleButton17_Click")
+            For Each t In {Tuple.Create(f.Lcb_store, "默认"), Tuple.Create(f.Lcb_pro, "P00")}
+                t.Item1.Focus()
+                Pump(100)
+                t.Item1.Txt.SelectedText = t.Item2
+                Pump(100)
+                Assert.True(t.Item1.HandleKey(Keys.Enter))
+            Next
+            f.Txt_qty.Text = "5"
+            f.Txt_cost.Text = "2"
+            Invoke(f, "Button1_Click", Nothing, EventArgs.Empty)
+            Assert.Empty(Messages)
+            Assert.Equal("默认仓库|新商品", Scalar("select s.d_name||'|'||p.d_name from store_pandian k join main_store s on s.d_id=k.d_store join main_pro p on p.d_id=k.d_pro"))
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Buys qin of a new product at 5 (a 进货单 approved with CPubBuy.BuyIn.Post) and sells qout
     ''' at 10 at the till (an open ticket paid in cash through saleop_account). Returns its id.
