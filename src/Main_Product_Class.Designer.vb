@@ -23,7 +23,7 @@ Partial Class Main_Product_Class
         Me.Trv_main = New MyCtl.W_TreeView()
         Me.W_GroupBox1 = New MyCtl.W_GroupBox()
         Me.W_GroupBox2 = New MyCtl.W_GroupBox()
-        Me.Num_sort = New System.Windows.Forms.NumericUpDown()
+        Me.Num_sort = New MyCtl.W_NumericUpDown()
         Me.W_Label3 = New MyCtl.W_Label()
         Me.Txt_name = New MyCtl.W_TextBox()
         Me.W_Label2 = New MyCtl.W_Label()
@@ -161,6 +161,6 @@ Partial Class Main_Product_Class
     Friend WithEvents W_Label2 As MyCtl.W_Label
     Friend WithEvents Txt_name As MyCtl.W_TextBox
     Friend WithEvents W_Label3 As MyCtl.W_Label
-    Friend WithEvents Num_sort As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Num_sort As MyCtl.W_NumericUpDown
     Friend WithEvents ErrPro As System.Windows.Forms.ErrorProvider
 End Class

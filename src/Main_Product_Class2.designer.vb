@@ -26,7 +26,7 @@ Partial Class Main_Product_Class2
         Me.W_GroupBox2 = New MyCtl.W_GroupBox()
         Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.Num_sort = New System.Windows.Forms.NumericUpDown()
+        Me.Num_sort = New MyCtl.W_NumericUpDown()
         Me.W_Label3 = New MyCtl.W_Label()
         Me.Txt_name = New MyCtl.W_TextBox()
         Me.W_Label2 = New MyCtl.W_Label()
@@ -187,7 +187,7 @@ Partial Class Main_Product_Class2
     Friend WithEvents W_Label2 As MyCtl.W_Label
     Friend WithEvents Txt_name As MyCtl.W_TextBox
     Friend WithEvents W_Label3 As MyCtl.W_Label
-    Friend WithEvents Num_sort As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Num_sort As MyCtl.W_NumericUpDown
     Friend WithEvents ErrPro As System.Windows.Forms.ErrorProvider
     Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
     Friend WithEvents Label1 As System.Windows.Forms.Label

@@ -22,7 +22,7 @@ Partial Class Main_vip_Search
         Me.W_GroupBox1 = New MyCtl.W_GroupBox()
         Me.Txt_name = New System.Windows.Forms.TextBox()
         Me.Label14 = New System.Windows.Forms.Label()
-        Me.Nud_brithday = New System.Windows.Forms.NumericUpDown()
+        Me.Nud_brithday = New MyCtl.W_NumericUpDown()
         Me.Label15 = New System.Windows.Forms.Label()
         Me.Txt_address = New System.Windows.Forms.TextBox()
         Me.Label13 = New System.Windows.Forms.Label()
@@ -394,7 +394,7 @@ Partial Class Main_vip_Search
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents Txt_address As System.Windows.Forms.TextBox
     Friend WithEvents Label13 As System.Windows.Forms.Label
-    Friend WithEvents Nud_brithday As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Nud_brithday As MyCtl.W_NumericUpDown
     Friend WithEvents Label15 As System.Windows.Forms.Label
     Friend WithEvents Txt_name As System.Windows.Forms.TextBox
     Friend WithEvents Label14 As System.Windows.Forms.Label

@@ -36,16 +36,16 @@ Partial Class Main_vip_docu
         Me.W_Label5 = New MyCtl.W_Label
         Me.Txt_tel = New MyCtl.W_TextBox
         Me.W_Label6 = New MyCtl.W_Label
-        Me.Nud_jf = New System.Windows.Forms.NumericUpDown
+        Me.Nud_jf = New MyCtl.W_NumericUpDown
         Me.W_Label7 = New MyCtl.W_Label
         Me.Dtp_start = New System.Windows.Forms.DateTimePicker
         Me.W_Label8 = New MyCtl.W_Label
         Me.Dtp_end = New System.Windows.Forms.DateTimePicker
         Me.W_Label9 = New MyCtl.W_Label
         Me.Cbb_brithtype = New MyCtl.W_ComBoBox
-        Me.Nud_month = New System.Windows.Forms.NumericUpDown
+        Me.Nud_month = New MyCtl.W_NumericUpDown
         Me.W_Label10 = New MyCtl.W_Label
-        Me.Nud_day = New System.Windows.Forms.NumericUpDown
+        Me.Nud_day = New MyCtl.W_NumericUpDown
         Me.W_Label11 = New MyCtl.W_Label
         Me.W_Label12 = New MyCtl.W_Label
         Me.Txt_address = New MyCtl.W_TextBox
@@ -416,16 +416,16 @@ Partial Class Main_vip_docu
     Friend WithEvents W_Label5 As MyCtl.W_Label
     Friend WithEvents Txt_tel As MyCtl.W_TextBox
     Friend WithEvents W_Label6 As MyCtl.W_Label
-    Friend WithEvents Nud_jf As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Nud_jf As MyCtl.W_NumericUpDown
     Friend WithEvents W_Label7 As MyCtl.W_Label
     Friend WithEvents Dtp_start As System.Windows.Forms.DateTimePicker
     Friend WithEvents W_Label8 As MyCtl.W_Label
     Friend WithEvents Dtp_end As System.Windows.Forms.DateTimePicker
     Friend WithEvents W_Label9 As MyCtl.W_Label
     Friend WithEvents Cbb_brithtype As MyCtl.W_ComBoBox
-    Friend WithEvents Nud_month As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Nud_month As MyCtl.W_NumericUpDown
     Friend WithEvents W_Label10 As MyCtl.W_Label
-    Friend WithEvents Nud_day As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Nud_day As MyCtl.W_NumericUpDown
     Friend WithEvents W_Label11 As MyCtl.W_Label
     Friend WithEvents W_Label12 As MyCtl.W_Label
     Friend WithEvents Txt_address As MyCtl.W_TextBox

@@ -22,7 +22,7 @@ Partial Class saleop_qty
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
         Me.Button2 = New System.Windows.Forms.Button
         Me.Button1 = New System.Windows.Forms.Button
-        Me.Nud_qty = New System.Windows.Forms.NumericUpDown
+        Me.Nud_qty = New MyCtl.W_NumericUpDown
         Me.Label1 = New System.Windows.Forms.Label
         Me.GroupBox1.SuspendLayout()
         CType(Me.Nud_qty, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -101,6 +101,6 @@ Partial Class saleop_qty
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents Nud_qty As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Nud_qty As MyCtl.W_NumericUpDown
     Friend WithEvents Button2 As System.Windows.Forms.Button
 End Class

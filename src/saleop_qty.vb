@@ -8,9 +8,7 @@ Public Class saleop_qty
     End Sub
     Public Property P_qty() As Integer
         Get
-            ' The number the box shows: under Mono, Value stays at a refused 0 after the user types
-            ' another number over it.
-            Return Val(Nud_qty.Text)
+            Return Nud_qty.Value
         End Get
         Set(ByVal value As Integer)
             ' A value outside ±100000000 throws.

@@ -45,7 +45,7 @@ Partial Class sys_config
         Me.Txt_timeformat = New MyCtl.W_TextBox
         Me.W_Label13 = New MyCtl.W_Label
         Me.W_Label12 = New MyCtl.W_Label
-        Me.Nud_jxclength = New System.Windows.Forms.NumericUpDown
+        Me.Nud_jxclength = New MyCtl.W_NumericUpDown
         Me.W_Label11 = New MyCtl.W_Label
         Me.Chk_inputjbr = New System.Windows.Forms.CheckBox
         Me.Chk_inputdepart = New System.Windows.Forms.CheckBox
@@ -72,7 +72,7 @@ Partial Class sys_config
         Me.Label6 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
         Me.Chk_pPrint = New System.Windows.Forms.CheckBox
-        Me.Nud_salexs = New System.Windows.Forms.NumericUpDown
+        Me.Nud_salexs = New MyCtl.W_NumericUpDown
         Me.Pnl_pScreen = New System.Windows.Forms.Panel
         Me.Cbb_pScreenPort = New System.Windows.Forms.ComboBox
         Me.Cbb_pScreenPortRate = New System.Windows.Forms.ComboBox
@@ -779,7 +779,7 @@ Partial Class sys_config
     Friend WithEvents Chk_inputjbr As System.Windows.Forms.CheckBox
     Friend WithEvents W_Label11 As MyCtl.W_Label
     Friend WithEvents W_Label12 As MyCtl.W_Label
-    Friend WithEvents Nud_jxclength As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Nud_jxclength As MyCtl.W_NumericUpDown
     Friend WithEvents Txt_timeformat As MyCtl.W_TextBox
     Friend WithEvents W_Label13 As MyCtl.W_Label
     Friend WithEvents Cbb_buyprice As System.Windows.Forms.ComboBox
@@ -791,7 +791,7 @@ Partial Class sys_config
     Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Cbb_salestore As System.Windows.Forms.ComboBox
-    Friend WithEvents Nud_salexs As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Nud_salexs As MyCtl.W_NumericUpDown
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Chk_inputcx As System.Windows.Forms.CheckBox
     Friend WithEvents Chk_pScreen As System.Windows.Forms.CheckBox

@@ -28,7 +28,7 @@ Partial Class sys_config_printstr
         Me.Panel6 = New System.Windows.Forms.Panel
         Me.Txt_2 = New System.Windows.Forms.TextBox
         Me.Panel7 = New System.Windows.Forms.Panel
-        Me.Nud_2 = New System.Windows.Forms.NumericUpDown
+        Me.Nud_2 = New MyCtl.W_NumericUpDown
         Me.Label6 = New System.Windows.Forms.Label
         Me.Cbb_2 = New System.Windows.Forms.ComboBox
         Me.Label7 = New System.Windows.Forms.Label
@@ -37,7 +37,7 @@ Partial Class sys_config_printstr
         Me.Panel4 = New System.Windows.Forms.Panel
         Me.Txt_3 = New System.Windows.Forms.TextBox
         Me.Panel5 = New System.Windows.Forms.Panel
-        Me.Nud_3 = New System.Windows.Forms.NumericUpDown
+        Me.Nud_3 = New MyCtl.W_NumericUpDown
         Me.Label4 = New System.Windows.Forms.Label
         Me.Cbb_3 = New System.Windows.Forms.ComboBox
         Me.Label5 = New System.Windows.Forms.Label
@@ -46,7 +46,7 @@ Partial Class sys_config_printstr
         Me.Panel2 = New System.Windows.Forms.Panel
         Me.Txt_1 = New System.Windows.Forms.TextBox
         Me.Panel3 = New System.Windows.Forms.Panel
-        Me.Nud_1 = New System.Windows.Forms.NumericUpDown
+        Me.Nud_1 = New MyCtl.W_NumericUpDown
         Me.Label3 = New System.Windows.Forms.Label
         Me.Cbb_1 = New System.Windows.Forms.ComboBox
         Me.Label2 = New System.Windows.Forms.Label
@@ -433,12 +433,12 @@ Partial Class sys_config_printstr
     Friend WithEvents LinkLabel2 As System.Windows.Forms.LinkLabel
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents Nud_1 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Nud_1 As MyCtl.W_NumericUpDown
     Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
     Friend WithEvents Panel6 As System.Windows.Forms.Panel
     Friend WithEvents Txt_2 As System.Windows.Forms.TextBox
     Friend WithEvents Panel7 As System.Windows.Forms.Panel
-    Friend WithEvents Nud_2 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Nud_2 As MyCtl.W_NumericUpDown
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents Cbb_2 As System.Windows.Forms.ComboBox
     Friend WithEvents Label7 As System.Windows.Forms.Label
@@ -447,7 +447,7 @@ Partial Class sys_config_printstr
     Friend WithEvents Panel4 As System.Windows.Forms.Panel
     Friend WithEvents Txt_3 As System.Windows.Forms.TextBox
     Friend WithEvents Panel5 As System.Windows.Forms.Panel
-    Friend WithEvents Nud_3 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Nud_3 As MyCtl.W_NumericUpDown
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Cbb_3 As System.Windows.Forms.ComboBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
