@@ -165,6 +165,8 @@ Public Class Lcb_DataGridView
         OnTextChanged(e)
         If _settingText Then Return
         _typed = True
+        ' An emptied box has no pick left, even before it is left.
+        If Txt.Text.Trim() = "" Then Me.Value = Nothing
         OnUserTyped()
         If Not Me.Enabled Then Return
         ApplyFilter(Txt.Text)
@@ -483,7 +485,9 @@ Public Class Lcb_DataGridView
         _typed = False
         OnGetData(drv)
         ' Typing right after a pick starts a new search (the handler may have ended a grid edit).
-        If Not Me.IsDisposed AndAlso Txt.Focused Then Txt.SelectAll()
+        ' Select, not SelectAll: after a Text set and SelectAll, Mono's text box selects all again
+        ' on its next focus, which the pop-up opened by the first key takes away and gives back.
+        If Not Me.IsDisposed AndAlso Txt.Focused Then Txt.Select(0, Txt.TextLength)
         Return True
     End Function
 

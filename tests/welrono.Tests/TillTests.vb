@@ -308,9 +308,15 @@ Public Class TillTests
             Pump(100)
             Assert.Equal(2, rep.Dgv_main.Rows.Count)
             Assert.Equal("面包", rep.Dgv_main.Rows(0).Cells("d_proname").FormattedValue)
+            MyDB.ExecData("insert into main_count(d_id,d_no,d_name,d_sort,d_wastion,d_enable) values('eeee0000-0000-4000-8000-000000000001','02','银行卡',2,1,1)")
             Dim pay As New sale_paylist
             MdlMain.P_funDb.MdiOpenWin(pay, m)
             Pump(100)
+            ' A picked account the user has emptied again no longer filters.
+            pay.Lcb_account.Focus()
+            pay.Lcb_account.Txt.Text = "银行"
+            Assert.True(pay.Lcb_account.HandleKey(Keys.Enter))
+            pay.Lcb_account.Txt.Text = ""
             Invoke(pay, "T_Search")
             Pump(100)
             Assert.Equal(2, pay.Dgv_main.Rows.Count)
