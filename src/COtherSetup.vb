@@ -27,10 +27,11 @@ Public Class COtherSetup
         Try
             If File.Exists(COtherSetup._filepath) Then
                 Dim formatter As New XmlSerializer(GetType(COtherSetup))
-                Dim myfs As New FileStream(COtherSetup._filepath, FileMode.Open, FileAccess.Read)
+                Using myfs As New FileStream(COtherSetup._filepath, FileMode.Open, FileAccess.Read)
 
-                tmpfile = CType(formatter.Deserialize(myfs), COtherSetup)
-                myfs.Close()
+                    tmpfile = CType(formatter.Deserialize(myfs), COtherSetup)
+                    myfs.Close()
+                End Using
                 ' The file is deleted after a successful read, so the skin lasts one load unless
                 ' SaveSetup writes it again.
                 File.Delete(COtherSetup._filepath)
@@ -55,6 +56,7 @@ Public Class COtherSetup
 
             form.Serialize(myfs, Me)
             myfs.Close()
+            Return True
         Catch ex As Exception
             Throw New Exception("保存设置出错：" & ex.Message)
         End Try
