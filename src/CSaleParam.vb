@@ -188,9 +188,13 @@ Imports System.Data.SQLite
                       FileMode.Open, FileAccess.Read)
                 ' DirectCast throws if the file's root object is not a CSaleParam. The catch below
                 ' turns that into a read error.
-                Dim _saleparam As CSaleParam = DirectCast(formatter.Deserialize(stream), CSaleParam)
-                stream.Close()
-                stream.Dispose()
+                Dim _saleparam As CSaleParam
+                Try
+                    _saleparam = DirectCast(formatter.Deserialize(stream), CSaleParam)
+                Finally
+                    stream.Close()
+                    stream.Dispose()
+                End Try
 
                 ' Deserialize builds a separate instance, so each value is copied into this one. A
                 ' new setting needs its own line here, or it keeps its current value after a read.
@@ -240,6 +244,7 @@ Imports System.Data.SQLite
                   FileMode.Create, FileAccess.Write, FileShare.Write)
             formatter.Serialize(stream, Me)
             stream.Close()
+            Return True
         Catch ex As Exception
             Throw New Exception("保存设置出错：" & ex.Message)
         End Try
@@ -436,13 +441,13 @@ Imports System.Data.SQLite
                         If Not IsNumeric(stmp_value) Then Throw New Exception("打印格式字段长度不是数字！")
                         stmp_field = GetPrintField2(stmp_field)
                         If dv.Table.Columns.Contains(stmp_field) Then
-                            stmp_text = drv(stmp_field)
+                            If IsDBNull(drv(stmp_field)) Then stmp_text = "" Else stmp_text = drv(stmp_field)
                             '
                             '   format
                             '
                             If stmp_value > 0 Then
                                 If P_funMain.GetStrLen(stmp_text) > stmp_value Then
-                                    stmp_text = stmp_text.Substring(0, stmp_value)
+                                    stmp_text = P_funMain.GetStrByte(stmp_text, stmp_value)
                                 End If
                                 stmp_text = stmp_text & "".PadRight(stmp_value - P_funMain.GetStrLen(stmp_text))
                             End If
