@@ -204,6 +204,8 @@ Public Class Form1
         _memberdiscount = 1
         _memberisjf = False
         _memberprice = ""
+        _jbrid = Guid.Empty
+        _jbr = Nothing
     End Sub
 
     ''' <summary>
@@ -324,7 +326,7 @@ Public Class Form1
         '加载收款情况
         Try
             If _action = 2 Then '已付款的
-                sqlstr = "select isnull(sum(d_sum),0) from sale_pay where d_no=@no and d_posid=" & P_sysconfig.P_posid.ToString
+                sqlstr = "select ifnull(sum(d_sum),0) from sale_pay where d_no=@no and d_posid=" & P_sysconfig.P_posid.ToString
                 If Db.Sqlite3.CPubSys.MyDB.P_conn(False).State <> ConnectionState.Open Then
                     Db.Sqlite3.CPubSys.MyDB.P_conn(False).Open()
                 End If
@@ -403,7 +405,7 @@ Public Class Form1
             ' This is not rounded: the same example gives 2.388.
             rowv("d_discountje") = rowv("d_price") - drp(P_sysconfig.P_saleprice) * P_memDiscount '获取价格时已，优惠了多少金额
             rowv("d_cx") = 0 '不促销
-            rowv("d_jf") = GetJf(drp("d_class"), rowv("d_je"), rowv("d_cx")) '获取积分
+            rowv("d_jf") = If(IsDBNull(drp("d_class")), 0, GetJf(drp("d_class"), rowv("d_je"), rowv("d_cx"))) '获取积分
             rowv("d_kc") = GetStoreNum(drp("d_id")) '获取库存
             rowv("d_input") = P_userinfo.Id
             rowv.EndEdit()
@@ -537,6 +539,7 @@ Public Class Form1
                     drv("d_price") = drp(_memberprice)
                     drv("d_discount") = _memberdiscount
                     drv("d_je") = Math.Round(drv("d_qty") * drv("d_price") * drv("d_discount"), P_SaleParam.P_xs)
+                    drv("d_discountje") = Math.Round(drv("d_qty") * drv("d_price") - drv("d_qty") * drv("d_price") * drv("d_discount") + 0.000001, P_SaleParam.P_xs)
                     ' Products without a class earn no points.
                     If Not IsDBNull(drp("d_class")) Then
                         drv("d_jf") = GetJf(drp("d_class"), drv("d_je"), drv("d_cx"))
@@ -555,6 +558,7 @@ Public Class Form1
                     drv("d_price") = drp(P_sysconfig.P_saleprice)
                     drv("d_discount") = 1
                     drv("d_je") = Math.Round(drv("d_qty") * drv("d_price") * drv("d_discount"), P_SaleParam.P_xs)
+                    drv("d_discountje") = Math.Round(drv("d_qty") * drv("d_price") - drv("d_qty") * drv("d_price") * drv("d_discount") + 0.000001, P_SaleParam.P_xs)
                     drv("d_jf") = 0
                     drv("d_edit") = P_userinfo.Id
                     drv("d_edittime") = P_nowtime
@@ -851,6 +855,8 @@ Public Class Form1
             _memberprice = ""
             _memberdiscount = 1
             _memberisjf = False
+            _memberid = Guid.Empty
+            ReloadMemPriceJf()
         Else
             '是否存在，是否有效等判断
             tmpwhere = "d_no = @no"
@@ -1004,7 +1010,7 @@ Public Class Form1
                                                     "D_qty,D_unit,D_fzunit," & vbCrLf & _
                                                     "D_fzrate,D_discount,D_price,D_je,D_discountje,D_jf," & vbCrLf & _
                                                     "D_cx,D_admin,D_input,D_edit,D_edittime" & vbCrLf & _
-                                                    "FROM dbo.Sale_docu_temp", Db.Sqlite3.CPubSys.MyDB.P_conn(False))
+                                                    "FROM Sale_docu_temp", Db.Sqlite3.CPubSys.MyDB.P_conn(False))
             da.SelectCommand.Transaction = tran
             ' Only rows added or changed since the last AcceptChanges are sent. Accepting them
             ' right after the update keeps the next save from writing the same lines twice.
