@@ -34,10 +34,12 @@ Public Class Login
         End If
         tmprootpath = tmprootpath + "data\back.db"
         If System.IO.File.Exists(tmprootpath) = True Then
-            srcfile = System.IO.File.ReadAllText(tmprootpath)
+            srcfile = System.IO.File.ReadAllText(tmprootpath).Trim()
             IO.File.Delete(tmprootpath)
-            IO.File.Delete(MyDB.P_dbfilepath)
-            System.IO.File.Move(srcfile, MyDB.P_dbfilepath)
+            If System.IO.File.Exists(srcfile) = True Then
+                IO.File.Delete(MyDB.P_dbfilepath)
+                System.IO.File.Move(srcfile, MyDB.P_dbfilepath)
+            End If
         End If
 
     End Sub
@@ -47,6 +49,7 @@ Public Class Login
 
         If keyData = Keys.Enter Then
             SimpleButton1_Click(Nothing, Nothing)
+            Return True
         End If
         Return MyBase.ProcessCmdKey(msg, keyData)
     End Function
@@ -83,7 +86,7 @@ Public Class Login
 
     Private Sub SimpleButton1_Click(sender As System.Object, e As System.EventArgs) Handles SimpleButton1.Click
         '登录到主程序
-        Dim con As SQLiteDataReader
+        Dim con As SQLiteDataReader = Nothing
         Dim loginOk As Boolean
         Dim comcode As String
         Dim sql, uno, Upsw As String
@@ -285,7 +288,7 @@ Public Class Login
                     '获取进销存期初时间 End
                     If IsDBNull(dv("d_numformat")) = False Then
                         MdlMain.P_sysconfig.P_numformat = dv("d_numformat")
-                        MdlMain.P_sysconfig.P_numxs = MdlMain.P_sysconfig.P_numformat.Substring(MdlMain.P_sysconfig.P_numformat.IndexOf(".") + 1).Length
+                        MdlMain.P_sysconfig.P_numxs = If(MdlMain.P_sysconfig.P_numformat.IndexOf(".") < 0, 0, MdlMain.P_sysconfig.P_numformat.Substring(MdlMain.P_sysconfig.P_numformat.IndexOf(".") + 1).Length)
                     End If
                     'd_xjaccount
                     If IsDBNull(dv("d_xjaccount")) = False Then
@@ -322,6 +325,7 @@ Public Class Login
                 Me.Hide()
             End If
         Catch ex As Exception
+            If con IsNot Nothing AndAlso con.IsClosed = False Then con.Close()
             MessageBox.Show(ex.Message.ToString())
         End Try
     End Sub
