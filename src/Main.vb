@@ -51,11 +51,14 @@ Public Class Main
                 Dim dw As DataRowView = dv(i)
                 If dw("d_brithdaytype") = 0 Then
                     ' Gregorian birthday built as text for this year, e.g. "2024-3-5".
-                    dw("d_brithday") = CDate(Now.Year & "-" & dw("d_brithmonth") & "-" & dw("d_brithdday"))
+                    dw("d_brithday") = CDate(Now.Year & "-" & dw("d_brithmonth") & "-" & Math.Min(CInt(dw("d_brithdday")), Date.DaysInMonth(Now.Year, CInt(dw("d_brithmonth")))))
                 Else
                     ' Lunar birthday: converted to this year's Gregorian date. The calendar
                     ' numbers months 1 to 13 in a year with a leap month.
-                    dw("d_brithday") = dtc.ToDateTime(Now.Year, dw("d_brithmonth"), dw("d_brithdday"), 0, 0, 0, 0)
+                    Dim lm As Integer = CInt(dw("d_brithmonth"))
+                    Dim leap As Integer = dtc.GetLeapMonth(Now.Year)
+                    If leap > 0 AndAlso lm >= leap Then lm += 1
+                    dw("d_brithday") = dtc.ToDateTime(Now.Year, lm, Math.Min(CInt(dw("d_brithdday")), dtc.GetDaysInMonth(Now.Year, lm)), 0, 0, 0, 0)
                 End If
                 ' Stamping P_nowtime puts the date to today, which keeps the row out of the query
                 ' until the date changes.
@@ -146,6 +149,7 @@ Public Class Main
     End Sub
 
     Private Sub XtraTabbedMdiManager1_SelectedPageChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles XtraTabbedMdiManager1.SelectedPageChanged
+        If XtraTabbedMdiManager1.SelectedPage Is Nothing Then Return
         If TypeOf (XtraTabbedMdiManager1.SelectedPage.MdiChild) Is FMap Then
             XtraTabbedMdiManager1.ClosePageButtonShowMode = DevExpress.XtraTab.ClosePageButtonShowMode.Default
         Else
