@@ -303,7 +303,8 @@ Public Class Main_Company_docu
                 Exit Function
             End If
             Dim strSql As String = "select * from v_main_company where d_id=@id"
-            With CPubSys.MyDB.ExecReader(strSql, New SQLite.SQLiteParameter() {New SQLite.SQLiteParameter("@id", _companyid)})
+            Using rd = CPubSys.MyDB.ExecReader(strSql, New SQLite.SQLiteParameter() {New SQLite.SQLiteParameter("@id", _companyid)})
+            With rd
                 If .Read Then
                     P_type = .Item("d_type")
                     ' The name and the id are set or cleared as a pair, so the box never shows a
@@ -380,6 +381,7 @@ Public Class Main_Company_docu
                 End If
                 .Close()
             End With
+            End Using
             Return True
         Catch ex As Exception
             MessageBox.Show("打开单位资料明细出错，出错代码为：" & ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -456,7 +458,7 @@ Public Class Main_Company_docu
                 newdr("d_inputtime") = P_nowtime
             Case 1 '如果是修改
                 newdr = _dv.Item(_mybind.Position)
-                newdr("d_edit") = P_userinfo.UsrId
+                newdr("d_edit") = P_userinfo.Id
                 newdr("d_edittime") = P_nowtime
         End Select
         Try
@@ -512,6 +514,10 @@ Public Class Main_Company_docu
         ' This keeps the drop-down sizes for the next time the form opens.
         Cbb_jbr.SaveSize()
         Cbb_class.SaveSize()
+        If Not Me.Owner Is Nothing AndAlso Me.Owner.Name = "Main_Company" Then
+            Dim fname = CType(Me.Owner, Main_Company)
+            RemoveHandler fname.Evg_GetDv, AddressOf GetDv
+        End If
     End Sub
     Protected Overrides Sub T_First()
         _myindex = 0
