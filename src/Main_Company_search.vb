@@ -48,6 +48,7 @@ Public Class Main_Company_search
             Cbb_jbr.DataSource = DS.Tables(3).DefaultView
             Return DS
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
             Return Nothing
         End Try
     End Function
