@@ -178,11 +178,13 @@ Partial Public Class Main_Pos
             '获取数据更改内容
             tb = _dv.Table.GetChanges()
 
-            '更新到数据库
-            ada.Update(tb)
+            If Not tb Is Nothing Then
+                '更新到数据库
+                ada.Update(tb)
 
-            '提交修改
-            tb.AcceptChanges()
+                '提交修改
+                tb.AcceptChanges()
+            End If
 
             ' GetChanges returned a copy, so _dv.Table still holds the changes; rebinding reloads
             ' the saved table.
