@@ -48,6 +48,14 @@ Public Class Main_Product_Class
         p_root.Nodes.Clear()
         MyDB.BindTvn(p_root, _dv, "d_name", "d_no", "d_parid", "d_sort", p_nolen, p_tvnIsShowNo)
     End Sub
+    Private Function FindNode(ByVal tn As MyCtl.W_TreeNode, ByVal value As String) As MyCtl.W_TreeNode
+        If tn.Value = value Then Return tn
+        For Each child As MyCtl.W_TreeNode In tn.Nodes
+            Dim found As MyCtl.W_TreeNode = FindNode(child, value)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
 
 #Region "属性"
     ''' <summary>
@@ -145,12 +153,15 @@ Public Class Main_Product_Class
         MyBase.T_Cancel()
         If _action = 0 Then
             Dim sle_node As MyCtl.W_TreeNode = Trv_main.SelectedNode
+            Dim par_value As String = CType(sle_node.Parent, MyCtl.W_TreeNode).Value
             ' Nothing was added to the table before saving. Rebuilding the tree drops the blank
             ' placeholder node.
             _dv.Table.RejectChanges()
             BindData_Trv()
 
-            Trv_main.SelectedNode = sle_node.Parent
+            Dim par_node As MyCtl.W_TreeNode = FindNode(p_root, par_value)
+            If par_node Is Nothing Then par_node = p_root
+            Trv_main.SelectedNode = par_node
         End If
         Action = 2
 
@@ -282,6 +293,7 @@ Public Class Main_Product_Class
                     MessageBox.Show(ErrClass.GetErrDescript(ex.Message), "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             End If
+            _dv.RowFilter = ""
 
 
         End If
