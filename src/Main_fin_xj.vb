@@ -181,9 +181,10 @@ Public Class Main_fin_xj
             Action = 2
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
-            ' On failure, every unsaved change in the table is discarded, but Action is left
-            ' unchanged and the form stays in add or edit mode.
+            ' On failure, every unsaved change in the table is discarded and the form returns
+            ' to query mode.
             ds.Tables(tname).RejectChanges()
+            Action = 2
         End Try
     End Sub
 End Class
