@@ -126,6 +126,7 @@ Public Class Main_jf_rule
             Cbb_no.DataSource = ds.Tables(0).DefaultView
             Return ds
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
             Return Nothing
         End Try
     End Function
