@@ -376,7 +376,7 @@ Public Class Main_vip
     Protected Overrides Sub T_Ok()
         MyBase.T_Ok()
 
-        If Not Dgv_main.CurrentRow Is Nothing Then
+        If Not Dgv_main.CurrentRow Is Nothing AndAlso Not IsDBNull(_dv.Item(Dgv_main.CurrentRow.Index).Item("d_no")) Then
 
             ' Grid row index is used as the view index. This holds because the grid is bound
             ' straight to _dv.
@@ -544,13 +544,13 @@ Public Class Main_vip
     End Sub
     Private Sub Dgv_main_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Dgv_main.CellContentClick
         ' Column 0 is the points-detail link column.
-        If e.ColumnIndex = 0 And e.ColumnIndex >= 0 Then
+        If e.ColumnIndex = 0 And e.RowIndex >= 0 Then
             T_ChkOrder()
         End If
     End Sub
 
     Private Sub Dgv_main_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Dgv_main.CellDoubleClick
-        If e.RowIndex >= 0 And e.ColumnIndex >= 0 Then
+        If e.RowIndex >= 0 And e.ColumnIndex >= 0 AndAlso Not IsDBNull(_dv(e.RowIndex).Item("d_no")) Then
             OpenDocu(2)
         End If
     End Sub
@@ -617,7 +617,7 @@ Public Class Main_vip
         If Tlook.Enabled = False Then
             Exit Sub
         End If
-        If Not Dgv_main.CurrentRow Is Nothing Then
+        If Not Dgv_main.CurrentRow Is Nothing AndAlso Not IsDBNull(_dv.Item(_mybind.Position).Item("d_id")) Then
             ' Adding a family member needs only a selected member. Viewing and editing also need a
             ' selected family row.
             If Not Dgv_docu.CurrentRow Is Nothing Or action = 0 Then
