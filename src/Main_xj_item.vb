@@ -170,9 +170,11 @@ Public Class Main_xj_item
             Action = 2
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
-            ' This drops every unsaved change in the table, the new or edited row included, while
-            ' Action stays in add or edit mode.
-            ds.Tables(tname).RejectChanges()
+            ' In view mode (a delete) this drops every unsaved change in the table; in add or edit
+            ' mode the rows are kept so the user can correct them or cancel.
+            If _action = 2 Then
+                ds.Tables(tname).RejectChanges()
+            End If
         End Try
     End Sub
 
