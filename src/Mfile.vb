@@ -162,7 +162,7 @@ Public Class Mfile
                             ' d_file as stored, not the original file.
                             drv.Item("d_md5") = P_funMain.md5(file)
                             drv.Item("d_name") = FilePath.Substring(FilePath.LastIndexOf("\") + 1)
-                            If FilePath.LastIndexOf(".") = -1 Then
+                            If FilePath.LastIndexOf(".") <= FilePath.LastIndexOf("\") Then
                                 drv.Item("d_extend") = ""
                             Else
                                 ' The extension keeps its dot, e.g. "a.txt" gives ".txt".
