@@ -203,7 +203,7 @@ Public Class buy_back_docu
             Me.Tcheck.Enabled = False
             Me.Trecheck.Enabled = True
         Else
-            Me.Tcheck.Enabled = True
+            Me.Tcheck.Enabled = Not istrue
             Me.Trecheck.Enabled = False
         End If
         If Not CPubSys.MyDB.IsTrans(P_mdlid, P_wname, "check") Then Me.Tcheck.Enabled = False
@@ -303,6 +303,7 @@ Public Class buy_back_docu
             RemoveHandler Dt_date.ValueChanged, AddressOf Me.Dt_date_ValueChanged
             RemoveHandler Txt_rem.TextChanged, AddressOf Me.Txt_rem_TextChanged
             If no = "" Then
+                Me._post = False
                 Dim stu As Fmain.STUOrderInfo
                 stu = Me.GetOrderNo()
                 Me.P_no = stu.orderno
@@ -414,6 +415,9 @@ Public Class buy_back_docu
                     If Not IsDBNull(.Item("d_storename")) Then
                         Me._store = .Item("d_storename")
                     End If
+                    If Not IsDBNull(.Item("d_storeno")) Then
+                        Me._storeno = .Item("d_storeno")
+                    End If
                 End With
             End If
             ReloadSBar()
@@ -505,7 +509,7 @@ Public Class buy_back_docu
             ' from the column named by P_buyprice, the same column that ReloadPro selects. For
             ' example, fzrate 12 gives fzqty 1/12.
             .Item("d_qty") = 1
-            If .Item("d_fzrate") = 0 Then
+            If IsDBNull(.Item("d_fzrate")) OrElse .Item("d_fzrate") = 0 Then
                 .Item("d_fzqty") = 0
             Else
                 .Item("d_fzqty") = .Item("d_qty") / .Item("d_fzrate")
@@ -638,7 +642,7 @@ Public Class buy_back_docu
                 Me._dv.AllowDelete = False
             Else
                 drArr = Me._dvPro.Table.Select("d_no='" & proid & "'")
-                If dr Is Nothing Then
+                If drArr.Length = 0 Then
                     MessageBox.Show("第" & (i + 1).ToString & "行货号【" & proid & "】不存在，请重新输入！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     If Me.Dgv_main.Columns.Contains("d_spbh") Then
                         Me.Dgv_main.CurrentCell = Me.Dgv_main.Item("d_spbh", i)
@@ -761,31 +765,31 @@ Public Class buy_back_docu
         End If
         Select Case Me.Dgv_main.Columns(e.ColumnIndex).Name
             Case "d_fzrate"
-                fzrate = CDbl(Me.Dgv_main(e.ColumnIndex, e.RowIndex).Value)
+                fzrate = CellNum(e)
                 dv.Item("d_fzqty") = IIf(fzrate = 0, 0, proqty / fzrate)
             ' For example, qty 24 with fzrate 12 gives fzqty 2. With price 5 and discount 0.9, the
             ' same 24 gives sum 108.
             Case "d_qty"
-                proqty = CDbl(Me.Dgv_main(e.ColumnIndex, e.RowIndex).Value)
+                proqty = CellNum(e)
                 dv.Item("d_fzqty") = IIf(fzrate = 0, 0, proqty / fzrate)
                 dv.Item("d_sum") = proqty * proprice * prodisc
             ' Editing the secondary quantity drives the main one. For example, fzqty 3 with fzrate
             ' 12 gives qty 36.
             Case "d_fzqty"
-                fzqty = CDbl(Me.Dgv_main(e.ColumnIndex, e.RowIndex).Value)
+                fzqty = CellNum(e)
                 proqty = fzqty * fzrate
                 dv.Item("d_qty") = proqty
                 dv.Item("d_sum") = proqty * proprice * prodisc
             Case "d_price"
-                proprice = CDbl(Me.Dgv_main(e.ColumnIndex, e.RowIndex).Value)
+                proprice = CellNum(e)
                 dv.Item("d_sum") = proqty * proprice * prodisc
             ' Editing the sum solves for the discount instead. For example, sum 40, qty 10 and
             ' price 5 give discount 0.8; a zero qty or price gives discount 0.
             Case "d_sum"
-                sum = CDbl(Me.Dgv_main(e.ColumnIndex, e.RowIndex).Value)
+                sum = CellNum(e)
                 dv.Item("d_discount") = IIf(proqty = 0 Or proprice = 0, 0, sum / (proqty * proprice))
             Case "d_discount"
-                prodisc = CDbl(Me.Dgv_main(e.ColumnIndex, e.RowIndex).Value)
+                prodisc = CellNum(e)
                 dv.Item("d_sum") = proqty * proprice * prodisc
             Case Else
 
@@ -793,6 +797,11 @@ Public Class buy_back_docu
         dv.EndEdit()
         Call ReloadSBar()
     End Sub
+    Private Function CellNum(ByVal e As DataGridViewCellEventArgs) As Double
+        Dim _v As Object = Me.Dgv_main(e.ColumnIndex, e.RowIndex).Value
+        If _v Is Nothing OrElse IsDBNull(_v) Then Return 0
+        Return CDbl(_v)
+    End Function
     Private Sub ReloadSBar()
         Me.StatusMain.Items(1).Text = Me.P_qty
         Me.StatusMain.Items(3).Text = Me.P_sum
@@ -1110,6 +1119,7 @@ Public Class buy_back_docu
                 Me._dv.Table.AcceptChanges()
             End If
             trans.Commit()
+            trans = Nothing
             Me.P_issave = False
             CPubSys.MyDB.P_conn(False).Close()
             ' Raised before the slip is looked up in _dvMain, so an owner that reloads that view
@@ -1121,7 +1131,7 @@ Public Class buy_back_docu
             Me.BindData()
         Catch ex As Exception
             MessageBox.Show("保存数据出错：" & ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            trans.Rollback()
+            If Not trans Is Nothing Then trans.Rollback()
         End Try
 
     End Sub
@@ -1235,6 +1245,12 @@ Public Class buy_back_docu
 
     Private Sub buy_back_docu_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         RemoveHandler CPubMain.MainCompany.UpdateEvent, AddressOf AddCompanyEvent
+    End Sub
+
+    Private Sub buy_back_docu_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If Not Me.Owner Is Nothing AndAlso Me.Owner.Name = "buy_back_main" Then
+            RemoveHandler CType(Me.Owner, buy_back_main).Evg_GetDv, AddressOf Me.GetDv
+        End If
     End Sub
 
     Private Sub Buy_docu_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
