@@ -78,6 +78,7 @@ Public Class buy_back_main
             Else
                 Pos = _mybind.Position
                 _dv = dv
+                _dv.Sort = sort
                 _mybind = Me.BindingContext(_dv)
                 _mybind.Position = Pos
             End If
@@ -90,6 +91,10 @@ Public Class buy_back_main
         If _searchStr <> "" Then _searchStr = " and " & _searchStr
         BindData()
     End Sub
+    '合计行
+    Private Function IsSumRow(ByVal index As Integer) As Boolean
+        Return IsDBNull(_dv(index).Item("p_noo"))
+    End Function
     Private Sub Order_Delete(ByVal no As String)
         Dim sql As String
         Try
@@ -156,6 +161,7 @@ Public Class buy_back_main
         Try
             If Dgv_main.CurrentCell Is Nothing Then Exit Sub
             If Dgv_main.CurrentCell.RowIndex < 0 Then Exit Sub
+            If IsSumRow(Dgv_main.CurrentCell.RowIndex) Then Exit Sub
             no = _dv(Dgv_main.CurrentCell.RowIndex).Item("p_no")
             IsCanEdit(no)
             OpenDocu(1)
@@ -168,7 +174,7 @@ Public Class buy_back_main
         MyBase.T_Del()
         Dim no As String
         If Dgv_main.CurrentCell Is Nothing Then
-        ElseIf Dgv_main.CurrentCell.RowIndex < 0 Then
+        ElseIf Dgv_main.CurrentCell.RowIndex < 0 OrElse IsSumRow(Dgv_main.CurrentCell.RowIndex) Then
             Exit Sub
         Else
             no = _dv(Dgv_main.CurrentCell.RowIndex).Item("p_no")
@@ -184,7 +190,7 @@ Public Class buy_back_main
         MyBase.T_Copy()
         Dim _docu As buy_back_docu
         If Not Dgv_main.CurrentCell Is Nothing Then
-            If Not Dgv_main.CurrentCell.RowIndex < 0 Then
+            If Not Dgv_main.CurrentCell.RowIndex < 0 AndAlso Not IsSumRow(Dgv_main.CurrentCell.RowIndex) Then
                 _docu = OpenDocu(2)
                 _docu.Order_Copy()
             End If
@@ -201,7 +207,7 @@ Public Class buy_back_main
         MyBase.T_Check()
         Dim no As String
         If Dgv_main.CurrentCell Is Nothing Then
-        ElseIf Dgv_main.CurrentCell.RowIndex < 0 Then
+        ElseIf Dgv_main.CurrentCell.RowIndex < 0 OrElse IsSumRow(Dgv_main.CurrentCell.RowIndex) Then
             Exit Sub
         Else
             no = _dv(Dgv_main.CurrentCell.RowIndex).Item("p_no")
@@ -218,7 +224,7 @@ Public Class buy_back_main
         MyBase.T_ReCheck()
         Dim no As String
         If Dgv_main.CurrentCell Is Nothing Then
-        ElseIf Dgv_main.CurrentCell.RowIndex < 0 Then
+        ElseIf Dgv_main.CurrentCell.RowIndex < 0 OrElse IsSumRow(Dgv_main.CurrentCell.RowIndex) Then
             Exit Sub
         Else
             no = _dv(Dgv_main.CurrentCell.RowIndex).Item("p_no")
@@ -234,7 +240,7 @@ Public Class buy_back_main
     Protected Overrides Sub T_Look()
         MyBase.T_Look()
         If Not Dgv_main.CurrentCell Is Nothing Then
-            If Not Dgv_main.CurrentCell.RowIndex < 0 Then
+            If Not Dgv_main.CurrentCell.RowIndex < 0 AndAlso Not IsSumRow(Dgv_main.CurrentCell.RowIndex) Then
                 OpenDocu(2)
             End If
         End If
