@@ -192,13 +192,13 @@ Public Class buy_in_docu
         Tprint.Enabled = Not istrue
         Tcheck.Enabled = Not istrue
 
-        ' The posted state overrides the check and recheck buttons set by the edit state. The
-        ' permission checks below can only disable them further.
+        ' The posted state decides which of check and recheck is offered; while editing, check
+        ' stays off. The permission checks below can only disable them further.
         If _post Then
             Tcheck.Enabled = False
             Trecheck.Enabled = True
         Else
-            Tcheck.Enabled = True
+            Tcheck.Enabled = Not istrue
             Trecheck.Enabled = False
         End If
 
@@ -329,6 +329,7 @@ Public Class buy_in_docu
                 Dim info As Fmain.STUOrderInfo
                 info = GetOrderNo()
                 P_no = info.orderno
+                _post = False
 
             Else
                 If MyDB.P_conn.State <> ConnectionState.Open Then
@@ -460,6 +461,9 @@ Public Class buy_in_docu
                 If Not IsDBNull(_drv("d_storename")) Then
                     _store = _drv("d_storename")
                 End If
+                If Not IsDBNull(_drv("d_storeno")) Then
+                    _storeno = _drv("d_storeno")
+                End If
             End If
 
             ReloadSBar()
@@ -546,7 +550,7 @@ Public Class buy_in_docu
 
                     ' d_fzqty is the quantity in secondary units. For example, a quantity of 1 at
                     ' a rate of 12 gives about 0.0833. A rate of 0 gives 0, not a division error.
-                    If _drv("d_fzrate") = 0 Then
+                    If IsDBNull(_drv("d_fzrate")) OrElse _drv("d_fzrate") = 0 Then
                         _drv("d_fzqty") = 0
                     Else
                         _drv("d_fzqty") = _drv("d_qty") / _drv("d_fzrate")
@@ -680,7 +684,7 @@ Public Class buy_in_docu
                 _dv.AllowDelete = False
             Else
                 _rs = _dvPro.Table.Select("d_no='" & _pro & "'")
-                If _drv Is Nothing Then
+                If _rs.Length = 0 Then
                     MessageBox.Show("第" & (i + 1).ToString & "行货号【" & _pro & "】不存在，请重新输入！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     If Me.Dgv_main.Columns.Contains("d_spbh") Then
                         Me.Dgv_main.CurrentCell = Me.Dgv_main.Item("d_spbh", i)
@@ -811,29 +815,29 @@ Public Class buy_in_docu
         ' Recomputes the fields that depend on the edited column. A null discount counts as 0, so
         ' such a line totals 0 until a discount is entered.
         If _name = "d_fzrate" Then
-            _fzrate = Me.Dgv_main.Item(e.ColumnIndex, e.RowIndex).Value
+            _fzrate = CellNum(e)
             ' Changing the rate keeps the quantity and recomputes secondary units.
             _drv("d_fzqty") = IIf(_fzrate = 0, 0, _qty / _fzrate)
         ElseIf _name = "d_qty" Then
-            _qty = Me.Dgv_main.Item(e.ColumnIndex, e.RowIndex).Value
+            _qty = CellNum(e)
             _drv("d_fzqty") = IIf(_fzrate = 0, 0, _qty / _fzrate)
             _drv("d_sum") = _qty * _price * _discount
         ElseIf _name = "d_fzqty" Then
-            _fzqty = Me.Dgv_main.Item(e.ColumnIndex, e.RowIndex).Value
+            _fzqty = CellNum(e)
             ' For example, 2 secondary units at a rate of 12 gives a quantity of 24.
             _qty = _fzqty * _fzrate
             _drv("d_qty") = _qty
             _drv("d_sum") = _qty * _price * _discount
         ElseIf _name = "d_price" Then
-            _price = Me.Dgv_main.Item(e.ColumnIndex, e.RowIndex).Value
+            _price = CellNum(e)
             _drv("d_sum") = _qty * _price * _discount
         ElseIf _name = "d_sum" Then
-            _sum = Me.Dgv_main.Item(e.ColumnIndex, e.RowIndex).Value
+            _sum = CellNum(e)
             ' The discount is backed out of the entered total. For example, a total of 90 with
             ' quantity 10 and price 10 gives 0.9. A zero quantity or price gives 0.
             _drv("d_discount") = IIf(_qty = 0 Or _price = 0, 0, _sum / (_qty * _price))
         ElseIf _name = "d_discount" Then
-            _discount = Me.Dgv_main.Item(e.ColumnIndex, e.RowIndex).Value
+            _discount = CellNum(e)
             _drv("d_sum") = _qty * _price * _discount
         Else
 
@@ -842,6 +846,12 @@ Public Class buy_in_docu
         _drv.EndEdit()
         ReloadSBar()
     End Sub
+
+    Private Function CellNum(ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) As Double
+        Dim _v As Object = Me.Dgv_main.Item(e.ColumnIndex, e.RowIndex).Value
+        If _v Is Nothing OrElse IsDBNull(_v) Then Return 0
+        Return CType(_v, Double)
+    End Function
 
     Private Sub ReloadSBar()
         ' Items 1 and 3 are the value slots added in the constructor.
@@ -1152,7 +1162,7 @@ p_edit=?,p_edittime=datetime('now','localtime') where p_no=?"
             BindData()
         Catch ex As Exception
             MessageBox.Show("保存数据出错：" & ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            _trans.Rollback()
+            If Not _trans Is Nothing Then _trans.Rollback()
         End Try
     End Sub
 
@@ -1270,6 +1280,9 @@ p_edit=?,p_edittime=datetime('now','localtime') where p_no=?"
 
     Private Sub buy_in_docu_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         RemoveHandler CPubMain.MainCompany.UpdateEvent, AddressOf AddCompanyEvent
+        If Not Me.Owner Is Nothing AndAlso Me.Owner.Name = "buy_in_main" Then
+            RemoveHandler CType(Me.Owner, buy_in_main).Evg_GetDv, AddressOf GetDv
+        End If
     End Sub
 
     Private Sub Buy_docu_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
