@@ -120,6 +120,7 @@ Public Class buy_in_main
             Else
                 position = Me._mybind.Position
                 Me._dv = dv
+                Me._dv.Sort = sort
                 Me._mybind = Me.BindingContext(Me._dv)
 
                 Me._mybind.Position = position
