@@ -211,7 +211,7 @@ Public Class cw_account_docu
         If keyData = Keys.Enter Then
             ' When Button1 has focus, Enter is handled by its click instead, so the data is loaded
             ' only once.
-            If Not Button1.Focused Then BindData()
+            If Not Button1.Focused AndAlso Button1.Enabled Then BindData()
         End If
         Return MyBase.ProcessCmdKey(msg, keyData)
     End Function
