@@ -35,6 +35,7 @@ Private _bs As BindingSource
         End Get
         Set(ByVal value As String)
             Dim drs As DataRow()
+            If _dvjxcdate Is Nothing Then Return
             drs = _dvjxcdate.Table.Select("d_no='" & value & "'")
             If drs.Length = 1 Then
                 Lcb_jxcdate.Text = drs(0)("d_name")
@@ -143,7 +144,7 @@ order by d_lastsave desc"
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
 
         If keyData = Keys.Enter Then
-            If Button1.Focused = False Then
+            If Button1.Focused = False AndAlso Button1.Enabled Then
                 BindData()
             End If
 
