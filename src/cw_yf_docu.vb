@@ -195,7 +195,7 @@ Public Class cw_yf_docu
         If keyData = Keys.Enter Then
             ' With Button1 focused, Enter also fires its Click, so this skips it to avoid loading
             ' twice.
-            If Not Button1.Focused Then
+            If Button1.Enabled AndAlso Not Button1.Focused Then
                 BindData()
 
             End If
