@@ -182,7 +182,7 @@ order by d_lastsave desc"
         If keyData = Keys.Enter Then
             ' When Button1 has focus, Enter triggers its Click, which already loads data; this
             ' avoids loading twice.
-            If Not Button1.Focused Then
+            If Not Button1.Focused AndAlso Button1.Enabled Then
                 BindData()
             End If
         End If
