@@ -285,6 +285,7 @@ Public Class Sale_out
                     ShowMsg("单据不存在！")
                     _action = 0
                     BindData()
+                    Exit Sub
                 End If
             End If
             rdr.Close()
@@ -483,7 +484,7 @@ Public Class Sale_out
         If _action = 2 Then
             Exit Sub
         End If
-        If BindingSource1.Count = 0 Then
+        If BindingSource1.Count = 0 AndAlso _action = 0 Then
             ShowMsg("未有销售记录，不允许保存！")
             Exit Sub
         End If
@@ -670,6 +671,7 @@ Public Class Sale_out
             ' form.
             _isopen = False
             Me.Close()
+            Exit Sub
         End If
         LoadPro()
         Txt.Focus()
@@ -1171,7 +1173,7 @@ Public Class Sale_out
                     Dim dr2 As DataRow = _dvpro.Table.Select("d_no='" & dr("d_prono") & "'")(0)
                     dr("d_price") = dr2(_memberprice)
                     dr("d_discount") = _memberdiscount
-                    dr("d_je") = Math.Round(dr("d_qty") * dr("d_price") * dr("d_discount"), P_SaleParam.P_xs)
+                    dr("d_je") = Math.Round(dr("d_qty") * dr("d_price") * dr("d_discount") + 0.000001, P_SaleParam.P_xs)
                     dr("d_discountje") = Math.Round(dr("d_sprice") * dr("d_qty") - dr("d_je"), P_SaleParam.P_xs)
                     If Not IsDBNull(dr2("d_class")) Then
                         dr("d_jf") = GetJf(dr2("d_class"), dr("d_je"), dr("d_cx"))
@@ -1289,8 +1291,8 @@ Public Class Sale_out
         End If
 
         sqlstr = "select d_je,d_jf,d_alway from main_jf_rule where d_no='" & proclass.ToString & "' and d_enable=1"
+        Dim rdr As SQLiteDataReader = Nothing
         Try
-            Dim rdr As SQLiteDataReader
             Dim je1 As Double
             Dim jf1 As Integer
             Dim jf As Integer
@@ -1329,6 +1331,9 @@ Public Class Sale_out
             Return jf
         Catch ex As Exception
             ShowMsg("获取积分出错：" & ex.Message)
+            If rdr IsNot Nothing Then
+                rdr.Close()
+            End If
             Return 0
         End Try
     End Function
