@@ -302,7 +302,7 @@ Public Class sale_rep_docu
         ' call here stops the search from running twice.
         If keyData = Keys.Enter Then
             If (Me.Button1.Focused) Then
-            Else
+            ElseIf Me.Button1.Enabled Then
                 BindData()
             End If
         End If
