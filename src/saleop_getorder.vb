@@ -50,7 +50,7 @@ Public Class saleop_getorder
                 Dim mdataview As DataView = MyDB.GetDataset(sqlstr, "", Nothing, params).Tables(0).DefaultView
                 Me.Dgv_docu.DataSource = mdataview
             Else
-                _bs.DataSource = Nothing
+                Me.Dgv_docu.DataSource = Nothing
             End If
 
         Catch ex As Exception
