@@ -37,7 +37,7 @@ Public Class saleop_getpay
             ' Only this terminal's documents with a nonzero d_ye balance are listed. The temp
             ' table is dropped at the end of the same batch, so the select must stay before the
             ' drop.
-            Me.sqlstr = "create table temp(d_no,d_ss,p_payye,d_edittime);" _
+            Me.sqlstr = "drop table if exists temp.temp;create temp table temp(d_no,d_ss,p_payye,d_edittime);" _
             & "insert into temp(d_no,d_ss,p_payye,d_edittime) " _
             & "select d_no,d_ss as p_pay,d_ye as p_payye,d_edittime as p_lastsave from Sale_main_post where d_ye<>0 and d_posid=" & _
             P_sysconfig.P_posid.ToString & ";" & vbCrLf _
@@ -54,7 +54,7 @@ Public Class saleop_getpay
         Try
             ' Position is -1 when the list has no rows.
             If _bs.Position < 0 Then
-                _bs.DataSource = Nothing
+                Dgv_docu.DataSource = Nothing
 
             Else
                 Dim drv As DataRowView = _bs.Current
