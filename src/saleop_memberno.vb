@@ -21,12 +21,13 @@ Public Class saleop_memberno
 
 
     ''' <summary>
-    ''' Enter anywhere on the form confirms: it raises Evg_Return and closes, then the key still
-    ''' goes on to base handling.
+    ''' Enter anywhere on the form confirms: it raises Evg_Return and closes, and the key is
+    ''' marked handled.
     ''' </summary>
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If keyData = Keys.Enter Then
             Button1_Click(Nothing, Nothing)
+            Return True
         End If
         Return MyBase.ProcessCmdKey(msg, keyData)
     End Function
