@@ -28,6 +28,7 @@ Public Class saleop_price
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If keyData = Keys.Enter Then
             Button1_Click(Nothing, Nothing)
+            Return True
         End If
         Return MyBase.ProcessCmdKey(msg, keyData)
     End Function
@@ -38,6 +39,11 @@ Public Class saleop_price
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' The value is read before Close; with no Evg_Return handler attached, it reaches no one.
+        If Not P_funDb.IsNum(Txt_price.Text) Then
+            Txt_price.Focus()
+            Txt_price.SelectAll()
+            Return
+        End If
         RaiseEvent Evg_Return(P_price)
         Me.Close()
     End Sub
