@@ -112,6 +112,7 @@ Public Class saleop_pro
         Select Case keyData
             Case Keys.Enter
                 T_Ok()
+                Return True
             Case Keys.F3
                 BindData()
             Case Keys.Up
