@@ -17,9 +17,9 @@ Public Class saleop_qty
     End Property
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
-        ' Enter confirms from any control here, and the key is still passed on to the base
-        ' handler.
-        If keyData = Keys.Enter Then Button1_Click(Nothing, Nothing)
+        ' Enter confirms from any control here, and the key is then consumed instead of
+        ' being passed on to the base handler.
+        If keyData = Keys.Enter Then Button1_Click(Nothing, Nothing) : Return True
         Return MyBase.ProcessCmdKey(msg, keyData)
     End Function
 
