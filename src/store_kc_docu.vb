@@ -248,7 +248,7 @@ Public Class store_kc_docu
         ' skipped here to avoid loading twice.
         If keyData = Keys.Enter Then
 
-            If Button1.Focused = False Then
+            If Button1.Focused = False AndAlso Button1.Enabled Then
                 BindData()
             End If
         End If
