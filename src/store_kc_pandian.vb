@@ -168,7 +168,6 @@ Public Class store_kc_pandian
             BindData()
             Txt_qty.Focus()
             Txt_qty.SelectAll()
-            SendKeys.Send("{tab}")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
