@@ -119,6 +119,7 @@ Public Class sys_areaqx
     End Sub
     Protected Overrides Sub T_Cancel()
         BindData()
+        BindData_class()
         Action = 2
     End Sub
 #End Region
