@@ -242,6 +242,7 @@ Public Class sys_config_printstr
         End If
         If MessageBox.Show("确定要删除格式【" & Cbb_key.Text & "】？", "提示", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             P_SaleParam.P_fPrint.Remove(P_key)
+            P_SaleParam.SaveSetup()
             ' Rebuilding the list drops the deleted entry. The selection then returns to the
             ' default layout, which can never be the one deleted.
             BindDataKey()
