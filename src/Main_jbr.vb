@@ -175,9 +175,11 @@ Public Class Main_jbr
             Action = 2
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
-            ' On a failed update every unsaved change is rolled back, including a deleted row, and
-            ' Action is left as it was.
-            ds.Tables(tname).RejectChanges()
+            ' In view mode (a delete) this drops every unsaved change in the table; in add or edit
+            ' mode the rows are kept so the user can correct them or cancel.
+            If _action = 2 Then
+                ds.Tables(tname).RejectChanges()
+            End If
         End Try
     End Sub
 
