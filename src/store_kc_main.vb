@@ -215,7 +215,7 @@ Public Class store_kc_main
         If keyData = Keys.Enter Then
             ' When Button1 has focus, Enter clicks it and its Click handler runs BindData.
             ' Skipping here keeps the query from running twice.
-            If Not Button1.Focused Then BindData()
+            If Not Button1.Focused AndAlso Button1.Enabled Then BindData()
         End If
 
         Return MyBase.ProcessCmdKey(msg, keyData)
