@@ -232,8 +232,9 @@ Public Class Main_vip_class
 
 
         Catch ex As Exception
-            ' A failed update discards every pending change, including a deletion.
-            Me._dv.Table.RejectChanges()
+            ' In browse mode (a delete) this discards every pending change; in add or edit mode the
+            ' rows are kept so the user can correct them or cancel.
+            If _action = dp.browse Then Me._dv.Table.RejectChanges()
             MessageBox.Show(ex.Message.ToString)
         End Try
     End Sub
