@@ -92,6 +92,10 @@ Public Class SystemTests
             pay.Rows.Add("现金", 12.5)
             Assert.Equal("welrono shop" & vbCrLf & "S0001" & vbCrLf & "P01   可乐" & vbCrLf & "现金:12.50" & vbCrLf & "thanks",
                          sp.GetPrintStr(main.DefaultView, docu.DefaultView, pay.DefaultView))
+            ' A name wider than its field is cut at a whole character; an empty field prints blank.
+            sp.P_fPrint(sp.P_fPrintKey) = CSaleParam._fgstr & "[品名*3]|" & CSaleParam._fgstr
+            docu.Rows.Add("P02", DBNull.Value)
+            Assert.Equal("可 |   |", sp.GetPrintStr(main.DefaultView, docu.DefaultView, pay.DefaultView))
         Finally
             CloseAll()
         End Try

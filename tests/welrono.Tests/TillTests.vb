@@ -219,6 +219,11 @@ Public Class TillTests
             Assert.Equal({"确定要作废该单？"}, Messages)
             Assert.Equal(0L, Scalar("select count(*) from sale_docu_temp where d_no=@p0", first))
             Assert.Equal(1L, Scalar("select count(*) from sale_main_temp where p_no=@p0", second))
+            ' Deleting a recalled ticket's only line is saved.
+            Invoke(till, "GetOrder", second)
+            Answer(DialogResult.Yes)
+            Invoke(till, "Tdel2_Click", Nothing, EventArgs.Empty)
+            Assert.Equal(0L, Scalar("select count(*) from sale_docu_temp where d_no=@p0", second))
         Finally
             CloseAll()
         End Try
