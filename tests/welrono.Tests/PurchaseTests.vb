@@ -116,6 +116,8 @@ Public Class PurchaseTests
             PickProvider(d)
             AddLine(d, "P001", 10, 3.5)
             AddLine(d, "P002", 20, 0)
+            ' A price cell the user empties counts as no price.
+            CType(Field(d, "Dgv_main"), DataGridView)("d_price", 1).Value = DBNull.Value
             Answer()
             Invoke(d, "T_Save")
             Assert.Equal({"第2行请输入单价！"}, Messages)
