@@ -189,7 +189,6 @@ Public Class Login
                 End If
 
                 '老系统使用的系统
-                'PC0003_11月29日 Add_001_Line
                 '读取SYScon
                 Dim dv As DataRowView
                 sql = "select * from Sys_con"
@@ -198,9 +197,7 @@ Public Class Login
                 MdlMain.P_SaleParam = New CSaleParam
                 MdlMain.P_SaleParam.ReadSetup()
 
-                'End PC0003
 
-                'PC0007_3月5日 Modify_002_Line
                 If MdlMain.P_syscon.Count <> 1 Then
                     Dim setmain As sys_config
                     setmain = New sys_config()
@@ -296,9 +293,7 @@ Public Class Login
 
                     End If
                     dv = Nothing
-                    'PC0003_11月29日 Add_002_Line
                 End If
-                'End PC0007
 
                 '4.3.6.0148  查看本程序版本和数据库中记录的程序版本是否一致
                 If MdlMain.P_sysconfig.P_ver <> My.Application.Info.Version.ToString() Then
