@@ -121,6 +121,11 @@ Public Class Func
         ' till in the same second get the same number.
         Return Format(P_sysconfig.P_posid, "00") & Format(Me.GetNow(), "yyyyMMddHHmmss")
     End Function
+    ''' <summary>A database or grid value as a number; DBNull and Nothing count as 0.</summary>
+    Public Function Num(ByVal o As Object) As Double
+        If o Is Nothing OrElse IsDBNull(o) Then Return 0
+        Return CDbl(o)
+    End Function
     Public Sub SetSysNextJxc()
         Try
             CwNext.Post(P_userinfo.UsrId)

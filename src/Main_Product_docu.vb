@@ -361,10 +361,6 @@ Public Class Main_Product_docu
         _dv = dv
         _mybind = mybind
     End Sub
-    Private Shared Function Num(ByVal o As Object) As Double
-        If IsDBNull(o) Then Return 0
-        Return CDbl(o)
-    End Function
     ''' <summary>
     ''' A NumericUpDown throws outside its range, so loaded values are clamped.
     ''' </summary>
@@ -412,7 +408,7 @@ Public Class Main_Product_docu
                     P_spec = .Item("d_spec") & ""
                     P_unit = .Item("d_unit") & ""
                     P_fzunit = .Item("d_fzunit") & ""
-                    SetNud(Nud_fzrate, Num(.Item("d_fzrate")))
+                    SetNud(Nud_fzrate, P_func.Num(.Item("d_fzrate")))
                     ' Name and id are set or cleared as a pair.
                     If Not IsDBNull(.Item("d_class")) And Not IsDBNull(.Item("d_classallname")) Then
                         P_classname = .Item("d_classallname")
@@ -437,10 +433,10 @@ Public Class Main_Product_docu
                     End If
                     P_cj = .Item("d_cj") & ""
                     P_cd = .Item("d_cd") & ""
-                    SetNud(Nud_buyprice, Num(.Item("d_buyprice")))
-                    SetNud(Nud_saleprice, Num(.Item("d_saleprice")))
-                    SetNud(Nud_memberprice, Num(.Item("d_memberprice")))
-                    P_cost = Format(Num(.Item("d_cost")), "0.00##")
+                    SetNud(Nud_buyprice, P_func.Num(.Item("d_buyprice")))
+                    SetNud(Nud_saleprice, P_func.Num(.Item("d_saleprice")))
+                    SetNud(Nud_memberprice, P_func.Num(.Item("d_memberprice")))
+                    P_cost = Format(P_func.Num(.Item("d_cost")), "0.00##")
                     P_rem = .Item("d_rem") & ""
                     P_inputname = .Item("d_inputname") & ""
                     P_inputtime = .Item("d_inputtime") & ""

@@ -765,31 +765,31 @@ Public Class buy_back_docu
         End If
         Select Case Me.Dgv_main.Columns(e.ColumnIndex).Name
             Case "d_fzrate"
-                fzrate = CellNum(e)
+                fzrate = P_func.Num(Me.Dgv_main(e.ColumnIndex, e.RowIndex).Value)
                 dv.Item("d_fzqty") = IIf(fzrate = 0, 0, proqty / fzrate)
             ' For example, qty 24 with fzrate 12 gives fzqty 2. With price 5 and discount 0.9, the
             ' same 24 gives sum 108.
             Case "d_qty"
-                proqty = CellNum(e)
+                proqty = P_func.Num(Me.Dgv_main(e.ColumnIndex, e.RowIndex).Value)
                 dv.Item("d_fzqty") = IIf(fzrate = 0, 0, proqty / fzrate)
                 dv.Item("d_sum") = proqty * proprice * prodisc
             ' Editing the secondary quantity drives the main one. For example, fzqty 3 with fzrate
             ' 12 gives qty 36.
             Case "d_fzqty"
-                fzqty = CellNum(e)
+                fzqty = P_func.Num(Me.Dgv_main(e.ColumnIndex, e.RowIndex).Value)
                 proqty = fzqty * fzrate
                 dv.Item("d_qty") = proqty
                 dv.Item("d_sum") = proqty * proprice * prodisc
             Case "d_price"
-                proprice = CellNum(e)
+                proprice = P_func.Num(Me.Dgv_main(e.ColumnIndex, e.RowIndex).Value)
                 dv.Item("d_sum") = proqty * proprice * prodisc
             ' Editing the sum solves for the discount instead. For example, sum 40, qty 10 and
             ' price 5 give discount 0.8; a zero qty or price gives discount 0.
             Case "d_sum"
-                sum = CellNum(e)
+                sum = P_func.Num(Me.Dgv_main(e.ColumnIndex, e.RowIndex).Value)
                 dv.Item("d_discount") = IIf(proqty = 0 Or proprice = 0, 0, sum / (proqty * proprice))
             Case "d_discount"
-                prodisc = CellNum(e)
+                prodisc = P_func.Num(Me.Dgv_main(e.ColumnIndex, e.RowIndex).Value)
                 dv.Item("d_sum") = proqty * proprice * prodisc
             Case Else
 
@@ -797,11 +797,6 @@ Public Class buy_back_docu
         dv.EndEdit()
         Call ReloadSBar()
     End Sub
-    Private Function CellNum(ByVal e As DataGridViewCellEventArgs) As Double
-        Dim _v As Object = Me.Dgv_main(e.ColumnIndex, e.RowIndex).Value
-        If _v Is Nothing OrElse IsDBNull(_v) Then Return 0
-        Return CDbl(_v)
-    End Function
     Private Sub ReloadSBar()
         Me.StatusMain.Items(1).Text = Me.P_qty
         Me.StatusMain.Items(3).Text = Me.P_sum

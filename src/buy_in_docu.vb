@@ -815,29 +815,29 @@ Public Class buy_in_docu
         ' Recomputes the fields that depend on the edited column. A null discount counts as 0, so
         ' such a line totals 0 until a discount is entered.
         If _name = "d_fzrate" Then
-            _fzrate = CellNum(e)
+            _fzrate = P_func.Num(Me.Dgv_main.Item(e.ColumnIndex, e.RowIndex).Value)
             ' Changing the rate keeps the quantity and recomputes secondary units.
             _drv("d_fzqty") = IIf(_fzrate = 0, 0, _qty / _fzrate)
         ElseIf _name = "d_qty" Then
-            _qty = CellNum(e)
+            _qty = P_func.Num(Me.Dgv_main.Item(e.ColumnIndex, e.RowIndex).Value)
             _drv("d_fzqty") = IIf(_fzrate = 0, 0, _qty / _fzrate)
             _drv("d_sum") = _qty * _price * _discount
         ElseIf _name = "d_fzqty" Then
-            _fzqty = CellNum(e)
+            _fzqty = P_func.Num(Me.Dgv_main.Item(e.ColumnIndex, e.RowIndex).Value)
             ' For example, 2 secondary units at a rate of 12 gives a quantity of 24.
             _qty = _fzqty * _fzrate
             _drv("d_qty") = _qty
             _drv("d_sum") = _qty * _price * _discount
         ElseIf _name = "d_price" Then
-            _price = CellNum(e)
+            _price = P_func.Num(Me.Dgv_main.Item(e.ColumnIndex, e.RowIndex).Value)
             _drv("d_sum") = _qty * _price * _discount
         ElseIf _name = "d_sum" Then
-            _sum = CellNum(e)
+            _sum = P_func.Num(Me.Dgv_main.Item(e.ColumnIndex, e.RowIndex).Value)
             ' The discount is backed out of the entered total. For example, a total of 90 with
             ' quantity 10 and price 10 gives 0.9. A zero quantity or price gives 0.
             _drv("d_discount") = IIf(_qty = 0 Or _price = 0, 0, _sum / (_qty * _price))
         ElseIf _name = "d_discount" Then
-            _discount = CellNum(e)
+            _discount = P_func.Num(Me.Dgv_main.Item(e.ColumnIndex, e.RowIndex).Value)
             _drv("d_sum") = _qty * _price * _discount
         Else
 
@@ -846,12 +846,6 @@ Public Class buy_in_docu
         _drv.EndEdit()
         ReloadSBar()
     End Sub
-
-    Private Function CellNum(ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) As Double
-        Dim _v As Object = Me.Dgv_main.Item(e.ColumnIndex, e.RowIndex).Value
-        If _v Is Nothing OrElse IsDBNull(_v) Then Return 0
-        Return CType(_v, Double)
-    End Function
 
     Private Sub ReloadSBar()
         ' Items 1 and 3 are the value slots added in the constructor.

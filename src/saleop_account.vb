@@ -159,10 +159,6 @@ Public Class saleop_account
         da.Fill(dt)
         Return dt
     End Function
-    Private Shared Function Num(ByVal o As Object) As Double
-        If o Is Nothing OrElse IsDBNull(o) Then Return 0
-        Return CDbl(o)
-    End Function
     Private Shared Function Par(ByVal name As String, ByVal value As Object) As SQLiteParameter
         Return New SQLiteParameter(name, value)
     End Function
@@ -290,7 +286,7 @@ Public Class saleop_account
             End If
         End If
         ' The finished ticket is numbered within the period like the other documents.
-        Dim item As Integer = CInt(Num(GetTable(trans, "select ifnull(max(p_item),0)+1 from sale_main where p_jxcdate=@jxc and p_type=@type", _
+        Dim item As Integer = CInt(P_func.Num(GetTable(trans, "select ifnull(max(p_item),0)+1 from sale_main where p_jxcdate=@jxc and p_type=@type", _
                                                 Par("@jxc", jxc), Par("@type", SaleType)).Rows(0)(0)))
         Exec(trans, "insert into sale_main(p_no,p_posid,p_date,p_item,p_type,p_post,p_input,p_jbr,p_member,p_memberdiscount,p_memberprice,p_memberjf,p_jf,p_qty,p_sum,p_edit,p_edittime,p_jxcdate,p_ban)" _
              & " select p_no,p_posid,@now,@item,@type,1,p_input,p_jbr,p_member,p_memberdiscount,p_memberprice,p_memberjf,p_jf,p_qty,@sum,@user,@now,@jxc,@ban" _
@@ -308,10 +304,10 @@ Public Class saleop_account
             If IsDBNull(r("d_pro")) Then Continue For
             Dim pro As String = r("d_pro").ToString.ToLower
             Dim store As String = IIf(IsDBNull(r("d_store")), P_SaleParam.P_storeid.ToString, r("d_store").ToString).ToString.ToLower
-            Dim qty As Double = Num(r("d_qty"))
-            Dim je As Double = Num(r("d_je"))
-            Dim cost As Double = Num(r("d_cost"))
-            Dim uprice As Double = Num(r("d_price"))
+            Dim qty As Double = P_func.Num(r("d_qty"))
+            Dim je As Double = P_func.Num(r("d_je"))
+            Dim cost As Double = P_func.Num(r("d_cost"))
+            Dim uprice As Double = P_func.Num(r("d_price"))
             If qty <> 0 Then uprice = Math.Round(je / qty, 4)
             ' Stock of the sale warehouse, its ledger row and the product's last sale.
             If Exec(trans, "update store_main set d_out=d_out+@qty,d_qm=d_qm-@qty,d_lastsale=@now,d_lastsave=@now where d_store=@store and d_no=@pro", _
@@ -336,8 +332,8 @@ Public Class saleop_account
                  Par("@recbdj", IIf(cost > 0, 0, 1)), Par("@user", P_userinfo.Id.ToString))
         Next
         ' The member earns the ticket's points.
-        If memberid <> "" AndAlso Num(m("p_jf")) <> 0 Then
-            Exec(trans, "update main_member set d_jf=ifnull(d_jf,0)+@jf where d_id=@id", Par("@jf", Num(m("p_jf"))), Par("@id", memberid))
+        If memberid <> "" AndAlso P_func.Num(m("p_jf")) <> 0 Then
+            Exec(trans, "update main_member set d_jf=ifnull(d_jf,0)+@jf where d_id=@id", Par("@jf", P_func.Num(m("p_jf"))), Par("@id", memberid))
         End If
         Exec(trans, "delete from sale_docu_temp where d_no=@no and d_posid=@posid;delete from sale_main_temp where p_no=@no and p_posid=@posid", _
              Par("@no", _no), Par("@posid", posid))
