@@ -296,6 +296,7 @@ Public Class Form1
                 Else
                     P_jbr = New String() {CStr(dr.Item("p_jbrno")), CStr(dr.Item("p_jbrname"))}
                 End If
+                If Not IsDBNull(dr.Item("p_jbr")) Then _jbrid = dr.Item("p_jbr")
                 P_ysye = 0
             Else
                 ' If a requested order cannot be found, the form falls back to a new empty order
@@ -322,6 +323,10 @@ Public Class Form1
             MessageBox.Show("加载明细列表出错：" & ex.Message, "提示", MessageBoxButtons.OK, MessageBoxIcon.Stop)
             Return
         End Try
+        ' LoadMember reprices every row to the member's price and discount, then saves.
+        If P_memNo <> "" Then
+            LoadMember(P_memNo)
+        End If
 
         '加载收款情况
         Try

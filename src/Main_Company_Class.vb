@@ -221,8 +221,6 @@ Public Class Main_Company_Class
             If p_ds.Tables(0).DefaultView.Count > 0 Then
                 Dim myr As DataRow = p_ds.Tables(0).DefaultView.Item(0).Row
                 myr!d_name = P_name
-                '设置下级节点的allname
-                SetSubDirectory(CType(Trv_main.SelectedNode, MyCtl.W_TreeNode).Value, myr!d_name, Trv_main.SelectedNode.Level)
                 ' Keeps FullPath up to the last "\", drops the root prefix and appends the new
                 ' name. For example, "所有类别\A\B" gives "A\" and then "A\X".
                 myr!d_allname = Trv_main.SelectedNode.FullPath.Substring(0, Trv_main.SelectedNode.FullPath.LastIndexOf("\") + 1).Substring(5) & myr!d_name
@@ -233,6 +231,8 @@ Public Class Main_Company_Class
                     ds_changes = p_ds.Tables(0).GetChanges()
                     p_ada.Update(ds_changes)
                     p_ds.Tables(0).AcceptChanges()
+                    '设置下级节点的allname
+                    SetSubDirectory(CType(Trv_main.SelectedNode, MyCtl.W_TreeNode).Value, myr!d_name, Trv_main.SelectedNode.Level)
 
                     ' Only the data is reloaded here; the tree node is updated in place below.
                     BindData()

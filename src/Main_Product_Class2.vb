@@ -228,9 +228,6 @@ Public Class Main_Product_Class2
                 dr = p_ds.Tables(0).DefaultView(0).Row
 
                 dr("d_name") = P_name
-                ' Descendants are written straight to the database here. The edited row itself
-                ' goes through p_ada below.
-                SetSubDirectory(CType(Trv_main.SelectedNode, W_TreeNode).Value, dr("d_name"), Trv_main.SelectedNode.Level)
                 ' The path is cut after its last separator and the root prefix dropped, so only
                 ' the node's own segment changes. For example, "所有类别\A\Old" gives "A\" and then
                 ' "A\New".
@@ -243,6 +240,8 @@ Public Class Main_Product_Class2
                     Dim dt As DataTable = p_ds.Tables(0).GetChanges
                     p_ada.Update(dt)
                     p_ds.Tables(0).AcceptChanges()
+                    ' Descendants are written straight to the database, once the edited row is saved.
+                    SetSubDirectory(CType(Trv_main.SelectedNode, W_TreeNode).Value, dr("d_name"), Trv_main.SelectedNode.Level)
                     '改变当前节点名称
                     Dim cnode As W_TreeNode = CType(Trv_main.SelectedNode, W_TreeNode)
                     ' Only the data is reloaded here. The tree keeps its nodes and only the edited

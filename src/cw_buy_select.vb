@@ -178,12 +178,13 @@ Public Class cw_buy_select
             Dim sql_sum1 As String = ""
             Dim sql_sum2 As String = ""
             Dim sql_provider As String = ""
+            Dim sql_js As String = ""
             Dim pars As SQLiteParameter() = Nothing
 
             If Not P_no = "" Then
                 sql_no = " and d_no like @no"
-                ' The number filter is the only bound parameter, matched anywhere in d_no. When
-                ' the number box is empty, pars stays Nothing.
+                ' The number is matched anywhere in d_no. With no number and no status, pars stays
+                ' Nothing.
                 pars = {New SQLiteParameter("@no", "%" & P_no & "%")}
             End If
             ' date(d_date,'localtime') gives a local calendar day as text in YYYY-MM-DD form, so
@@ -199,10 +200,15 @@ Public Class cw_buy_select
             If Not P_sum1 = "" Then sql_sum1 = " and d_sum>=" & P_sum1
             If Not P_sum2 = "" Then sql_sum2 = " and d_sum<=" & P_sum2
             If Not P_provider = Guid.Empty Then sql_provider = " and d_provider='" & P_provider.ToString & "'"
+            ' Status 0 is "全部"; 1 to 3 match d_js.
+            If CInt(Cbb_jsstate.SelectedValue) > 0 Then
+                sql_js = " and d_js=@js"
+                pars = If(pars, {}).Concat({New SQLiteParameter("@js", CInt(Cbb_jsstate.SelectedValue))}).ToArray
+            End If
 
             ' "where 1=1" lets every optional filter start with " and", whichever of them are
             ' present.
-            sqlstr = "select * from V_cw_buy_select where 1=1" & sql_no & sql_start & sql_end & sql_jbr & sql_dep & sql_type & sql_sum1 & sql_sum2 & sql_provider
+            sqlstr = "select * from V_cw_buy_select where 1=1" & sql_no & sql_start & sql_end & sql_jbr & sql_dep & sql_type & sql_sum1 & sql_sum2 & sql_provider & sql_js
 
             view = MyDB.GetDataset(sqlstr, "", Nothing, pars).Tables(0).DefaultView
             view.AllowDelete = False

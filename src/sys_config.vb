@@ -133,7 +133,7 @@ Public Class sys_config
     End Property
     Public Property P_inputjbr() As Short
         Get
-            If Chk_inputcx.Checked = True Then
+            If Chk_inputjbr.Checked = True Then
                 Return 1
             Else
                 Return 0
@@ -141,9 +141,9 @@ Public Class sys_config
         End Get
         Set(ByVal value As Short)
             If value = 1 Then
-                Chk_inputcx.Checked = True
+                Chk_inputjbr.Checked = True
             Else
-                Chk_inputcx.Checked = False
+                Chk_inputjbr.Checked = False
             End If
         End Set
     End Property
@@ -242,8 +242,8 @@ Public Class sys_config
     End Property
     Public Property P_pPrintPort() As String
         Get
-            ' With nothing selected, SelectedItem is Nothing and reading .Value throws. In T_Save
-            ' this shows as a save error.
+            ' With nothing selected (the saved port is not offered here), the port is empty.
+            If Cbb_pPrintPort.SelectedItem Is Nothing Then Return ""
             Return DirectCast(Cbb_pPrintPort.SelectedItem, w_Item).Value
         End Get
         Set(ByVal value As String)
@@ -435,11 +435,11 @@ Public Class sys_config
     Private Sub BindData()
         Try
             dv = MyDB.GetDataset(cmdsql).Tables(0).DefaultView
-            ' Sys_con is kept to one row. When more than one row is found, all rows are deleted
-            ' from the database.
+            ' Sys_con is kept to one row. When more than one row is found, every row but the first,
+            ' which is shown and saved, is deleted from the database.
             If dv.Count > 1 Then
-                Dim strsql As String = "delete from Sys_con"
-                MyDB.ExecData(strsql)
+                Dim strsql As String = "delete from Sys_con where d_id<>@id"
+                MyDB.ExecData(strsql, New SQLiteParameter() {New SQLiteParameter("@id", dv(0)("d_id"))})
             End If
             If dv.Count = 0 Then
                 ' A new row exists only in the DataView until T_Save passes it to ada.Update. It

@@ -157,7 +157,18 @@ Public Class BaseTests
                 Answer(DialogResult.Yes)
                 Invoke(f, "T_Del")
                 Assert.Equal({"确定要删除分类【D】吗？"}, Messages)
-                Assert.Equal("B", Scalar("select group_concat(d_name) from " & If(TypeOf f Is welrono.Main_Company_Class, "main_company_class", "main_pro_class")))
+                Dim table = If(TypeOf f Is welrono.Main_Company_Class, "main_company_class", "main_pro_class")
+                Assert.Equal("B", Scalar("select group_concat(d_name) from " & table))
+                ' A rename the database refuses (the row changed meanwhile) leaves the children's full names.
+                AddClass(f, tv, "B", "E")
+                MyDB.ExecData("update " & table & " set d_sort=9 where d_name='B'")
+                tv.SelectedNode = Node(tv.Nodes, "B")
+                Invoke(f, "T_Edit")
+                name.Text = "F"
+                Answer()
+                Invoke(f, "T_Save")
+                Assert.Single(Messages)
+                Assert.Equal("B\E", Scalar("select d_allname from " & table & " where d_name='E'"))
                 f.Dispose()
             Next
         Finally

@@ -59,7 +59,8 @@ Public Class FinanceTests
         Answer()
         Dim m = LogIn("admin", "admin")
         Try
-            Dim d = Pay(m, New cw_buy_main)
+            Dim lst As New cw_buy_main
+            Dim d = Pay(m, lst)
             Assert.Empty(Messages)
             Assert.Equal("FK", d.Txt_no.Text.Substring(0, 2))
             Answer(DialogResult.Yes)
@@ -67,6 +68,16 @@ Public Class FinanceTests
             Assert.Equal({"确定要审核单据【" & d.Txt_no.Text & "】吗？"}, Messages)
             Assert.Equal(True, Scalar("select p_post from fina_fk_main"))
             Answer()
+
+            ' 选单's status narrows the list: JH1 is now partly settled (index 2), not unsettled (1).
+            Invoke(lst, "T_Add")
+            Invoke(Application.OpenForms.OfType(Of cw_buy_docu)().Last(), "T_ChkOrder")
+            Dim sel = Application.OpenForms.OfType(Of cw_buy_select)().Last()
+            For Each s In {1, 2}
+                sel.Cbb_jsstate.SelectedIndex = s
+                Invoke(sel, "Button1_Click", Nothing, EventArgs.Empty)
+                Assert.Equal(If(s = 2, {"JH1"}, New String() {}), Col(sel.Dgv_main, "d_no"))
+            Next
 
             Dim yf As New cw_yf_main
             P_funDb.MdiOpenWin(yf, m)

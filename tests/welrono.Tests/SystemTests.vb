@@ -28,14 +28,20 @@ Public Class SystemTests
         Answer()
         Dim m = LogIn("admin", "admin")
         Try
+            ' A second company row is dropped on load, and a saved print port this machine
+            ' does not offer is saved as none.
+            MyDB.ExecData("insert into sys_con(d_no,d_name) values('X','dup')")
+            P_SaleParam.P_pPrintPort = "COM9"
             Dim f = Open(New sys_config(), m)
             Invoke(f, "T_Edit")
             f.P_tel = "0755-1234"
             f.P_memautoup = 1
+            f.Chk_inputjbr.Checked = True
             f.P_storeid = New Guid("c0a80001-0000-4000-8000-000000000003")
             f.P_salexs = 2
             Invoke(f, "T_Save")
             Assert.Empty(Messages)
+            Assert.Equal("c0a80001-0000-4000-8000-000000000000", Scalar("select group_concat(d_id) from sys_con"))
 
             Invoke(f, "T_Edit")
             f.P_name = " "
@@ -49,6 +55,9 @@ Public Class SystemTests
             LogIn("admin", "admin")
             Assert.Equal("0755-1234", P_sysconfig.P_tel)
             Assert.True(P_sysconfig.P_memAutoUpdate)
+            Assert.True(P_sysconfig.P_inputJbr)
+            Assert.False(P_SaleParam.P_isinputcx)
+            Assert.Equal("", P_SaleParam.P_pPrintPort)
             Assert.Equal(2, P_SaleParam.P_xs)
             Assert.Equal(New Guid("c0a80001-0000-4000-8000-000000000003"), P_SaleParam.P_storeid)
         Finally
